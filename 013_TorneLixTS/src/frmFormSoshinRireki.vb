@@ -1,0 +1,59 @@
+Public Class frmFormSoshinRireki
+    '**********************************************************************
+    '* [機能]        コンストラクタ
+    '* [戻り値]      なし
+    '* [備考]
+    '**********************************************************************
+    Public Sub New()
+        Call InitializeComponent()
+        ' The tutorial item is always added, right after the designer menu is built.
+        mnuMain.Items.Add("チュートリアル(&T)", Nothing, AddressOf mnuTutorial_Click)
+    End Sub
+
+    Private Sub frmFormSoshinRireki_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        ' The panel is set up before its Title is read into the window caption.
+        Call ClsFormSoshinRireki.gsbInit()
+        ' ApplicationTitle is a format string whose {0} takes the panel title.
+        Me.Text = String.Format(ApplicationTitle, ClsFormSoshinRireki.Title)
+        If DelegateShowInputExample IsNot Nothing Then
+            ' This item is added only when its delegate is set, so its click handler never runs
+            ' while it is missing.
+            mnuMain.Items.Add("入力事例(&I)", Nothing, AddressOf mnuInputExample_Click)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The panel's back button closes this form.
+    ''' </summary>
+    Private Sub ClsFormSoshinRireki_BackButtonClick(sender As Object, e As EventArgs) Handles ClsFormSoshinRireki.BackButtonClick
+        CloseBaseForm()
+    End Sub
+
+    '**********************************************************************
+    '* [機能]        更新確認
+    '* [戻り値]     
+    '* [備考]
+    '**********************************************************************
+    Protected Overrides Sub mnuCheckUpdate_Click(sender As Object, e As EventArgs)
+        TorneLix.SCVCK011.clsSCVCK011.gfnCheckUpdateManual(ApplicationVersion, JigyosyoNoList, CityNoList, CityNameList, TaniMasterVersionList)
+    End Sub
+
+    '**********************************************************************
+    '* [機能]        TN
+    '* [戻り値]     
+    '* [備考]
+    '**********************************************************************
+    Protected Overrides Sub mnuTN_Click(sender As Object, e As EventArgs)
+        clsTNLogic.gsbStartTN(SKubun, pfnIsDairininModeToString(), JigyoshoNo)
+    End Sub
+
+
+    Protected Sub mnuTutorial_Click(sender As Object, e As EventArgs)
+        DelegateShowTutorial.Invoke()
+    End Sub
+
+    Protected Sub mnuInputExample_Click(sender As Object, e As EventArgs)
+        DelegateShowInputExample.Invoke()
+    End Sub
+
+End Class
