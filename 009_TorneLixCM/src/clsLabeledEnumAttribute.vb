@@ -1,0 +1,45 @@
+Imports System.Reflection
+
+''' <summary>
+''' 列挙値に表示用ラベルを付与する属性
+''' </summary>
+''' <remarks></remarks>
+<AttributeUsage(AttributeTargets.Field, AllowMultiple:=False)>
+Public NotInheritable Class clsLabeledEnumAttribute
+    Inherits Attribute
+
+    Public ReadOnly Property Label As String
+    Public ReadOnly Property Label2 As String
+
+    Public Sub New(ByVal label As String)
+        Me.New(label, "")
+    End Sub
+
+    Public Sub New(ByVal label As String, ByVal label2 As String)
+        Me.Label = label
+        Me.Label2 = label2
+    End Sub
+
+    ''' <summary>
+    ''' 列挙値のラベルを取得する（ラベルが無い場合は空文字）
+    ''' </summary>
+    Public Shared Function GetLabel(ByVal value As [Enum]) As String
+        Dim attr As clsLabeledEnumAttribute = pfnGetAttribute(value)
+        Return If(attr Is Nothing, "", attr.Label)
+    End Function
+
+    ''' <summary>
+    ''' 列挙値の第2ラベルを取得する（ラベルが無い場合は空文字）
+    ''' </summary>
+    Public Shared Function GetLabel2(ByVal value As [Enum]) As String
+        Dim attr As clsLabeledEnumAttribute = pfnGetAttribute(value)
+        Return If(attr Is Nothing, "", attr.Label2)
+    End Function
+
+    Private Shared Function pfnGetAttribute(ByVal value As [Enum]) As clsLabeledEnumAttribute
+        If value Is Nothing Then Return Nothing
+        Dim field As FieldInfo = value.GetType().GetField(value.ToString())
+        If field Is Nothing Then Return Nothing
+        Return field.GetCustomAttribute(Of clsLabeledEnumAttribute)()
+    End Function
+End Class
