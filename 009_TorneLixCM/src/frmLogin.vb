@@ -9,6 +9,8 @@ Public Class frmLogin
         [End] = 0
         [Continue] = 1
         Cancell = 2
+        ''' <summary>完了（[End]と同じ値）</summary>
+        Complete = [End]
     End Enum
 
     Public Event RequestComplete(ByVal sender As Object, ByVal e As CancelEventArgs)

@@ -2,7 +2,7 @@ Option Strict On
 
 Imports System
 Imports System.ComponentModel
-Imports TorneLix.TS.frmLogin
+Imports TorneLix.CM.frmLogin
 
 ''' <summary>
 ''' Confirms, re-prompts for the password when needed, then reports in the background; the outcome
