@@ -9,7 +9,7 @@ Namespace dstMasterTableAdapters
     <ToolboxItem(True)>
     <DataObject(True)>
     Public Class clsM01TableAdapter
-        Inherits TorneLix.TS.dstMasterTableAdapters.clsTableAdapterBase
+        Inherits clsTableAdapterBase
 
 #Region " コンストラクタ "
 

@@ -9,7 +9,7 @@ Namespace dstMasterTableAdapters
     <ToolboxItem(True)>
     <DataObject(True)>
     Public Class clsM02TableAdapter
-        Inherits TorneLix.TS.dstMasterTableAdapters.clsTableAdapterBase
+        Inherits clsTableAdapterBase
 
 #Region " コンストラクタ "
 
