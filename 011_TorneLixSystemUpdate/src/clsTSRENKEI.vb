@@ -96,7 +96,7 @@ Friend Class clsTSRENKEI
     ''' <value></value>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Friend ReadOnly Property MatchUpdateResourceInfoExist(astrAssetsKbn As String, astrCityCode As String, astrUpdateVersion As String) As Boolean
+    Default Friend ReadOnly Property MatchUpdateResourceInfoExist(astrAssetsKbn As String, astrCityCode As String, astrUpdateVersion As String) As Boolean
         Get
             Dim wstrKey As String = String.Empty
 

@@ -1,4 +1,4 @@
-Imports TorneLix.SCVCK011
+Imports TorneLix.SystemUpdate
 
 <System.ComponentModel.ToolboxItem(True)>
 Public Class clsFormSoshinKakunin
@@ -205,7 +205,7 @@ Public Class clsFormSoshinKakunin
 
             '請求処理(2-108)
             'CityNo,Version,TaniNo,CityName,TaniVersionは配列で渡すこと
-            clsSCVCK011.gfnCheckUpdateSeikyuSend(Version, blnSendFlag, CityNoArray, strTaniNoArray, strTaniNameArray, strTaniVersionArray)
+            UpdateManager.gfnCheckUpdateSeikyuSend(Version, blnSendFlag, CityNoArray, strTaniNoArray, strTaniNameArray, strTaniVersionArray)
 
             If True = blnSendFlag Then
 

@@ -57,7 +57,7 @@ Public Class frmFormDairinin
     '* [備考]
     '**********************************************************************
     Protected Overrides Sub mnuCheckUpdate_Click(sender As Object, e As EventArgs)
-        TorneLix.SCVCK011.clsSCVCK011.gfnCheckUpdateManual(ApplicationVersion, JigyosyoNoList, CityNoList, CityNameList, TaniMasterVersionList)
+        TorneLix.SystemUpdate.UpdateManager.gfnCheckUpdateManual(ApplicationVersion, JigyosyoNoList, CityNoList, CityNameList, TaniMasterVersionList)
     End Sub
 
     '**********************************************************************

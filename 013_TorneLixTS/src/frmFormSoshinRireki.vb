@@ -35,7 +35,7 @@ Public Class frmFormSoshinRireki
     '* [備考]
     '**********************************************************************
     Protected Overrides Sub mnuCheckUpdate_Click(sender As Object, e As EventArgs)
-        TorneLix.SCVCK011.clsSCVCK011.gfnCheckUpdateManual(ApplicationVersion, JigyosyoNoList, CityNoList, CityNameList, TaniMasterVersionList)
+        TorneLix.SystemUpdate.UpdateManager.gfnCheckUpdateManual(ApplicationVersion, JigyosyoNoList, CityNoList, CityNameList, TaniMasterVersionList)
     End Sub
 
     '**********************************************************************

@@ -1,4 +1,4 @@
-Imports TorneLix.SCVCK011
+Imports TorneLix.SystemUpdate
 
 Namespace My
 Partial Class MyApplication
@@ -57,7 +57,7 @@ Partial Class MyApplication
 
         ' True means the updater was started. Startup is then cancelled, so the main form never
         ' opens and the conversions do not run.
-        If clsSCVCK011.gfnCheckUpdateAuto(strNowVersion, lstJigyoshoNo.ToArray, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) Then
+        If UpdateManager.gfnCheckUpdateAuto(strNowVersion, lstJigyoshoNo.ToArray, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) Then
             'アップデートプログラムを起動した場合
             e.Cancel = True
             Exit Sub
