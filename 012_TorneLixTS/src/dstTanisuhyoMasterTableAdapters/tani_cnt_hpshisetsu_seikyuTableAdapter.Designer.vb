@@ -6,6 +6,62 @@ Namespace dstTanisuhyoMasterTableAdapters
         Private _connection As Global.System.Data.OleDb.OleDbConnection
         
         Private _commandCollection() As Global.System.Data.OleDb.OleDbCommand
+
+        Private _adapter As Global.System.Data.OleDb.OleDbDataAdapter
+
+        Private _clearBeforeFill As Boolean
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Public Sub New()
+            MyBase.New()
+            Me.ClearBeforeFill = True
+        End Sub
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Private ReadOnly Property Adapter() As Global.System.Data.OleDb.OleDbDataAdapter
+            Get
+                If (Me._adapter Is Nothing) Then
+                    Me.InitAdapter()
+                End If
+                Return Me._adapter
+            End Get
+        End Property
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Friend ReadOnly Property Connection() As Global.System.Data.OleDb.OleDbConnection
+            Get
+                If (Me._connection Is Nothing) Then
+                    Me.InitConnection()
+                End If
+                Return Me._connection
+            End Get
+        End Property
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Protected ReadOnly Property CommandCollection() As Global.System.Data.OleDb.OleDbCommand()
+            Get
+                If (Me._commandCollection Is Nothing) Then
+                    Me.InitCommandCollection()
+                End If
+                Return Me._commandCollection
+            End Get
+        End Property
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Public Property ClearBeforeFill() As Boolean
+            Get
+                Return Me._clearBeforeFill
+            End Get
+            Set(ByVal value As Boolean)
+                Me._clearBeforeFill = value
+            End Set
+        End Property
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Private Sub InitAdapter()
+            Me._adapter = New Global.System.Data.OleDb.OleDbDataAdapter()
+            Me._adapter.InsertCommand = CreateInsertCommand(Me.Connection, New dstTanisuhyoMaster.tani_cnt_hpshisetsu_seikyuDataTable())
+        End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
@@ -243,6 +299,50 @@ Namespace dstTanisuhyoMasterTableAdapters
             End If
             Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
             Return returnValue
+        End Function
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Public Overloads Overridable Function FillByCDYM(ByVal dataTable As dstTanisuhyoMaster.tani_cnt_hpshisetsu_seikyuDataTable, ByVal srv_kindcd As String, ByVal srv_komoku_cd As String, ByVal tekiyo_str_ymd As String, ByVal tekiyo_end_ymd As String) As Integer
+            Return FillTable(Me.Adapter, Me.CommandCollection(5), dataTable, Me.ClearBeforeFill, srv_kindcd, srv_komoku_cd, tekiyo_str_ymd, tekiyo_end_ymd)
+        End Function
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Public Overloads Overridable Function FillBySrvKindCDYM(ByVal dataTable As dstTanisuhyoMaster.tani_cnt_hpshisetsu_seikyuDataTable, ByVal srv_kindcd As String, ByVal tekiyo_str_ymd As String, ByVal tekiyo_end_ymd As String) As Integer
+            Return FillTable(Me.Adapter, Me.CommandCollection(6), dataTable, Me.ClearBeforeFill, srv_kindcd, tekiyo_str_ymd, tekiyo_end_ymd)
+        End Function
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Public Overloads Overridable Function FillBySrvKindCDYMCovid19(ByVal dataTable As dstTanisuhyoMaster.tani_cnt_hpshisetsu_seikyuDataTable, ByVal srv_kindcd As String, ByVal tekiyo_str_ymd As String, ByVal tekiyo_end_ymd As String, ByVal covid19 As String) As Integer
+            Return FillTable(Me.Adapter, Me.CommandCollection(7), dataTable, Me.ClearBeforeFill, srv_kindcd, tekiyo_str_ymd, tekiyo_end_ymd, covid19)
+        End Function
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Public Overloads Overridable Function FillBySrvKindCDYMHomeRenkeKasanKbn(ByVal dataTable As dstTanisuhyoMaster.tani_cnt_hpshisetsu_seikyuDataTable, ByVal srv_kindcd As String, ByVal tekiyo_str_ymd As String, ByVal tekiyo_end_ymd As String) As Integer
+            Return FillTable(Me.Adapter, Me.CommandCollection(8), dataTable, Me.ClearBeforeFill, srv_kindcd, tekiyo_str_ymd, tekiyo_end_ymd)
+        End Function
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Public Overloads Overridable Function FillBySrvKindCDYMHomonshienTokuKasanKbn(ByVal dataTable As dstTanisuhyoMaster.tani_cnt_hpshisetsu_seikyuDataTable, ByVal srv_kindcd As String, ByVal tekiyo_str_ymd As String, ByVal tekiyo_end_ymd As String) As Integer
+            Return FillTable(Me.Adapter, Me.CommandCollection(9), dataTable, Me.ClearBeforeFill, srv_kindcd, tekiyo_str_ymd, tekiyo_end_ymd)
+        End Function
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Public Overloads Overridable Function FillBySrvKindCDYMKessekijiTaioAdd(ByVal dataTable As dstTanisuhyoMaster.tani_cnt_hpshisetsu_seikyuDataTable, ByVal srv_kindcd As String, ByVal tekiyo_str_ymd As String, ByVal tekiyo_end_ymd As String, ByVal kessekiji_taio_add As String) As Integer
+            Return FillTable(Me.Adapter, Me.CommandCollection(10), dataTable, Me.ClearBeforeFill, srv_kindcd, tekiyo_str_ymd, tekiyo_end_ymd, kessekiji_taio_add)
+        End Function
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Public Overloads Overridable Function CountSrvKindCD(ByVal srv_kindcd As String) As Object
+            Return ExecuteScalar(Me.CommandCollection(1), srv_kindcd)
+        End Function
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Public Overloads Overridable Function CountSrvKindCDYM(ByVal srv_kindcd As String, ByVal tekiyo_str_ymd As String, ByVal tekiyo_end_ymd As String) As Object
+            Return ExecuteScalar(Me.CommandCollection(2), srv_kindcd, tekiyo_str_ymd, tekiyo_end_ymd)
+        End Function
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Public Overloads Overridable Function CountSrvKomokuCD(ByVal srv_kindcd As String, ByVal srv_komoku_cd As String) As Object
+            Return ExecuteScalar(Me.CommandCollection(3), srv_kindcd, srv_komoku_cd)
         End Function
     End Class
     

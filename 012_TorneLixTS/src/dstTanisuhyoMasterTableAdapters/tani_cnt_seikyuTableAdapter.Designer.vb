@@ -6,6 +6,73 @@ Namespace dstTanisuhyoMasterTableAdapters
     Partial Public Class tani_cnt_seikyuTableAdapter
         Inherits Global.System.ComponentModel.Component
         
+        Private _adapter As Global.System.Data.OleDb.OleDbDataAdapter
+
+        Private _connection As Global.System.Data.OleDb.OleDbConnection
+
+        Private _commandCollection() As Global.System.Data.OleDb.OleDbCommand
+
+        Private _clearBeforeFill As Boolean
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Public Sub New()
+            MyBase.New()
+            Me.ClearBeforeFill = True
+        End Sub
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Private ReadOnly Property Adapter() As Global.System.Data.OleDb.OleDbDataAdapter
+            Get
+                If (Me._adapter Is Nothing) Then
+                    Me.InitAdapter()
+                End If
+                Return Me._adapter
+            End Get
+        End Property
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Friend ReadOnly Property Connection() As Global.System.Data.OleDb.OleDbConnection
+            Get
+                If (Me._connection Is Nothing) Then
+                    Me.InitConnection()
+                End If
+                Return Me._connection
+            End Get
+        End Property
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Protected ReadOnly Property CommandCollection() As Global.System.Data.OleDb.OleDbCommand()
+            Get
+                If (Me._commandCollection Is Nothing) Then
+                    Me.InitCommandCollection()
+                End If
+                Return Me._commandCollection
+            End Get
+        End Property
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Public Property ClearBeforeFill() As Boolean
+            Get
+                Return Me._clearBeforeFill
+            End Get
+            Set(ByVal value As Boolean)
+                Me._clearBeforeFill = value
+            End Set
+        End Property
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Private Sub InitAdapter()
+            Me._adapter = New Global.System.Data.OleDb.OleDbDataAdapter()
+            Me._adapter.InsertCommand = CreateInsertCommand(Me.Connection, New dstTanisuhyoMaster.tani_cnt_seikyuDataTable())
+            Me._adapter.UpdateCommand = CreateUpdateCommand(Me.Connection, New dstTanisuhyoMaster.tani_cnt_seikyuDataTable())
+        End Sub
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Private Sub InitConnection()
+            Me._connection = New Global.System.Data.OleDb.OleDbConnection()
+            Me._connection.ConnectionString = My.MySettings.Default.TanisuhyoMasterConnectionString
+        End Sub
+
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
         Private Sub InitCommandCollection()
@@ -97,6 +164,68 @@ Namespace dstTanisuhyoMasterTableAdapters
             Me._commandCollection(10).Parameters.Add(New Global.System.Data.OleDb.OleDbParameter("tekiyo_end_ymd", Global.System.Data.OleDb.OleDbType.WChar, 8, Global.System.Data.ParameterDirection.Input, CType(0,Byte), CType(0,Byte), "tekiyo_end_ymd", Global.System.Data.DataRowVersion.Current, false, Nothing))
             Me._commandCollection(10).Parameters.Add(New Global.System.Data.OleDb.OleDbParameter("kessekiji_taio_add", Global.System.Data.OleDb.OleDbType.WChar, 1, Global.System.Data.ParameterDirection.Input, CType(0,Byte), CType(0,Byte), "kessekiji_taio_add", Global.System.Data.DataRowVersion.Current, false, Nothing))
         End Sub
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Public Overloads Overridable Function Fill(ByVal dataTable As dstTanisuhyoMaster.tani_cnt_seikyuDataTable) As Integer
+            Return FillTable(Me.Adapter, Me.CommandCollection(0), dataTable, Me.ClearBeforeFill)
+        End Function
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Public Overloads Overridable Function GetData() As dstTanisuhyoMaster.tani_cnt_seikyuDataTable
+            Dim dataTable As dstTanisuhyoMaster.tani_cnt_seikyuDataTable = New dstTanisuhyoMaster.tani_cnt_seikyuDataTable()
+            FillTable(Me.Adapter, Me.CommandCollection(0), dataTable, False)
+            Return dataTable
+        End Function
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Public Overloads Overridable Function FillByCD(ByVal dataTable As dstTanisuhyoMaster.tani_cnt_seikyuDataTable, ByVal srv_kindcd As String, ByVal srv_komoku_cd As String) As Integer
+            Return FillTable(Me.Adapter, Me.CommandCollection(4), dataTable, Me.ClearBeforeFill, srv_kindcd, srv_komoku_cd)
+        End Function
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Public Overloads Overridable Function FillByCDYM(ByVal dataTable As dstTanisuhyoMaster.tani_cnt_seikyuDataTable, ByVal srv_kindcd As String, ByVal srv_komoku_cd As String, ByVal tekiyo_str_ymd As String, ByVal tekiyo_end_ymd As String) As Integer
+            Return FillTable(Me.Adapter, Me.CommandCollection(5), dataTable, Me.ClearBeforeFill, srv_kindcd, srv_komoku_cd, tekiyo_str_ymd, tekiyo_end_ymd)
+        End Function
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Public Overloads Overridable Function FillBySrvKindCDYM(ByVal dataTable As dstTanisuhyoMaster.tani_cnt_seikyuDataTable, ByVal srv_kindcd As String, ByVal tekiyo_str_ymd As String, ByVal tekiyo_end_ymd As String) As Integer
+            Return FillTable(Me.Adapter, Me.CommandCollection(6), dataTable, Me.ClearBeforeFill, srv_kindcd, tekiyo_str_ymd, tekiyo_end_ymd)
+        End Function
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Public Overloads Overridable Function FillBySrvKindCDYMCovid19(ByVal dataTable As dstTanisuhyoMaster.tani_cnt_seikyuDataTable, ByVal srv_kindcd As String, ByVal tekiyo_str_ymd As String, ByVal tekiyo_end_ymd As String, ByVal covid19 As String) As Integer
+            Return FillTable(Me.Adapter, Me.CommandCollection(7), dataTable, Me.ClearBeforeFill, srv_kindcd, tekiyo_str_ymd, tekiyo_end_ymd, covid19)
+        End Function
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Public Overloads Overridable Function FillBySrvKindCDYMHomeRenkeKasanKbn(ByVal dataTable As dstTanisuhyoMaster.tani_cnt_seikyuDataTable, ByVal srv_kindcd As String, ByVal tekiyo_str_ymd As String, ByVal tekiyo_end_ymd As String) As Integer
+            Return FillTable(Me.Adapter, Me.CommandCollection(8), dataTable, Me.ClearBeforeFill, srv_kindcd, tekiyo_str_ymd, tekiyo_end_ymd)
+        End Function
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Public Overloads Overridable Function FillBySrvKindCDYMHomonshienTokuKasanKbn(ByVal dataTable As dstTanisuhyoMaster.tani_cnt_seikyuDataTable, ByVal srv_kindcd As String, ByVal tekiyo_str_ymd As String, ByVal tekiyo_end_ymd As String) As Integer
+            Return FillTable(Me.Adapter, Me.CommandCollection(9), dataTable, Me.ClearBeforeFill, srv_kindcd, tekiyo_str_ymd, tekiyo_end_ymd)
+        End Function
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Public Overloads Overridable Function FillBySrvKindCDYMKessekijiTaioAdd(ByVal dataTable As dstTanisuhyoMaster.tani_cnt_seikyuDataTable, ByVal srv_kindcd As String, ByVal tekiyo_str_ymd As String, ByVal tekiyo_end_ymd As String, ByVal kessekiji_taio_add As String) As Integer
+            Return FillTable(Me.Adapter, Me.CommandCollection(10), dataTable, Me.ClearBeforeFill, srv_kindcd, tekiyo_str_ymd, tekiyo_end_ymd, kessekiji_taio_add)
+        End Function
+
+        '''<summary>
+        '''全列の新しい値 (列の順) に続けて全列の元の値を受け、元の値のままの行を更新する。
+        '''</summary>
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+        Public Overloads Overridable Function Update(ByVal ParamArray values() As String) As Integer
+            Dim count As Integer = values.Length \ 2
+            Dim bound(3 * count - 1) As String
+            For i As Integer = 0 To count - 1
+                bound(i) = values(i)
+                bound(count + 2 * i) = values(count + i)
+                bound(count + 2 * i + 1) = values(count + i)
+            Next
+            Return ExecuteNonQuery(Me.Adapter.UpdateCommand, bound)
+        End Function
         
     End Class
     
