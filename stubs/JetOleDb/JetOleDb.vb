@@ -46,11 +46,9 @@ Namespace Global.System.Data.OleDb
     End Class
 
     Public Class OleDbParameter
-        Public Property ParameterName As String
         Public Property Value As Object
 
         Public Sub New(name As String, dataType As OleDbType, size As Integer, direction As ParameterDirection, precision As Byte, scale As Byte, sourceColumn As String, sourceVersion As DataRowVersion, sourceColumnNullMapping As Boolean, value As Object)
-            Me.ParameterName = name
             Me.Value = value
         End Sub
     End Class
