@@ -91,6 +91,13 @@ namespace TelnoTia.ESig
             messageTbl.Add(0x70002004L, "Pass of a PKCS#12 file is invalid.");
             messageTbl.Add(0x70002005L, "The both specified passing and file name exceed the maximum length of the system definition. ");
             messageTbl.Add(0x70002006L, "PKCS#12 file access is failed.");
+            // ESigAssist reports PKCS#12 file errors with these codes.
+            messageTbl.Add(0x70003001L, "Pass of a PKCS#12 target file is invalid.");
+            messageTbl.Add(0x70003002L, "There is not access permission of PKCS#12 target file.");
+            messageTbl.Add(0x70003003L, "PKCS#12 target file is not found.");
+            messageTbl.Add(0x70003004L, "Pass of a PKCS#12 file is invalid.");
+            messageTbl.Add(0x70003005L, "The both specified passing and file name exceed the maximum length of the system definition. ");
+            messageTbl.Add(0x70003006L, "PKCS#12 file access is failed.");
                 
 
             // These codes follow 0x7000101E numerically but are added after the PKCS#12 group;

@@ -589,7 +589,7 @@ namespace TelnoTia.ESig
 
                 cContents[i].NameSpace = xmlInfo.Contents[i].NameSpace;
                 cContents[i].ObjectID = xmlInfo.Contents[i].ObjectID;
-                cContents[i].Format = xmlInfo.Contents[i].Format;
+                cContents[i].Format = (ESigContentData.SIGNATURE_FORMAT)xmlInfo.Contents[i].Format;
                 cContents[i].Attributes = xmlInfo.Contents[i].Attributes;
 
                 // ESigTransform
@@ -600,7 +600,7 @@ namespace TelnoTia.ESig
                     for (int j = 0; j < uXmlTrans.Length; j++)
                     {
                         ESigTransformData cXmlTran = new ESigTransformData();
-                        cXmlTran.Algorithm = uXmlTrans[j].Algorithm;
+                        cXmlTran.Algorithm = (ESigTransformData.TRANSFORM)uXmlTrans[j].Algorithm;
                         cXmlTran.AlgorithmParameter = uXmlTrans[j].AlgorithmParameter;
                         cXmlTrans[j] = cXmlTran;
                     }
@@ -763,7 +763,7 @@ namespace TelnoTia.ESig
                 for (int i = 0; i < cTransforms.Length; i++)
                 {
                     ESigTransformData cXmlTran = new ESigTransformData();
-                    cXmlTran.Algorithm = cTransforms[i].Algorithm;
+                    cXmlTran.Algorithm = (ESigTransformData.TRANSFORM)cTransforms[i].Algorithm;
                     cXmlTran.AlgorithmParameter = cTransforms[i].AlgorithmParameter;
                     cXmlTrans[i] = cXmlTran;
                 }
@@ -790,7 +790,7 @@ namespace TelnoTia.ESig
                 cXmlSignInfo.ContentElement = xmlInfo.ContentElement;
                 cXmlSignInfo.ContentFile = xmlInfo.ContentFile;
                 cXmlSignInfo.ObjectID = xmlInfo.ObjectID;
-                cXmlSignInfo.SignatureFormat = xmlInfo.SignatureFormat;
+                cXmlSignInfo.SignatureFormat = (ESigXmlInfoData.SIGNATURE_FORMAT)xmlInfo.SignatureFormat;
                 cXmlSignInfo.SignatureID = xmlInfo.SignatureID;
             }
             // The digest and signature mappings match the extended path, but the trace sub-codes
@@ -1284,8 +1284,8 @@ namespace TelnoTia.ESig
 
             mVerifyOption = new eSiglib.MCESigVerifyOption();
 
-            // ROOT_CA maps to trust-anchor mode 0. Every other end-line setting maps to mode 1.
-            if (cVerifyCertOption.CertChainEndLine == ESigVerifyCertOption.CERTCHAIN_ENDLINE.ROOT_CA)
+            // SELF_SIGN maps to trust-anchor mode 0. Every other end-line setting maps to mode 1.
+            if (cVerifyCertOption.CertChainEndLine == ESigVerifyCertOption.CERT_CHAIN_ENDLINE.SELF_SIGN)
             {
               mcRet = 0;
             }

@@ -364,7 +364,7 @@ namespace TelnoTia.ESig
                     }
                     catch (InvalidOperationException e)
                     {
-                        errCode = 117444623;
+                        errCode = 1879052303;
                         MCESigTrace.error(m_className, methodName, 17, String.Format("<Error Code = {0}>InvalidOperationException:{1}", errCode.ToString(), e.Message));
                         return null;
                     }
@@ -376,13 +376,13 @@ namespace TelnoTia.ESig
                     }
                     catch (InvalidOperationException e)
                     {
-                        errCode = 117440513;
+                        errCode = 1879048193;
                         MCESigTrace.error(m_className, methodName, 18, String.Format("<Error Code = {0}>InvalidOperationException:{1}", errCode.ToString(), e.Message));
                         return null;
                     }
                     catch (ArgumentException e)
                     {
-                        errCode = 117440513;
+                        errCode = 1879048193;
                         MCESigTrace.error(m_className, methodName, 19, String.Format("<Error Code = {0}>ArgumentException:{1}", errCode.ToString(), e.Message));
                         return null;
                     }
@@ -431,6 +431,8 @@ namespace TelnoTia.ESig
 
             //署名の計算
             MCESigTrace.trace(m_className, methodName, 0, "Compute Signature.");
+            // rsa-sha1 で計算する（SHA256/384/512 は後で書き換える）
+            signedXml.SignedInfo.SignatureMethod = URI_SIGNATURE_ALGORITHM_RSA_SHA1;
             try
             {
                 signedXml.ComputeSignature();
@@ -600,7 +602,7 @@ namespace TelnoTia.ESig
             MCESigTrace.trace(m_className, methodName, 0, "enter");
 
             //署名形式のチェック
-            if (xmlInfo.SignatureFormat == ESigXmlInfoData.SIGNATURE_FORMAT.UNSPECIFIED)
+            if (xmlInfo.SignatureFormat == ESigXmlInfoData.SIGNATURE_FORMAT.NONE)
             {
                 m_ErrCode = 1879052314;
                 MCESigTrace.error(m_className, methodName, 1, String.Format("<Error Code = {0}>", m_ErrCode.ToString()));
@@ -674,8 +676,9 @@ namespace TelnoTia.ESig
             String methodName = "CreateReference";
             MCESigTrace.trace(m_className, methodName, 0, "enter");
 
-            //参照情報の作成
-            Reference reference = new Reference();
+            //参照情報の作成（外部参照は SignedXml が解決しないため、内容を読んで渡す）
+            Reference reference = (uri.Length == 0 || uri[0] == '#') ? new Reference()
+                : new Reference((Stream)new XmlUrlResolver().GetEntity(new Uri(uri), null, typeof(Stream)));
 
             // 1) URI設定
             MCESigTrace.trace(m_className, methodName, 0, String.Format("URI setting. URI={0}", uri));

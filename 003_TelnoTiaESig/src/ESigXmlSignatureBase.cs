@@ -694,6 +694,12 @@ namespace TelnoTia.ESig
                             return null;
                         }
                     }
+                    // Enveloped だけの場合は、署名時と同じく C14N で正規化した内容を返す
+                    if (retBuf == null) {
+                        stream = TransformXMLData(new XmlDsigC14NTransform(), stream, out errCode);
+                        retBuf = new byte[stream.Length];
+                        stream.Read(retBuf, 0, retBuf.Length);
+                    }
                 } finally {
                     if (stream != null) {
                         stream.Close();

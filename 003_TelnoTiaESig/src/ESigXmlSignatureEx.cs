@@ -1200,7 +1200,7 @@ namespace TelnoTia.ESig
                         {
                             if ((transData[j] != null) &&
                                 (transData[j].Algorithm !=
-                                    ESigTransformData.TRANSFORM.NONE))
+                                    ESigTransformData.TRANSFORM.CANONICALXML))
                             {
                                 errCode = MCESigException.SIG_E_NO_TRANSFORM_MS_OR_ORA;
                                 MCESigTrace.error(m_className, strMethodName, 8,

@@ -32,7 +32,7 @@ namespace TelnoTia.ESig {
 		    // Without a signing engine there is nothing to delegate to, so the call fails fast
 		    // with the invalid-parameter code and no exit trace is written.
 		    if (mcESigX == null) {
-				errCode = 117440513L;
+				errCode = 0x70000001L;
         		MCESigTrace.error(m_className, methodName, 0, "MCESignatureX parameter is null");
 				
 				return null;
@@ -68,7 +68,7 @@ namespace TelnoTia.ESig {
 		    // Same guard and error code as SignPKCS7, so callers can treat both methods alike when
 		    // the engine is absent.
 		    if (mcESigX == null) {
-				errCode = 117440513L;
+				errCode = 0x70000001L;
         		MCESigTrace.error(m_className, methodName, 0, "MCESignatureX parameter is null");
 
 		    	return null;

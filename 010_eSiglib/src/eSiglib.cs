@@ -8,7 +8,7 @@ using eSignature.Exception.kr;
 
 namespace eSiglib
 {
-    public class MCESigData : IDisposable
+    public partial class MCESigData : IDisposable
     {
         unsafe private CESigData* m_CESigData;
         unsafe private sbyte* m_className;
@@ -46,7 +46,7 @@ namespace eSiglib
             GC.SuppressFinalize(this);
         }
     }
-    public class MCESigCert : IDisposable
+    public partial class MCESigCert : IDisposable
     {
         unsafe private CESigCert* m_CESigCert;
         private MCESigData m_certData;
@@ -104,7 +104,7 @@ namespace eSiglib
 
     }
 
-    public class MCUtil : IDisposable
+    public partial class MCUtil : IDisposable
     {
         public MCUtil() {}
         private void Dispose(int id) {}
@@ -124,7 +124,7 @@ namespace eSiglib
             GC.SuppressFinalize(this);
         }
     }
-    public class MCESigCertCond : IDisposable
+    public partial class MCESigCertCond : IDisposable
     {
         unsafe private CESigCertCond* m_CESigCertCond;
         unsafe private sbyte* m_className;
@@ -159,7 +159,7 @@ namespace eSiglib
         }
     }
 
-    public class MCESigCertGetKey : IDisposable
+    public partial class MCESigCertGetKey : IDisposable
     {
         unsafe private CESigCertGetKey* m_CESigCertGetKey;
         unsafe private sbyte* m_className;
@@ -190,7 +190,7 @@ namespace eSiglib
         }
     }
 
-    public class MCESigCertList : IDisposable
+    public partial class MCESigCertList : IDisposable
     {
         unsafe private CESigCertList* m_CESigCertList;
         unsafe private sbyte* m_className;
@@ -221,7 +221,7 @@ namespace eSiglib
         }
     }
 
-    public class MCESigKey : IDisposable
+    public partial class MCESigKey : IDisposable
     {
         unsafe private CESigKey* m_CESigKey;
         unsafe private sbyte* m_className;
@@ -265,7 +265,7 @@ namespace eSiglib
 		}
     }
 
-    public class MCESigKeyPair : IDisposable
+    public partial class MCESigKeyPair : IDisposable
     {
         unsafe private CESigKeyPair* m_CESigKeyPair;
         unsafe private sbyte* m_className;
@@ -295,7 +295,7 @@ namespace eSiglib
         }
     }
 
-    public class MCESigPKCS7Info : IDisposable
+    public partial class MCESigPKCS7Info : IDisposable
     {
         unsafe private CESigPKCS7Info* m_CESigPKCS7Info;
         unsafe private sbyte* m_className;
@@ -326,7 +326,7 @@ namespace eSiglib
         }
     }
 
-    public class MCESigVerifyOption : IDisposable
+    public partial class MCESigVerifyOption : IDisposable
     {
         unsafe private CESigVerifyOption* m_CESigVerifyOption;
         unsafe private sbyte* m_className;
@@ -394,7 +394,7 @@ namespace eSiglib
         }
     };
 
-    public class MCESigTrace : IDisposable
+    public partial class MCESigTrace : IDisposable
     {
         public MCESigTrace() {}
         private void Dispose(int id) {}
@@ -537,7 +537,7 @@ namespace eSiglib
         }
     }
 
-    public class MCESigWrapper : IDisposable
+    public partial class MCESigWrapper : IDisposable
     {
         private int m_initStatus;
         unsafe private sbyte* m_className;
