@@ -40,6 +40,15 @@ Public NotInheritable Class clsLabeledEnumAttribute
         If value Is Nothing Then Return Nothing
         Dim field As FieldInfo = value.GetType().GetField(value.ToString())
         If field Is Nothing Then Return Nothing
-        Return field.GetCustomAttribute(Of clsLabeledEnumAttribute)()
+        Dim attr As clsLabeledEnumAttribute = field.GetCustomAttribute(Of clsLabeledEnumAttribute)()
+        ' 別名（同じ値の別メンバー）はラベルを持たないので、同じ値でラベルのあるメンバーを探す
+        If attr Is Nothing Then
+            For Each f As FieldInfo In value.GetType().GetFields(BindingFlags.Public Or BindingFlags.Static)
+                attr = f.GetCustomAttribute(Of clsLabeledEnumAttribute)()
+                If attr IsNot Nothing AndAlso value.Equals(f.GetValue(Nothing)) Then Return attr
+            Next
+            Return Nothing
+        End If
+        Return attr
     End Function
 End Class

@@ -31,6 +31,8 @@ Public Class clsTSUtil
         Jigyosho
         Dairinin
         Shokuin
+        ' 別名：代理人ID（複数事業所のお知らせを扱う）
+        UserID_TorneLix = Dairinin
     End Enum
 
     ' 未処理数を更新するための条件

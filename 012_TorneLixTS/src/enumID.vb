@@ -173,6 +173,66 @@ Public Enum ErrorMessage
     E6101 = 59
     <clsLabeledEnum("お知らせ情報を検索したユーザが、お知らせ情報検索条件で選択した請求先国保連合会のユーザではありません。~CR選択した請求先国保連合会のユーザでログインしてください。")>
     E6102 = 60
+    ' 以下は呼び出し側が使う別名（同じ値・同じ文言）
+    二重起動エラー = E5994
+    ERR02_001 = E5996
+    ERR02_005 = E5997
+    MSG051E = E5107
+    S1CLM0028E = E5107
+    E0005 = E5108
+    ERR6 = E5109
+    Error6 = E5109
+    E0018 = E5212
+    ERR07_003 = E5203
+    S1CLM0013E = E5207
+    データエラーのメッセージ = E5207
+    _3008Error = E5202
+    _3019Error = E5213
+    _3020Error = E5214
+    E0022 = E5301
+    ERR_MSG_00020 = E5301
+    InputHanEra = E5301
+    E0023 = E5302
+    E0024 = E5303
+    E0025 = E5304
+    E0026 = E5305
+    E0027 = E5306
+    E0028 = E5307
+    E0029 = E5308
+    E0030 = E5309
+    E0031 = E5311
+    ERR_MSG_00029 = E5311
+    DataNumberRequiredEra = E5311
+    inputDataAfter = E5314
+    inputDataBefore = E5315
+    MS00034 = E5315
+    E0035 = E5316
+    E0036 = E5317
+    E0037 = E5318
+    existsRecord = E5319
+    SelectRequiredForComboEra = E5320
+    ERR_MSG_00037 = E5320
+    警告メッセージ表示 = E5320
+    E0040 = E5321
+    E0041 = E5322
+    E0056 = E6001
+    E0058 = E6003
+    <clsLabeledEnum("通信がタイムアウトしました。~CR{0}し直してください。")>
+    E0057 = 61
+    <clsLabeledEnum("{0}で選択した事業所番号と契約者IDの事業所番号が一致しません。")>
+    E0059 = 62
+    <clsLabeledEnum("契約者IDの都道府県がログイン中のユーザーと異なるため、お知らせ情報を更新できません。")>
+    E0060 = 63
+    <clsLabeledEnum("セッションの有効期限が切れました。~CR再度ログインしてから送信してください。")>
+    Error21 = 64
+    <clsLabeledEnum("基準年月を正しく入力してください。")>
+    MS00032 = 65
+    <clsLabeledEnum("適用開始年月を正しく入力してください。")>
+    inputDataIlleagal = 66
+    <clsLabeledEnum("{0}を選択してください。")>
+    actionRequiredOne = 67
+    <clsLabeledEnum("{0}のパスを指定してください。")>
+    _3031Error = 68
 End Enum
 
 ''' <summary>
@@ -209,6 +269,21 @@ Public Enum InfomationMessage
     I5111 = 8
     <clsLabeledEnum("{0}が正常に終了しました。")>
     I5112 = 9
+    ' 以下は呼び出し側が使う別名
+    Non = -1
+    I0001 = I5101
+    completelyRegister = I5101
+    I0002 = I5103
+    INFO2 = I5104
+    PrintError = I5104
+    I003 = I5105
+    I004 = I5106
+    I005 = I5107
+    I0006 = I5109
+    パスワード情報追加完了メッセージ = I5110
+    I008 = I5111
+    I009 = I5112
+    処理が完了しました = I5112
 End Enum
 
 ''' <summary>
@@ -250,6 +325,25 @@ Public Enum QuestionMessage
     Q5117 = 11
     <clsLabeledEnum("既に送信済みの請求情報と重複する請求情報が存在します。~CRこのまま請求情報を送信しますか？~CR~CR送信する請求内容を確認する場合にはキャンセル後、印刷または送信内~CR容保存ボタンをクリックして確認してください。")>
     Q5118 = 12
+    ' 以下は呼び出し側が使う別名
+    Q0000 = Q5101
+    Q0001 = Q5103
+    confirmRegister = Q5103
+    Q0002 = Q5105
+    ConfirmBack = Q5107
+    S1CLM0002Q = Q5107
+    変更されたデータを破棄 = Q5107
+    確認_キャンセル = Q5107
+    confirmCloseEdit = Q5107
+    Q0004 = Q5108
+    Q0005 = Q5110
+    confirmAdd = Q5111
+    confirmUpdate = Q5112
+    confirmDelete = Q5113
+    Q9 = Q5114
+    Q10 = Q5115
+    Kakunin11 = Q5117
+    Kakunin12 = Q5118
 End Enum
 
 ''' <summary>
@@ -291,6 +385,12 @@ Public Enum JohoShubetsu
     ''' </summary>
     <clsLabeledEnum("利用者負担上限額管理結果票（複数児童）", "複")>
     JougengakuKanrihyouFukusu = 5
+    ' 以下は呼び出し側が使う別名
+    TeikyoJisshiJokyoHokokusho = Seikyusho
+    TeikyoJisshiJokyoHokokushoSofu = Meisaisho
+    KeikakuChosashoJoho = RiyoKeikakuTou
+    KeikakuChosashoJohoGaiyou = JougengakuKanrihyou
+    TeikyoIkenshoHakkenIraisho = JissekiKirokuhyou
 End Enum
 
 ''' <summary>
@@ -525,6 +625,44 @@ Public Enum ServiceShuruiJ
     <clsLabeledEnum("就労選択支援", "就労選択支援")>
     ShurouSentakuShien = 48
 
+    ' 以下は処遇改善画面が使う別名（画面の並び順にコード値の昇順）
+    福祉用具貸与 = 11
+    自動排泄処理装置の貸与 = 12
+    申請前当月ｻｰﾋﾞｽ利用あり = 13
+    申請あり = 14
+    示談成立あり = 15
+    区分変更審査不服申立中 = 21
+    認定調査中 = 22
+    主治医意見書意見 = 23
+    申請中 = 24
+    自立 = 31
+    人的支援ｻｰﾋﾞｽ = 32
+    訪問看護利用あり = 33
+    訪問看護利用なし = 34
+    保険外ｻｰﾋﾞｽあり = 35
+    保険外ｻｰﾋﾞｽなし = 41
+    他法との第三者行為求償化 = 42
+    負担額減額あり = 43
+    負担額減額なし = 44
+    生保住宅加算あり = 45
+    生保住宅加算なし = 46
+    利用者負担段階額あり = 47
+    負担割合減額あり = 48
+    居宅支援事業所委託料あり = 51
+    居宅支援事業所委託料なし = 52
+    施策毎利用料金 = 53
+    遡及支給あり = 54
+    その他なし = 81
+    生活支援型訪問介護費加算 = 82
+    生活支援型訪問介護費加算なし = 83
+    その他あり = 84
+    DokoSienF = 85
+    KyoshitsuF = 86
+    KyuhoShisetsuF = 91
+    ShiteinanbyouF = 92
+    ShiteiryouyouF = 93
+    ShiteiiryoukikanF = 94
+    YouikuShiencenterF = 95
 End Enum
 
 ''' <summary>
@@ -668,6 +806,8 @@ Public Enum ServiceShuruiK
     ''' </summary>
     <clsLabeledEnum("医療型障害児入所支援", "医療型障害児入所支援")>
     IryougataShougaijiNyusyoShien = 72
+    ' 以下は呼び出し側が使う別名
+    Unloaded = NULL
 End Enum
 
 ''' <summary>
@@ -729,6 +869,16 @@ Public Enum SystemKubun
     ''' define.
     ''' </summary>
     TS = 4
+    mv = 5
+    tn = 6
+    dk = 7
+    ' 以下は呼び出し側が使う別名
+    Tandoku = TS
+    AMA = TS
+    IRYOU = TS
+    KOSEIRO = TS
+    KaigoNyuryoku = TS
+    Ukezuke = TS
 End Enum
 
 ''' <summary>
@@ -991,6 +1141,44 @@ Public Enum ShikibetsuBango
     <clsLabeledEnum("地域生活支援事業明細書情報", "明")>
     L121 = 24
 
+    ' 以下は呼び出し側が使う別名
+    SEIKYUU = J111
+    MEISAI = J211
+    KEIKAKU_SAKUSEIHI = K111
+    SHOUGAI_KEIKAKU_SAKUSEIHI = K112
+    ACHIEVEMENT = K211
+    SOUSA = L111
+    SEIKYUU_GENMEN = J121
+    MEISAI_GENMEN = J131
+    KEIKAKU_SAKUSEIHI_GENMEN = J141
+    SHOUGAI_KEIKAKU_SAKUSEIHI_GENMEN = J221
+    KAPPUGATA_GENMEN = K121
+    KAPPUGATA_KARI_GENMEN = K122
+    ACHIEVEMENT_KAPPUGATA = K221
+    KAPPUGATA_GENMEN_KETTEI = L121
+    YOKUSHI_SERVICE = J311
+    YOKUSHI_SERVICE_CHUSEI = J312
+    SELF_SERVICE = J321
+    KYOTAKU = K311
+    KYOTAKU_GENMEN = K321
+    SEIKATSU_KANRI = J411
+    SHOUGAI_SERVICE = K411
+    KODOUENGO = J421
+    SHOUGAI_KODOUENGO = K421
+    TAKINO_SHISETSU = J611
+    SHOUGAI_SERVICE_GENMEN = K611
+    _DummyData = J111
+    事業所総括 = J211
+    国保連合会総括 = K111
+    総括請求対象外 = K112
+    障害児入所施設サテライト型居住支援_共通 = K211
+    居住支援 = L111
+    一般医療_請求用 = J121
+    一般医療_同行時 = J131
+    療養通所 = K121
+    医療型居宅支援_短期入所_介護保険請求用 = K122
+    介護保険突合用提供年月データ = J611
+    _児童 = K611
 End Enum
 
 ''' <summary>
@@ -1008,6 +1196,15 @@ Public Enum SoshinKubun
     ''' </summary>
     <clsLabeledEnum("テスト運用")>
     Test = 1
+    ' 以下は呼び出し側が使う別名
+    Kakutei = Real
+    Shinki = Real
+    NormalMode = Real
+    PreCheck = Real
+    Shutoku = Real
+    InputClass = Real
+    Kesshi = Test
+    Teisei = Test
 End Enum
 
 ''' <summary>
@@ -1133,6 +1330,23 @@ Public Enum WarekiDateFormat
     ''' </summary>
     <clsLabeledEnum("ggy年", "")>
     ggy = 19
+    ''' <summary>"yyyy年MM月dd日(改行)HH時mm分"書式 24時間表記</summary>
+    <clsLabeledEnum("ggyy年", "MM月dd日" & vbCrLf & "HH時mm分")>
+    ggyymmddCrLfhhmm24 = 20
+    ' 以下は呼び出し側が使う別名
+    GG_Y_M_D_JP = ggymd
+    NengappiJifun = ggyymmddhhmm24
+    NengappiKaigyoJifun = ggyymmddCrLfhhmm24
+    Format06 = ggyymmdd
+    Format02 = ggyymmddhhmm24
+    YMD = ggyymmdd
+    yy_MM = ggyymm
+    yyyyMMdd = ggyymmdd
+    yyyyMMddHHmm = ggyymmddhhmm24
+    GouNenGatsu = ggyymm
+    GouNenTsuukiKanji = ggyymmddhhmmss24
+    Numeric = ggyymm
+    EEYYMMDD = ggyymmdd
 End Enum
 
 ''' <summary>
@@ -1156,6 +1370,19 @@ Public Enum WorkMode
     ''' </summary>
     <clsLabeledEnum("地域生活支援事業")>
     L = 3
+    mv = 5
+    tn = 6
+    dk = 7
+    ' 以下は呼び出し側が使う別名
+    JIDO14 = J
+    居宅支援 = J
+    Add = J
+    JIDO65 = K
+    就労支援 = K
+    Sakujyo = K
+    CHUSEI = L
+    相談支援 = L
+    Edit = L
 End Enum
 
 ''' <summary>
@@ -1177,6 +1404,10 @@ Public Enum KoufuJoutai
     Nashi = 0
     <clsLabeledEnum("有り")>
     Ari = 1
+    ' 以下は呼び出し側が使う別名
+    MasterIrai = Nashi
+    IndivIrai = Ari
+    Todokedesumi = Ari
 End Enum
 
 ''' <summary>
@@ -1234,6 +1465,19 @@ Public Enum RenkeiDataKey
     oshiraseShikibetsuKubun
     kidokuTaishouOshiraseJouhouList
     todouhukenCode
+    ' 以下は呼び出し側が送るパラメータ名（ToString がそのまま送られる）
+    jigyoushoNo
+    jitsuKoshinNichiji
+    kidokuOshiraseNoKoshinNichiji
+    oshiraseNo
+    oshiraseShutokuNichiji
+    seikyusakiCode
+    shichousonBangou
+    systemKbn
+    tairetsuKanriNo
+    tenpuFileNo
+    totatsuBangou
+    tsuchiBunshoNo
 End Enum
 
 ''' <summary>

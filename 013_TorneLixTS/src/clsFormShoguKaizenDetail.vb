@@ -774,7 +774,7 @@ Public Class clsFormShoguKaizenDetail
                             ' The 育成支援センター type is offered only from 201110 onward. The service
                             ' type 0, KyuhoShisetsuF and KyoshitsuF are never offered.
                             If strApplyStartDate.CompareTo("201110") >= 0 OrElse serShu <> ServiceShuruiJ.YouikuShiencenterF Then
-                                If serShu <> 0 And Not serShu = ServiceShuruiJ.KyuhoShisetsuF And Not serShu = ServiceShuruiJ.KyoshitsuF Then
+                                If serShu <> 0 And Not serShu = ServiceShuruiJ.KyuhoShisetsuF And Not serShu = ServiceShuruiJ.KyoshitsuF And Not Me.cmbSyoKaiJyoSerShu.Items.Contains(CStr(CInt(serShu))) Then
                                     Me.cmbSyoKaiJyoSerShu.Items.Add(CStr(CInt(serShu)))
                                 End If
                             End If
@@ -840,7 +840,7 @@ Public Class clsFormShoguKaizenDetail
         Me.cmbSyoKaiJyoKofUmu.Items.Clear()
         '1.テーブル情報を追加する
         For Each koufuJyoutai As KoufuJoutai In System.Enum.GetValues(GetType(KoufuJoutai))
-            Me.cmbSyoKaiJyoKofUmu.Items.Add(clsLabeledEnumAttribute.GetLabel(koufuJyoutai))
+            If Not Me.cmbSyoKaiJyoKofUmu.Items.Contains(clsLabeledEnumAttribute.GetLabel(koufuJyoutai)) Then Me.cmbSyoKaiJyoKofUmu.Items.Add(clsLabeledEnumAttribute.GetLabel(koufuJyoutai))
         Next
         '2.初期値を設定する
         Me.cmbSyoKaiJyoKofUmu.SelectedIndex = 1
