@@ -186,6 +186,11 @@ namespace eSiglib
                     else
                     {
                         mc.persistPrivateKey(privateKeyOf(c));
+                        // 以前に保存した鍵コンテナがあればそれを使う（ストアの証明書など）
+                        if (mc.m_keyContainer == null)
+                        {
+                            mc.m_keyContainer = MCESigCert.keyContainer(c);
+                        }
                     }
                     list.m_certs.Add(mc);
                 }
@@ -221,7 +226,8 @@ namespace eSiglib
             try
             {
                 store.Open(OpenFlags.ReadOnly | OpenFlags.OpenExistingOnly);
-                return store.Certificates;
+                // Close で中身が消えるので写しを返す
+                return new X509Certificate2Collection(store.Certificates);
             }
             catch (CryptographicException)
             {

@@ -1,6 +1,7 @@
 using System;
 using System.IO;
 using System.Security.Cryptography;
+using System.Security.Cryptography.X509Certificates;
 using System.Text;
 using System.Xml;
 using TelnoTia.ESig;
@@ -71,6 +72,31 @@ namespace ESig.Tests
 
             cond.CertValidity = "19990101";
             Assert.Equal(0, assist.GetCertList(cond).Count);
+        }
+
+        [Fact]
+        public void StoreCertificateUsesPersistedKeyAndChainsToStoreCa()
+        {
+            X509Store my = new X509Store(StoreName.My, StoreLocation.CurrentUser);
+            my.Open(OpenFlags.ReadWrite);
+            my.Add(new X509Certificate2(f.TaroCert));
+            my.Close();
+            X509Store ca = new X509Store(StoreName.CertificateAuthority, StoreLocation.CurrentUser);
+            ca.Open(OpenFlags.ReadWrite);
+            ca.Add(new X509Certificate2(f.Pki.CaCert));
+            ca.Close();
+            f.Taro(assist);
+
+            ESigCertCond cond = new ESigCertCond();
+            cond.CertSubject = "Taro";
+            ESigCert cert = assist.GetCertList(cond).GetCert(0);
+            Assert.NotNull(cert.GetKeyContainerName());
+            ESigXmlInfo info = new ESigXmlInfo();
+            info.SetEnvelopedInfo(Invoice, cert, null,
+                ESigConstants.DIGEST_ALGORITHM.SHA256, ESigConstants.SIGNATURE_ALGORITHM.SHA256withRSA);
+            Assert.Contains("CN=Taro Signer", assist.VerifyXML(f.Write("store.xml", assist.SignXML(info))).Certificate.Subject);
+
+            Assert.True(assist.VerifyCert(f.TaroCert, new ESigVerifyCertOption()));
         }
 
         [Fact]
@@ -198,6 +224,11 @@ namespace ESig.Tests
                 new ESigTransform[] { new ESigTransform(ESigTransform.TRANSFORM.CANONICALXML, null) });
             string signedFile = f.Write("card.xml", assist.SignXMLEx(new ESigXmlInfoEx(content, cert, null)));
             Assert.Contains("CN=Card Holder", assist.VerifyXMLEx(signedFile, 1).Certificate.Subject);
+
+            ESigPKCS7Info p7 = new ESigPKCS7Info();
+            p7.SetSignedUsingJPKI(Invoice);
+            p7.SignatureAlgorithm = ESigConstants.SIGNATURE_ALGORITHM.SHA256withRSA;
+            Assert.Contains("CN=Card Holder", assist.VerifyPKCS7(assist.SignPKCS7(p7)).SignerCert.Subject);
 
             Environment.SetEnvironmentVariable("ICCARD_PIN", "9999");
             Assert.Throws<ESigException>(() => new ESigAssist().GetCertList(cond));
