@@ -120,9 +120,19 @@ namespace eSiglib
         {
             string text = DateTime.Now.ToString("yyyy/MM/dd HH:mm:ss.fff") + " [" + level + "] "
                 + Str(cls) + "::" + Str(func) + "(" + line + ") " + msg + Environment.NewLine;
+            string log = Path.Combine(Path.GetTempPath(), "eSiglib.log");
             try
             {
-                lock (s_traceLock) File.AppendAllText(Path.Combine(Path.GetTempPath(), "eSiglib.log"), text);
+                lock (s_traceLock)
+                {
+                    // 1MB を超えたら一つ前の世代（eSiglib.log.1）に回す
+                    if (File.Exists(log) && new FileInfo(log).Length > 1024 * 1024)
+                    {
+                        File.Copy(log, log + ".1", true);
+                        File.Delete(log);
+                    }
+                    File.AppendAllText(log, text);
+                }
             }
             catch (IOException) { }
             catch (UnauthorizedAccessException) { }
