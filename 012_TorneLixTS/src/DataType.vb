@@ -48,27 +48,4 @@ Public Enum DataType
     <clsLabeledEnum("地域生活支援事業請求書・明細書情報", "請")>
     L11
 
-    ' 以下は呼び出し側が使う別名
-    Priority = J11
-    Home = J21
-    ShienKeikaku = J31
-    PartB41 = J41
-    PartB81 = J61
-    ShienKiroku = K11
-    Ghe = K21
-    GheB1 = K31
-    Hoshu = K41
-    PartE52 = K61
-    GheS2 = L11
-    給付費明細情報 = J11
-    総括情報 = J21
-    各種利用者情報提供版 = J31
-    上限額管理結果情報 = J41
-    実績記録票 = J61
-    提供年月_給付費明細情報 = K11
-    提供年月_総括情報 = K21
-    提供年月_各種利用者情報提供版 = K31
-    提供年月_上限額管理結果情報 = K41
-    提供年月_実績記録票 = K61
-    提供年月_給付費明細情報延長 = L11
 End Enum

@@ -1141,44 +1141,6 @@ Public Enum ShikibetsuBango
     <clsLabeledEnum("地域生活支援事業明細書情報", "明")>
     L121 = 24
 
-    ' 以下は呼び出し側が使う別名
-    SEIKYUU = J111
-    MEISAI = J211
-    KEIKAKU_SAKUSEIHI = K111
-    SHOUGAI_KEIKAKU_SAKUSEIHI = K112
-    ACHIEVEMENT = K211
-    SOUSA = L111
-    SEIKYUU_GENMEN = J121
-    MEISAI_GENMEN = J131
-    KEIKAKU_SAKUSEIHI_GENMEN = J141
-    SHOUGAI_KEIKAKU_SAKUSEIHI_GENMEN = J221
-    KAPPUGATA_GENMEN = K121
-    KAPPUGATA_KARI_GENMEN = K122
-    ACHIEVEMENT_KAPPUGATA = K221
-    KAPPUGATA_GENMEN_KETTEI = L121
-    YOKUSHI_SERVICE = J311
-    YOKUSHI_SERVICE_CHUSEI = J312
-    SELF_SERVICE = J321
-    KYOTAKU = K311
-    KYOTAKU_GENMEN = K321
-    SEIKATSU_KANRI = J411
-    SHOUGAI_SERVICE = K411
-    KODOUENGO = J421
-    SHOUGAI_KODOUENGO = K421
-    TAKINO_SHISETSU = J611
-    SHOUGAI_SERVICE_GENMEN = K611
-    _DummyData = J111
-    事業所総括 = J211
-    国保連合会総括 = K111
-    総括請求対象外 = K112
-    障害児入所施設サテライト型居住支援_共通 = K211
-    居住支援 = L111
-    一般医療_請求用 = J121
-    一般医療_同行時 = J131
-    療養通所 = K121
-    医療型居宅支援_短期入所_介護保険請求用 = K122
-    介護保険突合用提供年月データ = J611
-    _児童 = K611
 End Enum
 
 ''' <summary>
@@ -1373,16 +1335,6 @@ Public Enum WorkMode
     mv = 5
     tn = 6
     dk = 7
-    ' 以下は呼び出し側が使う別名
-    JIDO14 = J
-    居宅支援 = J
-    Add = J
-    JIDO65 = K
-    就労支援 = K
-    Sakujyo = K
-    CHUSEI = L
-    相談支援 = L
-    Edit = L
 End Enum
 
 ''' <summary>

@@ -165,7 +165,7 @@ Public Class clsFormSoshinKakunin
                     ' the check for the remaining records.
                     For Each oDuplicationCheckInfo In SoshinInfo.DuplicationCheckArray
                         Select Case oDuplicationCheckInfo.ShikibetsuBango
-                            Case ShikibetsuBango._DummyData, ShikibetsuBango.事業所総括, ShikibetsuBango.国保連合会総括, ShikibetsuBango.総括請求対象外, ShikibetsuBango.障害児入所施設サテライト型居住支援_共通, ShikibetsuBango.居住支援
+                            Case ShikibetsuBango.J111, ShikibetsuBango.J211, ShikibetsuBango.K111, ShikibetsuBango.K112, ShikibetsuBango.K211, ShikibetsuBango.L111
                             Case Else
                                 If (String.IsNullOrEmpty(oDuplicationCheckInfo.TotatsuBango) = False) Then
                                     If clsMessageBox.gfnShowWarningMessage(QuestionMessage.Kakunin12) = DialogResult.Cancel Then
@@ -437,13 +437,13 @@ Public Class clsFormSoshinKakunin
             ' listed leave their columns unset.
             For Each oInfo In .RirekiArray
                 Select Case oInfo.FileType
-                    Case DataType.給付費明細情報, DataType.総括情報, DataType.提供年月_給付費明細情報, DataType.提供年月_総括情報, DataType.提供年月_給付費明細情報延長
+                    Case DataType.J11, DataType.J21, DataType.K11, DataType.K21, DataType.L11
                         oT01Row.SeikyushoMeisaisho = oInfo.Count.ToString() & "件"
-                    Case DataType.各種利用者情報提供版, DataType.提供年月_各種利用者情報提供版
+                    Case DataType.J31, DataType.K31
                         oT01Row.RiyoKeikakuSakuseihi = oInfo.Count.ToString() & "件"
-                    Case DataType.上限額管理結果情報, DataType.提供年月_上限額管理結果情報
+                    Case DataType.J41, DataType.K41
                         oT01Row.JogengakuKanrihyo = oInfo.Count.ToString() & "件"
-                    Case DataType.実績記録票, DataType.提供年月_実績記録票
+                    Case DataType.J61, DataType.K61
                         oT01Row.JissekiKirokuhyo = oInfo.Count.ToString() & "件"
                     Case Else
                         Continue For
@@ -520,12 +520,12 @@ Public Class clsFormSoshinKakunin
             oTorikomiDetailInfoRow.ServiceTeikyoNengetsuWareki = strWarekiDate
             oTorikomiDetailInfoRow.CityNo = oDuplicationCheckInfo.ShichosonBango
             oTorikomiDetailInfoRow.JukyushashoBango = oDuplicationCheckInfo.JukyushashoBango
-            If oDuplicationCheckInfo.ShikibetsuBango = ShikibetsuBango.医療型居宅支援_短期入所_介護保険請求用 OrElse
-                oDuplicationCheckInfo.ShikibetsuBango = ShikibetsuBango.療養通所 OrElse
-                oDuplicationCheckInfo.ShikibetsuBango = ShikibetsuBango.一般医療_請求用 OrElse
-                oDuplicationCheckInfo.ShikibetsuBango = ShikibetsuBango.一般医療_同行時 Then
+            If oDuplicationCheckInfo.ShikibetsuBango = ShikibetsuBango.K122 OrElse
+                oDuplicationCheckInfo.ShikibetsuBango = ShikibetsuBango.K121 OrElse
+                oDuplicationCheckInfo.ShikibetsuBango = ShikibetsuBango.J121 OrElse
+                oDuplicationCheckInfo.ShikibetsuBango = ShikibetsuBango.J131 Then
                 oTorikomiDetailInfoRow.Hosoku1 = String.Format("{0}：{1}件", "契約情報", oDuplicationCheckInfo.KeiyakuInfoCount)
-            ElseIf oDuplicationCheckInfo.ShikibetsuBango = ShikibetsuBango.介護保険突合用提供年月データ Then
+            ElseIf oDuplicationCheckInfo.ShikibetsuBango = ShikibetsuBango.J611 Then
 
 
                 ' Form type codes not listed leave Hosoku1 unset.
@@ -584,7 +584,7 @@ Public Class clsFormSoshinKakunin
                         oTorikomiDetailInfoRow.Hosoku1 = "就労選択支援提供実績記録票"
                 End Select
 
-            ElseIf oDuplicationCheckInfo.ShikibetsuBango = ShikibetsuBango._児童 Then
+            ElseIf oDuplicationCheckInfo.ShikibetsuBango = ShikibetsuBango.K611 Then
 
                 Select Case oDuplicationCheckInfo.YoshikiShubetsuBango
                     Case "0101"
@@ -662,9 +662,9 @@ Public Class clsFormSoshinKakunin
         End If
 
         Select Case SoshinInfo.ServiceId
-            Case WorkMode.居宅支援, WorkMode.相談支援
+            Case WorkMode.J, WorkMode.L
                 rptTorikomiDetailInfoList.SetParameterValue(rptTorikomiDetailInfoList.Parameter_ChangeJigyoshoTodouhukentoBango.ParameterFieldName, "市町村" & vbCrLf & "番号")
-            Case WorkMode.就労支援
+            Case WorkMode.K
                 rptTorikomiDetailInfoList.SetParameterValue(rptTorikomiDetailInfoList.Parameter_ChangeJigyoshoTodouhukentoBango.ParameterFieldName, "都道府県" & vbCrLf & "等番号")
         End Select
         ' The list is laid out for A4 landscape whether it is printed or exported.

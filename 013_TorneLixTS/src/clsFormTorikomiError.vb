@@ -86,12 +86,12 @@ Partial Public Class clsFormTorikomiError
         ' designer's header and legend. Keep this in step with the Select in
         ' psbTorikomiErroListEdit.
         Select Case SoshinInfo.ServiceId
-            Case WorkMode.JIDO14, WorkMode.CHUSEI
+            Case WorkMode.J, WorkMode.L
                 ShichosonBangoDataGridViewTextBoxColumn.HeaderText = "市町村" & vbCrLf & "番号"
                 lblSetsumei.Text = "※1 種別　　　　 ： 請…請求書、明…請求明細書、計…計画相談支援給付費請求書／サービス利用計画作成費請求書、" & vbCrLf &
                                    "　　　　　　　　　　サ…サービス提供実績記録票、利…利用者負担上限額管理結果票、複…利用者負担上限額管理結果票(複数児童)"
 
-            Case WorkMode.JIDO65
+            Case WorkMode.K
                 ShichosonBangoDataGridViewTextBoxColumn.HeaderText = "都道府県" & vbCrLf & "等番号"
                 lblSetsumei.Text = "※1 種別　　　　 ： 請…請求書、明…請求明細書、計…障害児相談支援給付費請求書、サ…サービス提供実績記録票、" & vbCrLf &
                                    "　　　　　　　　　　利…利用者負担上限額管理結果票、複…利用者負担上限額管理結果票(複数児童)"
@@ -422,25 +422,25 @@ Partial Public Class clsFormTorikomiError
         Dim strKey As String = String.Empty
 
         Select Case aiShikibetsuBango
-            Case ShikibetsuBango.SEIKYUU, _
-                 ShikibetsuBango.MEISAI, _
-                 ShikibetsuBango.KEIKAKU_SAKUSEIHI, _
-                 ShikibetsuBango.SHOUGAI_KEIKAKU_SAKUSEIHI, _
-                 ShikibetsuBango.ACHIEVEMENT, _
-                 ShikibetsuBango.SOUSA
+            Case ShikibetsuBango.J111, _
+                 ShikibetsuBango.J211, _
+                 ShikibetsuBango.K111, _
+                 ShikibetsuBango.K112, _
+                 ShikibetsuBango.K211, _
+                 ShikibetsuBango.L111
                 ' These identifiers leave out the recipient, so all errors for one month and
-                ' municipality count as one. For example, month M, SEIKYUU and municipality C give
-                ' M & "SEIKYUU" & C. The enum name comes from ToString.
+                ' municipality count as one. For example, month M, J111 and municipality C give
+                ' M & "J111" & C. The enum name comes from ToString.
                 strKey = astrTeikyoDate & aiShikibetsuBango.ToString() & astrShichosonBango
 
-            Case ShikibetsuBango.SEIKYUU_GENMEN, _
-                 ShikibetsuBango.MEISAI_GENMEN, _
-                 ShikibetsuBango.KEIKAKU_SAKUSEIHI_GENMEN, _
-                 ShikibetsuBango.SHOUGAI_KEIKAKU_SAKUSEIHI_GENMEN, _
-                 ShikibetsuBango.KAPPUGATA_GENMEN, _
-                 ShikibetsuBango.KAPPUGATA_KARI_GENMEN, _
-                 ShikibetsuBango.ACHIEVEMENT_KAPPUGATA, _
-                 ShikibetsuBango.KAPPUGATA_GENMEN_KETTEI
+            Case ShikibetsuBango.J121, _
+                 ShikibetsuBango.J131, _
+                 ShikibetsuBango.J141, _
+                 ShikibetsuBango.J221, _
+                 ShikibetsuBango.K121, _
+                 ShikibetsuBango.K122, _
+                 ShikibetsuBango.K221, _
+                 ShikibetsuBango.L121
                 ' Record type "05" gets its own key, so it is counted apart from other records of
                 ' the same recipient.
                 If (astrRecordTypeCode = "05") Then
@@ -450,21 +450,21 @@ Partial Public Class clsFormTorikomiError
                     strKey = astrTeikyoDate & aiShikibetsuBango.ToString() & astrShichosonBango & astrJukyushashoBango
                 End If
 
-            Case ShikibetsuBango.YOKUSHI_SERVICE, _
-                 ShikibetsuBango.YOKUSHI_SERVICE_CHUSEI, _
-                 ShikibetsuBango.SELF_SERVICE, _
-                 ShikibetsuBango.KYOTAKU, _
-                 ShikibetsuBango.KYOTAKU_GENMEN
+            Case ShikibetsuBango.J311, _
+                 ShikibetsuBango.J312, _
+                 ShikibetsuBango.J321, _
+                 ShikibetsuBango.K311, _
+                 ShikibetsuBango.K321
                 strKey = astrTeikyoDate & aiShikibetsuBango.ToString() & astrShichosonBango & astrJukyushashoBango
 
-            Case ShikibetsuBango.SEIKATSU_KANRI, _
-                 ShikibetsuBango.SHOUGAI_SERVICE
+            Case ShikibetsuBango.J411, _
+                 ShikibetsuBango.K411
                 strKey = astrTeikyoDate & aiShikibetsuBango.ToString() & astrShichosonBango & astrJukyushashoBango
 
-            Case ShikibetsuBango.KODOUENGO, _
-                 ShikibetsuBango.SHOUGAI_KODOUENGO, _
-                 ShikibetsuBango.TAKINO_SHISETSU, _
-                 ShikibetsuBango.SHOUGAI_SERVICE_GENMEN
+            Case ShikibetsuBango.J421, _
+                 ShikibetsuBango.K421, _
+                 ShikibetsuBango.J611, _
+                 ShikibetsuBango.K611
                 ' The style number is part of the key, so each form for one recipient counts
                 ' separately.
                 strKey = astrTeikyoDate & aiShikibetsuBango.ToString() & astrShichosonBango & astrJukyushashoBango & astrYoshikiShubetsuBangou
@@ -528,12 +528,12 @@ Partial Public Class clsFormTorikomiError
 
         Select Case SoshinInfo.ServiceId
 
-            Case WorkMode.JIDO14, WorkMode.CHUSEI
+            Case WorkMode.J, WorkMode.L
                 rptTorikomiError.SetParameterValue(rptTorikomiError.Parameter_ChangeJigyoshoTodouhukentoBango.ParameterFieldName, "市町村" & vbCrLf & "番号")
                 rptTorikomiError.SetParameterValue(rptTorikomiError.Parameter_SyubetsuSetsumei.ParameterFieldName, "※1 種別　　　　 ： 請…請求書、明…請求明細書、計…計画相談支援給付費請求書／サービス利用計画作成費請求書、" & vbCrLf &
                                    "　　　　　　　　　　サ…サービス提供実績記録票、利…利用者負担上限額管理結果票、複…利用者負担上限額管理結果票(複数児童)")
 
-            Case WorkMode.JIDO65
+            Case WorkMode.K
                 rptTorikomiError.SetParameterValue(rptTorikomiError.Parameter_ChangeJigyoshoTodouhukentoBango.ParameterFieldName, "都道府県" & vbCrLf & "等番号")
                 rptTorikomiError.SetParameterValue(rptTorikomiError.Parameter_SyubetsuSetsumei.ParameterFieldName, "※1 種別　　　　 ： 請…請求書、明…請求明細書、計…障害児相談支援給付費請求書、サ…サービス提供実績記録票、" & vbCrLf &
                                   "　　　　　　　　　　利…利用者負担上限額管理結果票、複…利用者負担上限額管理結果票(複数児童)")

@@ -5,17 +5,17 @@ Public Class clsFormTorikomiErrorDetail
 #Region "プロパティ"
 
     '作業モード
-    Private _workMode As WorkMode = WorkMode.Add
+    Private _workMode As WorkMode = WorkMode.J
     Public Property WorkMode() As WorkMode
         Get
             Return Me._workMode
         End Get
         Set(ByVal value As WorkMode)
-            ' Modes other than Add, Edit and Sakujyo leave the caption unchanged.
+            ' Modes other than J, L and K leave the caption unchanged.
             Select Case value
-                Case WorkMode.Add, WorkMode.Edit
+                Case WorkMode.J, WorkMode.L
                     Me.ShichousonBangouLabel.Text = "市町村番号"
-                Case WorkMode.Sakujyo
+                Case WorkMode.K
                     Me.ShichousonBangouLabel.Text = "都道府県等番号"
             End Select
 

@@ -153,8 +153,8 @@ Partial Public Class clsSelectWorkPath
 
     Me.ClsSelectPath1.FileTitle = "請求書・明細書情報"
     Me.ClsSelectPath2.FileTitle = "相談支援・利用計画情報"
-    Me.ClsSelectPath3.FileTitle = clsLabeledEnumAttribute.GetLabel(DataType.PartB41)
-    Me.ClsSelectPath4.FileTitle = clsLabeledEnumAttribute.GetLabel(DataType.PartB81)
+    Me.ClsSelectPath3.FileTitle = clsLabeledEnumAttribute.GetLabel(DataType.J41)
+    Me.ClsSelectPath4.FileTitle = clsLabeledEnumAttribute.GetLabel(DataType.J61)
 
   End Sub
 
@@ -182,25 +182,25 @@ Partial Public Class clsSelectWorkPath
         Case "1", "2"
           ' Kubun "2" configures the slots exactly like "1", because "1" is passed on to the
           ' controls.
-          SetSelectPath("1", DataType.Priority, DataType.PartB41, DataType.PartB81)
+          SetSelectPath("1", DataType.J11, DataType.J41, DataType.J61)
 
         Case "3"
-          SetSelectPath(astrJigyoshoKubun, DataType.Priority, DataType.ShienKeikaku, DataType.PartB41, DataType.PartB81)
+          SetSelectPath(astrJigyoshoKubun, DataType.J11, DataType.J31, DataType.J41, DataType.J61)
 
         Case "4"
-          SetSelectPath(astrJigyoshoKubun, DataType.Home, DataType.ShienKeikaku, DataType.PartB41, DataType.PartB81)
+          SetSelectPath(astrJigyoshoKubun, DataType.J21, DataType.J31, DataType.J41, DataType.J61)
 
         Case "5"
-          SetSelectPath(astrJigyoshoKubun, DataType.ShienKiroku, DataType.Hoshu, DataType.PartE52)
+          SetSelectPath(astrJigyoshoKubun, DataType.K11, DataType.K41, DataType.K61)
 
         Case "6"
-          SetSelectPath(astrJigyoshoKubun, DataType.GheS2)
+          SetSelectPath(astrJigyoshoKubun, DataType.L11)
 
         Case "7"
-          SetSelectPath(astrJigyoshoKubun, DataType.GheB1, DataType.Hoshu)
+          SetSelectPath(astrJigyoshoKubun, DataType.K31, DataType.K41)
 
         Case "8"
-          SetSelectPath(astrJigyoshoKubun, DataType.Ghe, DataType.GheB1, DataType.Hoshu, DataType.PartE52)
+          SetSelectPath(astrJigyoshoKubun, DataType.K21, DataType.K31, DataType.K41, DataType.K61)
 
       End Select
 

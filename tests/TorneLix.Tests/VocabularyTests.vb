@@ -33,12 +33,13 @@ Public Class VocabularyTests
         Assert.Equal("単独版", Label.GetLabel(ApplicationMode.SEIKYU))
         Assert.Equal(SoshinKubun.Real, SoshinKubun.NormalMode)
         Assert.NotEqual(SoshinKubun.Kesshi, SoshinKubun.Kakutei)              ' 本番・テストの両方を削除する
-        Assert.Equal(4, CInt(SystemKubun.KaigoNyuryoku))                     ' サーバーへは数値で送る
-        Assert.Equal(WorkMode.K, WorkMode.JIDO65)
+        Assert.Equal("4", CStr(SystemKubun.KaigoNyuryoku))                   ' サーバーへは CStr の数値で送る
         Assert.Equal("居宅介護", Label.GetLabel(ServiceShuruiJ.福祉用具貸与))
-        Assert.Equal("利", Label.GetLabel2(DataType.PartB41))                 ' 情報種別は第2ラベルで引く
+        Assert.Equal(JohoShubetsu.JougengakuKanrihyou, JohoShubetsu.KeikakuChosashoJohoGaiyou)
         Assert.Equal(Label.GetLabel(KoufuJoutai.Ari), Label.GetLabel(KoufuJoutai.Todokedesumi))
         Assert.Equal("systemKbn", RenkeiDataKey.systemKbn.ToString())
+        ' 名前（ToString）をサーバー・ファイル名に使う列挙体は別名を持たない
+        Assert.Equal("J111 J J11", String.Join(" ", ShikibetsuBango.J111, WorkMode.J, DataType.J11))
     End Sub
 
 End Class
