@@ -92,6 +92,8 @@ Partial Public Class dstShinchakuJouhouShutokuOfServer
         Inherits Global.System.Data.DataTable
         Implements Global.System.Collections.IEnumerable
         Private columnKekkaCode As Global.System.Data.DataColumn
+        Private columnMessageId As Global.System.Data.DataColumn
+        Private columnMessageNaiyou As Global.System.Data.DataColumn
         Public Sub New()
             MyBase.New
             Me.TableName = "ShoriKekkaJouhou"
@@ -102,6 +104,16 @@ Partial Public Class dstShinchakuJouhouShutokuOfServer
         Public ReadOnly Property KekkaCodeColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnKekkaCode
+            End Get
+        End Property
+        Public ReadOnly Property MessageIdColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnMessageId
+            End Get
+        End Property
+        Public ReadOnly Property MessageNaiyouColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnMessageNaiyou
             End Get
         End Property
         <Global.System.ComponentModel.Browsable(false)>  _
@@ -131,10 +143,16 @@ Partial Public Class dstShinchakuJouhouShutokuOfServer
         End Function
         Friend Sub InitVars()
             Me.columnKekkaCode = MyBase.Columns("KekkaCode")
+            Me.columnMessageId = MyBase.Columns("MessageId")
+            Me.columnMessageNaiyou = MyBase.Columns("MessageNaiyou")
         End Sub
         Private Sub InitClass()
             Me.columnKekkaCode = New Global.System.Data.DataColumn("KekkaCode", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnKekkaCode)
+            Me.columnMessageId = New Global.System.Data.DataColumn("MessageId", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnMessageId)
+            Me.columnMessageNaiyou = New Global.System.Data.DataColumn("MessageNaiyou", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnMessageNaiyou)
         End Sub
         Public Function NewShoriKekkaJouhouRow() As ShoriKekkaJouhouRow
             Return CType(Me.NewRow,ShoriKekkaJouhouRow)
@@ -162,6 +180,22 @@ Partial Public Class dstShinchakuJouhouShutokuOfServer
             End Get
             Set
                 Me(Me.tableShoriKekkaJouhou.KekkaCodeColumn) = value
+            End Set
+        End Property
+        Public Property MessageId() As String
+            Get
+                Return If(Me.IsNull(Me.tableShoriKekkaJouhou.MessageIdColumn), String.Empty, CType(Me(Me.tableShoriKekkaJouhou.MessageIdColumn),String))
+            End Get
+            Set
+                Me(Me.tableShoriKekkaJouhou.MessageIdColumn) = value
+            End Set
+        End Property
+        Public Property MessageNaiyou() As String
+            Get
+                Return If(Me.IsNull(Me.tableShoriKekkaJouhou.MessageNaiyouColumn), String.Empty, CType(Me(Me.tableShoriKekkaJouhou.MessageNaiyouColumn),String))
+            End Get
+            Set
+                Me(Me.tableShoriKekkaJouhou.MessageNaiyouColumn) = value
             End Set
         End Property
     End Class
