@@ -14,7 +14,7 @@ Public Class clsConstFile
     Public Const GCstrLoginKanriJohoDataName As String = "ログイン管理情報"
 
     'データ（DB）のパスワード
-    Public Shared GCstrEncPassword As String = "<ENCRYPTION_PASSWORD>"
+    Public Shared GCstrEncPassword As String = "SKAUUIMRKTS"
     ''' <summary>
     ''' Reading GCblnIsSupportSoftware runs clsConstPath's shared constructor first. MVDATA and
     ''' TNDATA data use the second password.
