@@ -168,6 +168,9 @@ Partial Public Class dstTorikomiDetailInfo
             MyBase.Columns.Add(Me.columnHosoku2_1)
             Me.columnHosoku2_2 = New Global.System.Data.DataColumn("Hosoku2_2", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnHosoku2_2)
+            ' 帳票の行番号と改ページフラグ（送信内容一覧の編集処理が名前で設定する）
+            MyBase.Columns.Add("No", GetType(Integer))
+            MyBase.Columns.Add("NewPageFlg", GetType(String))
         End Sub
         Public Function NewTorikomiDetailInfoRow() As TorikomiDetailInfoRow
             Return CType(Me.NewRow,TorikomiDetailInfoRow)
