@@ -84,7 +84,7 @@ Public Class clsProgress
         Private _weightTS As Double = 0
         Private _weightKN As Double = 0
 
-        Default Public ReadOnly Property bar(enableKN As Boolean) As Double
+        Default Public ReadOnly Property Item(enableKN As Boolean) As Double
             Get
                 If enableKN Then
                     Return _weightKN

@@ -1160,6 +1160,7 @@ Public Enum SoshinKubun
     Test = 1
     ' 以下は呼び出し側が使う別名
     Kakutei = Real
+    Honban = Real
     Shinki = Real
     NormalMode = Real
     PreCheck = Real
@@ -1368,6 +1369,7 @@ End Enum
 Public Enum RecordType
     ControlRecord = 1
     DataRecord = 2
+    Meisai = DataRecord
     EndRecord = 3
 
 End Enum
