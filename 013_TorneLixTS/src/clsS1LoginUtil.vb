@@ -37,7 +37,7 @@ Public NotInheritable Class clsS1LoginUtil
             data.DisabledUserId = False
         Else
             ' 事業所の利用者IDは事業所番号と請求先から決まる
-            Dim idKubun As SoshinKubun = If(kubun = SoshinKubun.Test, SoshinKubun.Test, SoshinKubun.Honban)
+            Dim idKubun As SoshinKubun = If(kubun = SoshinKubun.Test, SoshinKubun.Test, SoshinKubun.Real)
             data.UserId = clsTSUtil.CreateUserIdForAllJigyosho(jigyoshoNo, idKubun, seikyusakiCode)
             data.DisabledUserId = True
         End If

@@ -41,7 +41,7 @@ Public Class frmFormBase
     ''' <summary>ウィンドウタイトルの書式（{0}に画面名）</summary>
     Public ReadOnly Property ApplicationTitle As String
         Get
-            Return TSConst.ConstTexts.ApplicationTitle
+            Return "電子請求受付システム（取込送信） - {0}"
         End Get
     End Property
 
@@ -103,7 +103,7 @@ Public Class frmFormBase
     ''' 更新確認
     ''' </summary>
     Protected Overridable Sub mnuCheckUpdate_Click(sender As Object, e As EventArgs)
-        TorneLix.SCVCK011.clsSCVCK011.gfnCheckUpdateManual(ApplicationVersion, JigyosyoNoList, CityNoList, CityNameList, TaniMasterVersionList)
+        TorneLix.SystemUpdate.UpdateManager.gfnCheckUpdateManual(ApplicationVersion, JigyosyoNoList, CityNoList, CityNameList, TaniMasterVersionList)
     End Sub
 
     ''' <summary>
