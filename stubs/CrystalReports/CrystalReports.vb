@@ -205,12 +205,13 @@ Namespace Global.CrystalDecisions.CrystalReports.Engine
                 AddHandler doc.PrintPage,
                     Sub(sender, e)
                         e.Graphics.PageUnit = GraphicsUnit.Point
+                        e.Graphics.TranslateTransform(-e.PageSettings.HardMarginX * 0.72F, -e.PageSettings.HardMarginY * 0.72F)
                         For Each item In pages(index)
                             If item.Text Is Nothing Then
                                 e.Graphics.DrawLine(Pens.Black, item.X, item.Y, item.X2, item.Y2)
                             Else
                                 Using font As New Font(PdfWriter.FontFamilyName, item.Size, GraphicsUnit.Point)
-                                    e.Graphics.DrawString(item.Text, font, Brushes.Black, item.X, item.Y)
+                                    e.Graphics.DrawString(item.Text, font, Brushes.Black, item.X, item.Y, StringFormat.GenericTypographic)
                                 End Using
                             End If
                         Next
