@@ -2216,6 +2216,8 @@ Public Class clsSend
             ' There is no timeout; the call blocks for as long as the client runs.
             HandyProcessBoot.WaitForExit()
             intExitCode = HandyProcessBoot.ExitCode
+            ' Unix keeps only the low 8 bits of an exit status: there the sending client exits with its code's upper byte (&H10 for &H1000).
+            If Environment.OSVersion.Platform = PlatformID.Unix Then intExitCode <<= 8
 
             'Send実行後、送信処理結果から返却されるデータの作成
             SendInfo.SendResultData = pfnCreateSendResultData(intExitCode, astrTempPath, aobjS1CLEnc)

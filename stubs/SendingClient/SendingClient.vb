@@ -6,7 +6,8 @@
 ' billing server at <サーバURL> (shoriMei=seikyuuJouhouSoushin), writes the return files from the answer
 ' (arrival number, encrypted login result, encrypted result page) and exits with the code clsSend reads:
 ' &H1000 arrived, &H201 login refused, &H202 password expired, &H502 logged in elsewhere,
-' &H100 server unreachable or no arrival, &H1 a parameter or file that can't be read.
+' &H100 server unreachable or no arrival, &H1 a parameter or file that can't be read. Unix keeps only the low 8 bits
+' of an exit status, so there it exits with the code's upper byte, which clsSend shifts back (&H1000 -> &H10).
 Imports System.IO.Compression
 Imports System.Collections.Specialized
 Imports System.Text.RegularExpressions
@@ -20,6 +21,11 @@ Module Client
     Const ParameterError As Integer = &H1
 
     Function Main(args As String()) As Integer
+        Dim code As Integer = Run(args)
+        Return If(Environment.OSVersion.Platform = PlatformID.Unix, code >> 8, code)
+    End Function
+
+    Private Function Run(args As String()) As Integer
         Dim prm As New XmlDocument, enc As New S1CLEncrypter
         Dim define As XmlDocument, targets As XmlDocument, login As XmlDocument
         Try
@@ -33,11 +39,13 @@ Module Client
             Return ParameterError
         End Try
 
+        ' 請求先（連合会）コード: 受付行政機関ID（コード & "999"）から
+        Dim kikan As String = P(define, "受付行政機関ID")
         Dim form As New NameValueCollection From {
             {"uji.verb", "doUketsukeRenkei"}, {"shoriMei", "seikyuuJouhouSoushin"},
             {"userId", P(login, "ユーザID")}, {"password", P(login, "パスワード")}, {"allowFlg", "0"}, {"passwordFlg", "0"},
             {"jigyoushoNo", P(define, "キー情報/事業所番号")}, {"seikyuuNengetsu", P(define, "キー情報/請求年月")},
-            {"seikyusakiCode", Left(P(define, "受付行政機関ID"), 2)}}
+            {"seikyusakiCode", If(kikan.EndsWith("999"), kikan.Substring(0, kikan.Length - 3), kikan)}}
         Dim fileMei As String = form("jigyoushoNo") & "_" & form("seikyuuNengetsu") & ".zip"
         Using ms As New MemoryStream
             Using zip As New ZipArchive(ms, ZipArchiveMode.Create, True)
