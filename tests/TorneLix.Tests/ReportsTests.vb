@@ -52,6 +52,30 @@ Public Class ReportsTests
         Assert.Equal(dairinin, text.Contains("代理太郎"))
     End Sub
 
+    ''' <summary>送信内容一覧の PDF は、送信する明細を識別番号・提供年月・…・受給者証番号順に番号を振って持ち、送信済みのものには到達番号を添える。</summary>
+    <Fact>
+    Public Sub SendDetailListPdfHoldsTheNumberedRowsToBeSent()
+        Dim info As New clsSendData With {.JigyoshoNo = "1310000001", .JigyoshoName = "さくら事業所", .SeikyuDate = "20240501",
+            .KokuhoRengokaiCode = "13", .KokuhoRengokaiName = "東京都国民健康保険団体連合会", .DairininFlag = False,
+            .DataCountArray = {New clsSendData.DataCountInfo With {.ShikibetsuBango = ShikibetsuBango.J121, .TeikyoDate = "202404"}},
+            .DuplicationCheckArray = {
+                New clsSendData.DuplicationCheckInfo With {.ShikibetsuBango = ShikibetsuBango.J121, .TeikyoDate = "202404", .ShichosonBango = "131016", .JukyushashoBango = "2000000002"},
+                New clsSendData.DuplicationCheckInfo With {.ShikibetsuBango = ShikibetsuBango.J121, .TeikyoDate = "202404", .ShichosonBango = "131016", .JukyushashoBango = "1000000001", .TotatsuBango = "T2024040100007"}}}
+        Dim report As New rptTorikomiDetailInfo
+        ' 保存ボタンと同じく帳票を編集して PDF に出す（保存ダイアログを除く）
+        GetType(clsFormSoshinKakunin).GetMethod("psbTorikomiDetailInfoListEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(New clsFormSoshinKakunin With {.SoshinInfo = info}, {report})
+        Dim path As String = IO.Path.GetTempFileName()
+        report.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, path)
+
+        Dim text As String = PdfText(path)
+        File.Delete(path)
+        For Each expected In {"請求情報送信内容一覧", "さくら事業所", info.DataCountArray(0).SyoruiName, "T2024040100007"}
+            Assert.Contains(expected, text)
+        Next
+        Assert.Matches("(?m)^\s*1\s.*1000000001", text)
+        Assert.Matches("(?m)^\s*2\s.*2000000002", text)
+    End Sub
+
     ''' <summary>到達結果確認画面は、保存した T01_RESULT の画面 HTML から到達番号の注意書きを除き、保存ボタンを差し替えて表示する。閉じると一時ファイルを消す。</summary>
     <Fact>
     Public Sub ArrivalResultScreenShowsTheStoredPage()
