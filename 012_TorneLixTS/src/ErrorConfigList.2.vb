@@ -4,6 +4,36 @@
 Partial Public Class ErrorConfigList
 
     ''' <summary>
+    ''' 埋め込みリソース ErrorConfigList.txt から読んだ設定（初回に一度だけ読む）。
+    ''' 1行1件：キー、送信可否(0/1)、エラー内容、エラー情報、エラー情報一覧、対処方法（タブ区切り）
+    ''' </summary>
+    Private Shared _configLines As List(Of String())
+    Private Shared ReadOnly _lock As New Object
+
+    Public Sub New()
+        SyncLock _lock
+            If _configLines Is Nothing Then
+                Dim lines As New List(Of String())
+                Dim asm As System.Reflection.Assembly = GetType(ErrorConfigList).Assembly
+                Using reader As New System.IO.StreamReader(asm.GetManifestResourceStream("ErrorConfigList.txt"), System.Text.Encoding.UTF8)
+                    Do While reader.Peek() >= 0
+                        Dim line As String = reader.ReadLine()
+                        If line.Length > 0 Then lines.Add(line.Split(ControlChars.Tab))
+                    Loop
+                End Using
+                _configLines = lines
+            End If
+        End SyncLock
+        _EAErrorConfigList = New List(Of ErrorConfig)
+        For Each f As String() In _configLines
+            Dim config As New ErrorConfig With {.ErrorCodeKey = f(0), .ErrorCode = f(0).Split("_"c)(0), .SoshinKa = (f(1) = "1"),
+                .ErrorMessage = f(2), .ErrorInfo = f(3), .ErrorListInfo = f(4), .SupportInfo = f(5)}
+            GetType(ErrorConfigList).GetField(f(0)).SetValue(Me, config)
+            If f(0).StartsWith("EA") Then _EAErrorConfigList.Add(config)
+        Next
+    End Sub
+
+    ''' <summary>
     ''' EAエラー設定リスト
     ''' </summary>
     Public Property EAErrorConfigList As List(Of ErrorConfig)
