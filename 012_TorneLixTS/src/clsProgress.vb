@@ -94,6 +94,13 @@ Public Class clsProgress
             End Get
         End Property
 
+        ''' <summary>重み（エラーチェックのみ）</summary>
+        Public ReadOnly Property Weight As Double
+            Get
+                Return _weightTS
+            End Get
+        End Property
+
         Public Sub AdjustWeight(rate As Double)
             _weightTS *= rate
             _weightKN *= rate

@@ -735,7 +735,7 @@ Public Class clsValidateFile
 
             If Not changeInfo Is Nothing Then
               'データレコードの事業所区分で事業所情報設定をチェック
-              Dim businessEstablishmentInfo As dstValidate.BusinessEstablishmentInfoRow = Me.clsReadValidateSettingFile.pfnGetBusinessEstablishmentInfo(changeInfo.ChangeInfoId, eigyoshoType, serviceTeikyoNengetsu)
+              Dim businessEstablishmentInfo As dstValidate.BusinessEstablishmentCodeRow = Me.clsReadValidateSettingFile.pfnGetBusinessEstablishmentInfo(changeInfo.ChangeInfoId, eigyoshoType, serviceTeikyoNengetsu)
               If businessEstablishmentInfo Is Nothing Then
                 Dim targetErrorConfig As ErrorConfig = Nothing
                 Dim serviceMode As WorkMode = clsTSUtil.GetServiceByJigyoshoNo(astrJigyoshoNo)
@@ -1165,7 +1165,7 @@ Public Class clsValidateFile
 
     ' Only recipient groups from 201804 onward whose exchange id belongs to RiyoKeikakuTou are
     ' checked, and type 01 is left out of the per-recipient requirement.
-    For Each data In jyukyushaBangoDictionary.Values
+    For Each data As RecordGroup In jyukyushaBangoDictionary.Values
       Dim existData As New HashSet(Of String)
       Dim requiredRecordTypeName As String = Nothing
 

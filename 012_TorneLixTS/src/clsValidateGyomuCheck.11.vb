@@ -447,4 +447,10 @@ Partial Public Class clsValidateGyomuCheck
         Return myReturn
     End Function
 
+    ''' <summary>
+    ''' 集計（04）行が事業所変更ありの単位（サービス種類コード S1）か。障害福祉のサービス種類コードは数字のみのため、通常のデータでは該当しない
+    ''' </summary>
+    Private Function J12_Unit_IsHenkoes1unit(ByVal fields As String()) As Boolean
+        Return fields.Length > 8 AndAlso String.Equals(fields(8), "S1")
+    End Function
 End Class

@@ -114,7 +114,7 @@ Partial Public Class clsValidateGyomuCheck
 
         Dim SHURUI_NO_SERVICE_SHURUI_CD As String() = {"21", "33", "42", "44"} 'サービス種類コードがXXの場合
         Dim valid As Boolean = True
-        For Each data In records
+        For Each data As String() In records
             Dim value_service_shurui_cd As String = data(SERVICE_SHURUI_CODE_INDEX)
             Dim value_shikibetsu = data(4)
             ' Starts True, so 112 records whose service type code is 21, 33, 42 or 44 pass without
@@ -184,7 +184,7 @@ Partial Public Class clsValidateGyomuCheck
 
 
         Dim valid As Boolean = True
-        For Each data In records
+        For Each data As String() In records
             Dim value As String = data(SERVICE_SHURUI_CODE_INDEX)
             Dim value_shikibetsu = data(KEY_INDEX)
             ' Starts False, so records of a type other than 43 or 112 are always logged as errors.

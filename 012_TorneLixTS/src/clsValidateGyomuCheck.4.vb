@@ -288,4 +288,55 @@ Partial Public Class clsValidateGyomuCheck
 
         Return blnReturn
     End Function
+    ''' <summary>
+    ''' 単位単価マスタ（J）のうち単価が設定されている行
+    ''' </summary>
+    Private Function tankaFilter(ByVal tanka As dstTanisuhyoMaster.tankaRow) As Boolean
+        Return pfnCtoInt(tanka.tani_tanka) > 0
+    End Function
+
+    ''' <summary>
+    ''' 単位単価マスタ（K）のうち単価が設定されている行
+    ''' </summary>
+    Private Function tanka_hpshisetsuFilter(ByVal tanka As dstTanisuhyoMaster.tanka_hpshisetsuRow) As Boolean
+        Return pfnCtoInt(tanka.tani_tanka) > 0
+    End Function
+
+    ''' <summary>
+    ''' 単位単価マスタ（J）の単価をレコードの単位数単価の桁に合わせた値（マスタ値×10）
+    ''' </summary>
+    Private Function tankaTaniTanka(ByVal tanka As dstTanisuhyoMaster.tankaRow) As Integer
+        Return pfnCtoInt(tanka.tani_tanka) * 10
+    End Function
+
+    ''' <summary>
+    ''' 単位単価マスタ（K）の単価をレコードの単位数単価の桁に合わせた値（マスタ値×10）
+    ''' </summary>
+    Private Function tanka_hpshisetsuTaniTanka(ByVal tanka As dstTanisuhyoMaster.tanka_hpshisetsuRow) As Integer
+        Return pfnCtoInt(tanka.tani_tanka) * 10
+    End Function
+
+    ''' <summary>
+    ''' EE26 集計（04）のサービス種類コードに対応する明細（03）が存在しない場合エラー
+    ''' </summary>
+    Private Function pfnCheckEE26(ByVal record As ConnectRecordInfo) As Boolean
+        If pfnIsExecuteValidate(record, "EE26", {ShikibetsuBango.J121.ToString, ShikibetsuBango.J221.ToString,
+                                                 ShikibetsuBango.K121.ToString, ShikibetsuBango.K221.ToString}, Nothing, Nothing) = False Then
+            Return True
+        End If
+
+        ' 明細（03）のサービスコード上2桁＝サービス種類コード
+        Dim meisaiShuruiCodes = (From fields In record.ReferenceRecordDataList
+                                 Where String.Equals(fields(3), "03") AndAlso fields(8).Length >= 2
+                                 Select fields(8).Substring(0, 2)).ToList()
+
+        Dim blnReturn As Boolean = True
+        For Each syukei As String() In record.ReferenceRecordDataList.Where(Function(fields) String.Equals(fields(3), "04"))
+            If Not meisaiShuruiCodes.Contains(syukei(8)) Then
+                psbAddErrorInfoSimple(ErrorConfigList.EE26, syukei, 8)
+                blnReturn = False
+            End If
+        Next
+        Return blnReturn
+    End Function
 End Class

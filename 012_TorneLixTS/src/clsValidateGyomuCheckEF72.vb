@@ -83,7 +83,7 @@ Public Class clsValidateGyomuCheckEF72
                 sum = 0
             End If
 
-            For Each rate In rates
+            For Each rate As String In rates
                 Dim rateNum As Decimal = 0
                 ' A rate that does not parse as Decimal ends the loop with ok False, so that
                 ' line is not reported.

@@ -452,7 +452,7 @@ Public Class clsValidateRowColumn
                         ' ------------------------------
                         '   全角 チェック
                         ' ------------------------------
-                        Dim unuseChars As String = clsValidate.gfnGetUnusableChars(targetValue)
+                        Dim unuseChars As String() = clsValidate.gfnGetUnusableChars(targetValue)
                         If unuseChars.Length <> 0 Then
                             Dim errorCharacter() As String = {targetName}
                             errorMessageList.Add(clsMessage.gfnGetErrorMessage(ErrorMessage.E5413, errorCharacter))

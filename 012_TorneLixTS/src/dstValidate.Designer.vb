@@ -824,8 +824,10 @@ Partial Public Class dstValidate
             MyBase.Columns.Add(Me.columnName)
             Me.columnAttribute = New Global.System.Data.DataColumn("Attribute", GetType(String), Nothing, Global.System.Data.MappingType.Attribute)
             MyBase.Columns.Add(Me.columnAttribute)
+            Me.columnAttribute.DefaultValue = "AlphabetNumber"
             Me.columnMaxLength = New Global.System.Data.DataColumn("MaxLength", GetType(String), Nothing, Global.System.Data.MappingType.Attribute)
             MyBase.Columns.Add(Me.columnMaxLength)
+            Me.columnMaxLength.DefaultValue = "20"
             Me.columnMinLength = New Global.System.Data.DataColumn("MinLength", GetType(String), Nothing, Global.System.Data.MappingType.Attribute)
             MyBase.Columns.Add(Me.columnMinLength)
             Me.columnMaxValue = New Global.System.Data.DataColumn("MaxValue", GetType(String), Nothing, Global.System.Data.MappingType.Attribute)
@@ -838,8 +840,10 @@ Partial Public Class dstValidate
             MyBase.Columns.Add(Me.columnErrorCode)
             Me.columnRequired = New Global.System.Data.DataColumn("Required", GetType(Boolean), Nothing, Global.System.Data.MappingType.Attribute)
             MyBase.Columns.Add(Me.columnRequired)
+            Me.columnRequired.DefaultValue = False
             Me.columnGroupKey = New Global.System.Data.DataColumn("GroupKey", GetType(Boolean), Nothing, Global.System.Data.MappingType.Attribute)
             MyBase.Columns.Add(Me.columnGroupKey)
+            Me.columnGroupKey.DefaultValue = False
             Me.columnIgnoreZero = New Global.System.Data.DataColumn("IgnoreZero", GetType(Boolean), Nothing, Global.System.Data.MappingType.Attribute)
             MyBase.Columns.Add(Me.columnIgnoreZero)
             Me.Constraints.Add(New Global.System.Data.UniqueConstraint("ColumnInfoKey", New Global.System.Data.DataColumn() {Me.columnChangeInfoId, Me.columnSequence, Me.columnRecordType}, True))
@@ -965,7 +969,7 @@ Partial Public Class dstValidate
         Public Property Attribute() As String
             Get
                 If Me.IsAttributeNull() Then
-                    Return String.Empty
+                    Return "AlphabetNumber"
                 End If
                 Return CType(Me(Me.tableColumnInfo.AttributeColumn), String)
             End Get
@@ -985,7 +989,7 @@ Partial Public Class dstValidate
         Public Property MaxLength() As String
             Get
                 If Me.IsMaxLengthNull() Then
-                    Return String.Empty
+                    Return "20"
                 End If
                 Return CType(Me(Me.tableColumnInfo.MaxLengthColumn), String)
             End Get

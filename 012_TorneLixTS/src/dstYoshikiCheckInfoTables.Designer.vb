@@ -3,7 +3,10 @@ Option Explicit On
 
 Partial Public Class dstYoshikiCheckInfo
 
-    <Global.System.Serializable()>
+    Public Delegate Function pfnCheckServiceCodeDelegateJ(ByVal tanisuhyoSeikyuRecords As List(Of dstTanisuhyoMaster.tani_cnt_seikyuRow), ByVal astrServiceCode As String, ByVal astrTeikyoDate As String) As Boolean
+
+    Public Delegate Function pfnCheckServiceCodeDelegateK(ByVal tanisuhyoSeikyuRecords As List(Of dstTanisuhyoMaster.tani_cnt_hpshisetsu_seikyuRow), ByVal astrServiceCode As String, ByVal astrTeikyoDate As String) As Boolean
+
     Partial Public Class SeikyuMeisaiKihonInfoDataTable
         Inherits Global.System.Data.TypedTableBase(Of SeikyuMeisaiKihonInfoRow)
 

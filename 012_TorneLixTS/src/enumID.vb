@@ -391,6 +391,21 @@ Public Enum JohoShubetsu
     KeikakuChosashoJoho = RiyoKeikakuTou
     KeikakuChosashoJohoGaiyou = JougengakuKanrihyou
     TeikyoIkenshoHakkenIraisho = JissekiKirokuhyou
+    ' 012 の業務チェックが使う名前。明細一覧は明細書、他はどのデータにも該当しない値（未対応の情報種別）
+    MeisaiList = Meisaisho
+    KokuhoJoho = 101
+    ShiensienJoho = 102
+    KanrenServiceJoho = 103
+    Teikyo_YoushikiSofu_Ver2_39_39_39 = KokuhoJoho
+    Teikyo_YoushikiSofu_Ver2_43 = ShiensienJoho
+    Teikyo_YoushikiSofu_Ver2_112 = KanrenServiceJoho
+    J = 104
+    K = 105
+    Tanisu = 106
+    基本情報 = 107
+    食事 = 108
+    JohoShubetsu1 = 109
+    Kyotaku = 110
 End Enum
 
 ''' <summary>
@@ -624,6 +639,9 @@ Public Enum ServiceShuruiJ
     ''' </summary>
     <clsLabeledEnum("就労選択支援", "就労選択支援")>
     ShurouSentakuShien = 48
+    ' 012 の請求可能年月チェックが使う名前（単位数表の 24 夜間対応型訪問介護、15 複合型サービス）
+    NokaigoYakanTaioutaiHoumon = 24
+    KagoSairu = 15
 
     ' 以下は処遇改善画面が使う別名（画面の並び順にコード値の昇順）
     福祉用具貸与 = 11
