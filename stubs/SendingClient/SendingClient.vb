@@ -1,12 +1,12 @@
 ' 送信ソフト（電子請求受付システムへの申請クライアント S1CLOfficeClient）の代わりに動く小さなコンソールプログラム。
 ' Stand-in for the external sending client that 012 clsSend.gfnSendFile starts (its path is the registry
 ' value HKLM SOFTWARE\kokuho\eSeikyuClient\S1CLOfficeClient\Path). Start: SendingClient.exe <OfficeShinseiParam.txt>.
-' It reads the parameter file, decrypts the files it names with the key file (S1CLEncrypter), posts the
-' billing (the attachments of TARGET_LIST, zipped into one file) with the login of LoginInfo to the
+' It reads the parameter file, decrypts the files it names with the key file (S1CLEncrypter), asks for the
+' login in a small window when the login file carries no password, posts the billing (the attachments of TARGET_LIST, zipped into one file) with the login of LoginInfo to the
 ' billing server at <サーバURL> (shoriMei=seikyuuJouhouSoushin), writes the return files from the answer
 ' (arrival number, encrypted login result, encrypted result page) and exits with the code clsSend reads:
 ' &H1000 arrived, &H201 login refused, &H202 password expired, &H502 logged in elsewhere,
-' &H100 server unreachable or no arrival, &H1 a parameter or file that can't be read. Unix keeps only the low 8 bits
+' &H100 server unreachable or no arrival, &H300 login cancelled, &H1 a parameter or file that can't be read. Unix keeps only the low 8 bits
 ' of an exit status, so there it exits with the code's upper byte, which clsSend shifts back (&H1000 -> &H10).
 Imports System.IO.Compression
 Imports System.Collections.Specialized
@@ -19,6 +19,7 @@ Module Client
     Const ForceLogin As Integer = &H502
     Const ConnectError As Integer = &H100
     Const ParameterError As Integer = &H1
+    Const Cancelled As Integer = &H300
 
     Function Main(args As String()) As Integer
         Dim code As Integer = Run(args)
@@ -46,6 +47,8 @@ Module Client
             {"userId", P(login, "ユーザID")}, {"password", P(login, "パスワード")}, {"allowFlg", "0"}, {"passwordFlg", "0"},
             {"jigyoushoNo", P(define, "キー情報/事業所番号")}, {"seikyuuNengetsu", P(define, "キー情報/請求年月")},
             {"seikyusakiCode", If(kikan.EndsWith("999"), kikan.Substring(0, kikan.Length - 3), kikan)}}
+        ' パスワードが無い（セッションが無い）ときは、送信ソフトのログイン画面で入力してもらう
+        If form("password") = "" AndAlso Not AskLogin(form, P(login, "ユーザID編集不可フラグ") = "True") Then Return Cancelled
         Dim fileMei As String = form("jigyoushoNo") & "_" & form("seikyuuNengetsu") & ".zip"
         Using ms As New MemoryStream
             Using zip As New ZipArchive(ms, ZipArchiveMode.Create, True)
@@ -88,6 +91,23 @@ Module Client
             File.WriteAllText(P(prm, "処理結果出力先ファイル名"), no.Groups(1).Value.Trim() & vbCrLf)
         End If
         Return code
+    End Function
+
+    Private Function AskLogin(form As NameValueCollection, userIdLocked As Boolean) As Boolean
+        Dim f As New Form With {.Text = "電子請求受付システム ログイン", .FormBorderStyle = FormBorderStyle.FixedDialog, .MaximizeBox = False,
+                                .MinimizeBox = False, .ClientSize = New Size(320, 110), .StartPosition = FormStartPosition.CenterScreen}
+        Dim id As New TextBox With {.Text = form("userId"), .ReadOnly = userIdLocked, .Bounds = New Rectangle(100, 10, 210, 24)}
+        Dim pw As New TextBox With {.UseSystemPasswordChar = True, .Bounds = New Rectangle(100, 40, 210, 24)}
+        Dim ok As New Button With {.Text = "ログイン", .DialogResult = DialogResult.OK, .Bounds = New Rectangle(130, 75, 85, 26)}
+        Dim cancel As New Button With {.Text = "キャンセル", .DialogResult = DialogResult.Cancel, .Bounds = New Rectangle(225, 75, 85, 26)}
+        f.Controls.AddRange({New Label With {.Text = "ユーザID", .Bounds = New Rectangle(10, 13, 85, 20)}, id,
+                             New Label With {.Text = "パスワード", .Bounds = New Rectangle(10, 43, 85, 20)}, pw, ok, cancel})
+        f.AcceptButton = ok
+        f.CancelButton = cancel
+        If f.ShowDialog() <> DialogResult.OK Then Return False
+        form("userId") = id.Text
+        form("password") = pw.Text
+        Return True
     End Function
 
     Private Function P(doc As XmlDocument, path As String) As String
