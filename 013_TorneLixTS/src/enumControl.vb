@@ -2,7 +2,7 @@
 Public Enum ButtonPosition
     Right = 1
     Bottom = 2
-    RIGHT_BOTTOM = 3
+    RIGHT_BOTTOM = Bottom
 End Enum
 
 ''' <summary>アクションボタンの動作（ラベルはボタンの表示文字）</summary>
