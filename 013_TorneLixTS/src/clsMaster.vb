@@ -842,6 +842,9 @@ Public Class clsMaster
             ' A new office starts with this preset password. The box is made read-only for new
             ' records, so the password cannot be changed here.
             Me.txtPassword.Text = "0000"
+            ' The read-only box never takes focus, so its binding is written here rather than on
+            ' validation.
+            Me.txtPassword.DataBindings("Text").WriteValue()
         End If
 
         psbSetControlsOfJigyosho()

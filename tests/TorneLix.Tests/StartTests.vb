@@ -1,0 +1,203 @@
+Imports System.Collections.ObjectModel
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Microsoft.VisualBasic.ApplicationServices
+Imports Microsoft.Win32
+Imports TorneLix.TS
+Imports Xunit
+
+''' <summary>
+''' 起動（My.MyApplication）、事業所選択・ログイン、事業所登録を、プログラムが使う画面のとおりに動かす。
+''' メッセージボックスと開いた子画面は UI スレッドのタイマーで応答し、その文言を記録する。
+''' </summary>
+Public Class StartTests
+    Implements IDisposable
+
+    Private Const KeyTS As String = "SOFTWARE\自立支援\取込送信V2"
+    Private Const Flags As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance
+
+    ''' <summary>開いたメッセージボックスに answer で答え、指定の画面は閉じて、見たものを記録する。</summary>
+    Private NotInheritable Class Answerer
+        Implements IDisposable
+        Public ReadOnly Seen As New List(Of String)
+        Private ReadOnly _timer As New Timer With {.Interval = 50}
+
+        Public Sub New(answer As DialogResult, ParamArray closeForms As String())
+            AddHandler _timer.Tick,
+                Sub()
+                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                        If f.GetType().Name = "MessageBoxForm" Then
+                            Seen.Add(CStr(f.GetType().GetField("msgbox_text", Flags).GetValue(f)))
+                            f.DialogResult = answer
+                        ElseIf closeForms.Contains(f.GetType().Name) AndAlso f.Visible Then
+                            Seen.Add(f.GetType().Name)
+                            f.Close()
+                        End If
+                    Next
+                End Sub
+            _timer.Start()
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            _timer.Dispose()
+        End Sub
+    End Class
+
+    ''' <summary>画面の Friend な部品（WithEvents のプロパティ）を名前で取り出す。</summary>
+    Private Shared Function Part(Of T)(owner As Object, name As String) As T
+        Return DirectCast(owner.GetType().GetProperty(name, Flags).GetValue(owner), T)
+    End Function
+
+    Private Shared Sub SetVersion(value As String)
+        Using k As RegistryKey = Registry.LocalMachine.CreateSubKey(KeyTS)
+            If value Is Nothing Then k.DeleteValue("Version", False) Else k.SetValue("Version", value)
+        End Using
+    End Sub
+
+    ''' <summary>事業所を M01 に直接登録する（ログインの前提）。</summary>
+    Private Shared Sub SeedOffice(no As String, password As String, name As String)
+        Dim dst As New dstMaster
+        Dim row As dstMaster.M01Row = dst.M01.NewM01Row()
+        row(dst.M01.JigyoshoNoColumn) = no
+        row.Password = password
+        row.MeishoKanji = name
+        dst.M01.AddM01Row(row)
+        Call New dstMasterTableAdapters.clsM01TableAdapter().Update(dst.M01, True)
+    End Sub
+
+    Private Shared Function FindOffice(no As String) As dstMaster.M01Row
+        Dim dst As New dstMaster
+        If New dstMasterTableAdapters.clsM01TableAdapter().FillByKey(dst.M01, no, True) <> 1 Then Return Nothing
+        Return dst.M01(0)
+    End Function
+
+    Private Shared Sub DeleteOffice(no As String)
+        Dim dst As New dstMaster
+        Dim adapter As New dstMasterTableAdapters.clsM01TableAdapter()
+        If adapter.FillByKey(dst.M01, no, True) = 1 Then
+            dst.M01(0).Delete()
+            adapter.Update(dst.M01, True)
+        End If
+    End Sub
+
+    '''<summary>日本語の Windows（ANSI コードページ 932）で動くプログラムなので、カルチャを ja-JP にする。</summary>
+    Private ReadOnly _culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+
+    Public Sub New()
+        SetVersion("1.0.0")
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        SetVersion("1.0.0")
+        Threading.Thread.CurrentThread.CurrentCulture = _culture
+    End Sub
+
+    Private Shared Function RunStartup(app As Object) As StartupEventArgs
+        Dim args As New StartupEventArgs(New ReadOnlyCollection(Of String)(New String() {}))
+        app.GetType().GetMethod("MyApplication_Startup", Flags).Invoke(app, New Object() {Nothing, args})
+        Return args
+    End Function
+
+    <Fact>
+    Public Sub StartupReachesOfficeSelectionAndLogsTheConversions()
+        Dim appType As Type = GetType(frmFormBase).Assembly.GetType("TorneLix.TS.My.MyApplication")
+        Dim app As Object = Activator.CreateInstance(appType, True)
+        Using New Answerer(DialogResult.OK)
+            Assert.False(RunStartup(app).Cancel)
+        End Using
+        appType.GetMethod("OnCreateMainForm", Flags).Invoke(app, Nothing)
+        Assert.IsType(Of frmJigyoshoSentaku)(appType.GetProperty("MainForm", Flags).GetValue(app))
+
+        Dim dst As New dstTransaction
+        Call New dstTransactionTableAdapters.clsT06TableAdapter().Fill(dst.T06)
+        Assert.NotEmpty(dst.T06.Select("ConvertId = 'C001' AND ConvertResult = 'OK'"))
+        Assert.NotEmpty(dst.T06.Select("ConvertId = 'C002' AND ConvertResult = 'OK'"))
+    End Sub
+
+    <Fact>
+    Public Sub StartupWithoutTheVersionKeyFailsWithTheCodesMessage()
+        SetVersion(Nothing)
+        Dim app As Object = Activator.CreateInstance(GetType(frmFormBase).Assembly.GetType("TorneLix.TS.My.MyApplication"), True)
+        Dim ex = Assert.Throws(Of TargetInvocationException)(Sub() RunStartup(app))
+        Assert.Equal("取込送信のレジストリ値が取得できません。", ex.InnerException.Message)
+    End Sub
+
+    <Fact>
+    Public Sub LoginChecksThePasswordOfTheChosenOffice()
+        Const No As String = "1310000002"
+        SeedOffice(No, "pass1234", "テスト事業所")
+        Try
+            Using frm As New frmJigyoshoSentaku()
+                frm.Show()
+                Dim cmb = Part(Of ComboBox)(frm, "cmbJigyoshoNo")
+                Dim txt = Part(Of TextBox)(frm, "txtPassword")
+                Dim login = Part(Of Button)(frm, "cmdLogin")
+                cmb.SelectedIndex = cmb.FindStringExact(No)
+                Assert.Equal("テスト事業所", Part(Of Label)(frm, "lblJigyoshoName").Text)
+
+                txt.Text = "wrong"
+                Using a As New Answerer(DialogResult.OK, "frmStandAloneForm")
+                    login.PerformClick()
+                    Assert.Equal(1, a.Seen.Count)
+                    Assert.Contains("パスワード", a.Seen(0))
+                End Using
+                Assert.Equal(String.Empty, clsTSLoginData.LoginJigyoshoNo)
+
+                txt.Text = "pass1234"
+                Using a As New Answerer(DialogResult.OK, "frmStandAloneForm")
+                    login.PerformClick()
+                    Assert.Equal({"frmStandAloneForm"}, a.Seen.ToArray())
+                End Using
+                ' メイン画面を閉じると選択画面に戻り、ログインしていた事業所が前回分として残る
+                Assert.Equal(No, clsTSLoginData.BeforeLoginJigyoshoNo)
+                Assert.Equal("テスト事業所", clsTSLoginData.LoginJigyoshoName)
+            End Using
+        Finally
+            DeleteOffice(No)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RegisteringAnOfficeRefusesAnEmptyRequiredFieldThenSaves()
+        Const No As String = "1310000003"
+        Try
+            Using frm As New frmJigyoshoToroku()
+                frm.Show()
+                Dim master As Object = Part(Of Object)(Part(Of Object)(frm, "ClsFormJigyosho"), "clsMaster")
+                Dim values As New Dictionary(Of String, String) From {
+                    {"txtJigyoshoNo", No}, {"txtMeishoKanji", "テスト事業所"}, {"txtYubinBango", "1000001"},
+                    {"txtJushoKana", "ﾄｳｷｮｳﾄ"}, {"txtJushoKanji", "東京都"}, {"txtDenwa", "03-1234-5678"},
+                    {"txtDaihyoshaSimeiKana", "ﾃｽﾄ ﾀﾛｳ"}, {"txtDaihyoshaSimeiKanji", "テスト太郎"}, {"txtDaihyoshaShokumei", "代表"}}
+                For Each kv In values
+                    Dim box = Part(Of Control)(master, kv.Key)
+                    box.Text = kv.Value
+                    box.DataBindings("Text").WriteValue()
+                Next
+                Dim register = Part(Of Button)(master, "cmdRegisterBottom")
+
+                Using a As New Answerer(DialogResult.OK)
+                    register.PerformClick()
+                    Assert.Equal(1, a.Seen.Count)
+                    Assert.Contains("名称(カナ)", a.Seen(0))
+                End Using
+                Assert.Null(FindOffice(No))
+
+                Dim kana = Part(Of Control)(master, "txtMeishoKana")
+                kana.Text = "ﾃｽﾄｼﾞｷﾞｮｳｼｮ"
+                kana.DataBindings("Text").WriteValue()
+                Using a As New Answerer(DialogResult.OK)
+                    register.PerformClick()
+                    Assert.Equal(2, a.Seen.Count)
+                End Using
+            End Using
+            Dim saved = FindOffice(No)
+            Assert.NotNull(saved)
+            Assert.Equal("ﾃｽﾄｼﾞｷﾞｮｳｼｮ", saved(DirectCast(saved.Table, dstMaster.M01DataTable).MeishoKanaColumn))
+            Assert.Equal("0000", saved.Password)
+        Finally
+            DeleteOffice(No)
+        End Try
+    End Sub
+
+End Class
