@@ -200,4 +200,35 @@ Public Class StartTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub FolderSettingsRefuseAMissingFileThenSaveThePath()
+        Dim csv As String = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(csv, "1,事業所" & vbCrLf, Text.Encoding.GetEncoding("Shift_JIS"))
+        Using frm As New Form()
+            Dim settei As New clsFormSettei()
+            frm.Controls.Add(settei)
+            frm.Show()
+            settei.gsbInit()
+            Dim path1 = Part(Of clsSelectPath)(Part(Of Object)(settei, "ClsSelectWorkPath"), "ClsSelectPath1")
+            Dim register = Part(Of Button)(settei, "cmdRegister")
+
+            path1.Checked = True
+            path1.Path = csv & ".none"
+            Using a As New Answerer(DialogResult.OK)
+                register.PerformClick()
+                Assert.Equal(1, a.Seen.Count)
+                Assert.Contains("ありません", a.Seen(0))
+            End Using
+
+            path1.Path = csv
+            Using a As New Answerer(DialogResult.OK)
+                register.PerformClick()
+                Assert.Equal(2, a.Seen.Count)
+            End Using
+        End Using
+        Dim dst As New dstSetting
+        Assert.Equal(1, New dstSettingTableAdapters.clsPathInfoTableAdapter().Fill(dst.PathInfo))
+        Assert.Equal(csv, dst.PathInfo(0).Path1)
+    End Sub
+
 End Class
