@@ -209,7 +209,11 @@ Public Class StartTests
             frm.Controls.Add(settei)
             frm.Show()
             settei.gsbInit()
-            Dim path1 = Part(Of clsSelectPath)(Part(Of Object)(settei, "ClsSelectWorkPath"), "ClsSelectPath1")
+            Dim paths = Enumerable.Range(1, 4).Select(Function(i) Part(Of clsSelectPath)(Part(Of Object)(settei, "ClsSelectWorkPath"), "ClsSelectPath" & i)).ToArray()
+            Dim path1 = paths(0)
+            For Each p In paths
+                p.Checked = False
+            Next
             Dim register = Part(Of Button)(settei, "cmdRegister")
 
             path1.Checked = True
