@@ -48,7 +48,8 @@ Module Client
             {"jigyoushoNo", P(define, "キー情報/事業所番号")}, {"seikyuuNengetsu", P(define, "キー情報/請求年月")},
             {"seikyusakiCode", If(kikan.EndsWith("999"), kikan.Substring(0, kikan.Length - 3), kikan)}}
         ' パスワードが無い（セッションが無い）ときは、送信ソフトのログイン画面で入力してもらう
-        If form("password") = "" AndAlso Not AskLogin(form, P(login, "ユーザID編集不可フラグ") = "True") Then Return Cancelled
+        Dim asked As Boolean = form("password") = ""
+        If asked AndAlso Not AskLogin(form, P(login, "ユーザID編集不可フラグ") = "True") Then Return Cancelled
         Dim fileMei As String = form("jigyoushoNo") & "_" & form("seikyuuNengetsu") & ".zip"
         Using ms As New MemoryStream
             Using zip As New ZipArchive(ms, ZipArchiveMode.Create, True)
@@ -77,6 +78,8 @@ Module Client
             code = Totatsu
         ElseIf page.Contains("<KekkaCode>0002</KekkaCode>") Then
             code = If(page.Contains("S1MNM0137W"), ForceLogin, If(page.Contains("S1MNM0138W"), PasswordExpired, LoginError))
+            ' ログイン画面を出したときは、サーバーの答え（メッセージ）をそこで知らせる
+            If asked Then MessageBox.Show(Regex.Match(page, "<MessageNaiyou>([^<]*)<").Groups(1).Value, "電子請求受付システム", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Else
             Console.Error.WriteLine(page)
             Return code
