@@ -212,7 +212,7 @@ Public Class frmTorikomiProgress
                     Dim fileData As List(Of String()) = clsCsv.gfnGetCSVFileData(.FilePath)
 
                     ' The read weight is split evenly across the file count.
-                    clsProgress.gsbIncrementProgress(clsProgress.FileWeights.Item(.FileType.ToString).SingleWeight.ReadCSV.Weight / Me.soshinInfo.SeikyuFileArray.Length)
+                    clsProgress.gsbIncrementProgress(clsProgress.FileWeights.Item(.FileType.ToString).SingleWeight.ReadCSV(False) / Me.soshinInfo.SeikyuFileArray.Length)
 
                     'データの入力チェック
                     Dim isOK As Boolean = Me.clsValidate.gfnValidateFile(.FilePath,
