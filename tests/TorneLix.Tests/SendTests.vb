@@ -3,7 +3,9 @@ Imports System.IO
 Imports System.IO.Compression
 Imports System.Net
 Imports System.Net.Sockets
+Imports System.Reflection
 Imports System.Security.Cryptography
+Imports System.Windows.Forms
 Imports Microsoft.Win32
 Imports TorneLix.TS
 Imports Xunit
@@ -27,14 +29,22 @@ Public Class SendTests
         Directory.CreateDirectory(Path.Combine(work, "server"))
         File.WriteAllText(Path.Combine(work, "server", "state.xml"),
             "<BillingServer><User><UserId>" & UserId & "</UserId><Password>Passw0rd</Password></User></BillingServer>")
+        ' The program's server URL (clsConstNetwork.URL, read once per process from NetworkInfo) names a free 127.0.0.1 port.
         Dim l As New TcpListener(IPAddress.Loopback, 0)
         l.Start()
-        Dim port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
+        Dim network As New DataTable("ネットワーク情報")
+        network.Columns.Add("URL")
+        network.Columns.Add("SessionTime", GetType(Long))
+        network.Rows.Add("http://127.0.0.1:" & CType(l.LocalEndpoint, IPEndPoint).Port & "/Shinsei/main", 1800000L)
         l.Stop()
+        Call New DataSet("設定情報").Tables.Add(network)
+        clsXml.gsbWriteXmlEnc(Path.Combine(clsConstPath.GCstrDataFolder, "SETTING DATA", "NetworkInfo"), network)
+        url = clsConstNetwork.URL
+        Assert.Equal("127.0.0.1", New Uri(url).Host)
+        Dim port As Integer = New Uri(url).Port
         server = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" {1} ""{2}""", Path.Combine(bin, "BillingServer.exe"), port, Path.Combine(work, "server"))) With {
             .UseShellExecute = False, .RedirectStandardOutput = True})
         server.StandardOutput.ReadLine() ' listening
-        url = "http://127.0.0.1:" & port & "/Shinsei/main"
         Using k As RegistryKey = Registry.LocalMachine.CreateSubKey(clsRegistry.GCstrKeyS1CLOfficeClient)
             k.SetValue(clsRegistry.GCstrValueNameS1CLOfficeClient, Path.Combine(bin, "SendingClient.exe"))
         End Using
@@ -102,6 +112,47 @@ Public Class SendTests
         Dim define As String = Path.Combine(temp, "DEFINE_" & info.SoshinDate.ToString("yyyyMMdd_HHmmss") & ".XML")
         Assert.DoesNotContain(JigyoshoNo, Text.Encoding.ASCII.GetString(File.ReadAllBytes(define)))
         Assert.False(File.Exists(Path.Combine(temp, "DEFINE.XML")))
+    End Sub
+
+    ''' <summary>送信確認画面の送信: 到達なら到達番号と結果ページを T01 の履歴に残す。ログインを断られたら何も送らず、セッションを消し、エラーを残す。</summary>
+    <Theory>
+    <InlineData("Passw0rd", "正常到達")>
+    <InlineData("wrong", "エラー")>
+    Public Sub ConfirmationScreenSendsAndKeepsTheHistory(sessionPassword As String, kekka As String)
+        Dim info As clsSendData = Prepared("")
+        Call New dstTransactionTableAdapters.clsT01TableAdapter().DeleteBySearchKey(JigyoshoNo)
+        TorneLix.CM.clsSessionManager.CreateSession(UserId, sessionPassword, 1800000)
+        Dim panel As New clsFormSoshinKakunin With {.SoshinInfo = info, .ApplicationMode = ApplicationMode.SEIKYU, .DairininMode = False}
+        Dim failure As Exception = Nothing
+        Using owner As New Form, child As New frmChildFormBase("1.0.0")
+            owner.Show()
+            child.pnlHome.Controls.Add(panel)
+            child.Owner = owner
+            AddHandler child.Shown, Sub()
+                                        Try
+                                            GetType(clsFormSoshinKakunin).GetMethod("cmdSend_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(panel, {Nothing, EventArgs.Empty})
+                                        Catch ex As Exception
+                                            failure = ex
+                                        End Try
+                                        If child.Visible Then child.Close()
+                                    End Sub
+            child.ShowDialog()
+        End Using
+        If failure IsNot Nothing Then Throw failure
+
+        Dim t01 As New dstTransaction
+        Assert.Equal(1, New dstTransactionTableAdapters.clsT01TableAdapter().FillBySearchKey(t01.T01, JigyoshoNo))
+        Assert.Equal(kekka, t01.T01(0).SoshinKekka)
+        Assert.Equal(info.SendResultData.ArriveNo, t01.T01(0).TotatsuNo)
+        If kekka = "正常到達" Then
+            Assert.Contains("<ToutatsuBangou>" & t01.T01(0).TotatsuNo & "</ToutatsuBangou>", History("Passw0rd"))
+            Assert.True(File.Exists(Path.Combine(String.Format(clsConstPath.GCstrSoshinRirekiFolder, JigyoshoNo), t01.T01(0).SeikyuUketsukeReturnFileName)))
+            Assert.Equal("Passw0rd", TorneLix.CM.clsSessionManager.GetSessionPassword(UserId))
+        Else
+            Assert.Equal("", t01.T01(0).TotatsuNo)
+            Assert.Equal("", TorneLix.CM.clsSessionManager.GetSessionPassword(UserId))
+            Assert.DoesNotContain("<ToutatsuBangou>", History("Passw0rd"))
+        End If
     End Sub
 
     <Fact>
