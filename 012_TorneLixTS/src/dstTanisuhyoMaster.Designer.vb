@@ -32,7 +32,7 @@ Partial Public Class dstTanisuhyoMaster
     End Class
 
     '''<summary>
-    '''各行の共通部分。表に無い列と DBNull の列は Nothing (数値の列は 0) を返す。
+    '''各行の共通部分。表に無い列と DBNull の列は空文字列 (数値の列は 0) を返す。
     '''</summary>
     Public MustInherit Class TanisuhyoRow
         Inherits Global.System.Data.DataRow
@@ -44,7 +44,7 @@ Partial Public Class dstTanisuhyoMaster
         Protected Function Value(<CallerMemberName> Optional ByVal columnName As String = Nothing) As String
             Dim column As Global.System.Data.DataColumn = Me.Table.Columns(columnName)
             If column Is Nothing OrElse Me.IsNull(column) Then
-                Return Nothing
+                Return String.Empty
             End If
             Return CType(Me(column), String)
         End Function
@@ -1031,12 +1031,6 @@ Partial Public Class dstTanisuhyoMaster
             End Get
         End Property
 
-        Public ReadOnly Property chiiki_kbn() As String
-            Get
-                Return Value()
-            End Get
-        End Property
-
         Public ReadOnly Property tani_tanka() As String
             Get
                 Return Value()
@@ -1064,12 +1058,6 @@ Partial Public Class dstTanisuhyoMaster
         End Sub
 
         Public ReadOnly Property srv_kindcd() As String
-            Get
-                Return Value()
-            End Get
-        End Property
-
-        Public ReadOnly Property hpchiikikbn() As String
             Get
                 Return Value()
             End Get

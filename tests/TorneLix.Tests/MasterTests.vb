@@ -75,4 +75,17 @@ Public Class MasterTests
         Assert.Equal({"100", "112"}, clsTanisuhyoMaster.GetEffectiveTankaRecordsJByServiceShuruiCode("22", "202404").Select(Function(t) t.tani_tanka).OrderBy(Function(t) t))
         Assert.Empty(clsTanisuhyoMaster.GetEffectiveTankaRecordsKByServiceShuruiCode("61", "202003"))
     End Sub
+
+    <Theory>
+    <InlineData("111111", "")>
+    <InlineData("119999", "EE07")>
+    <InlineData("229111", "EE15")>
+    Public Sub BusinessChecksRefuseServiceCodeUnknownOrOutOfPeriod(serviceCode As String, errorCodes As String)
+        Dim records As String() = {ValidateTests.Rec(20, "J111", "01", "202404"),
+                                   ValidateTests.Rec(20, "J111", "02", "202404", values:=New Dictionary(Of Integer, String) From {{8, "11"}}),
+                                   ValidateTests.Rec(40, "J121", "01", "202404", "1234567890"),
+                                   ValidateTests.Rec(15, "J121", "03", "202404", "1234567890", New Dictionary(Of Integer, String) From {{8, serviceCode}})}
+        Dim errors = ValidateTests.Rows(ValidateTests.Validate("J11", records))
+        Assert.Equal(errorCodes, String.Join(" ", errors.Select(Function(r) r.ErrorCode)))
+    End Sub
 End Class
