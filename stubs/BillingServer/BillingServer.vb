@@ -285,9 +285,9 @@ Module Server
             If Items(F(a, "SystemKubun")).Contains(V(p, "systemKbn")) AndAlso String.CompareOrdinal(F(a, "ShisanKubun"), "10") < 0 _
                 AndAlso Newer(F(a, "Version"), If(latest Is Nothing, V(p, "systemVersion"), F(latest, "Version"))) Then latest = a
         Next
-        If latest IsNot Nothing Then
-            Table(reply, "SaishinVersionJouhou", "SaishinVersionMessage").Rows.Add("最新バージョン(Ver" & F(latest, "Version") & ")がリリースされています。")
-        End If
+        ' 最新バージョン行は毎回返す（新着一覧の先頭行になる）
+        Table(reply, "SaishinVersionJouhou", "SaishinVersionMessage").Rows.Add(If(latest Is Nothing, "ご利用のバージョン(Ver" & V(p, "systemVersion") & ")は最新です。",
+            "最新バージョン(Ver" & F(latest, "Version") & ")がリリースされています。"))
     End Sub
 
     ' ---- 請求の受付・状況・取下げ・通知文書・点検情報 ----
