@@ -186,9 +186,11 @@ Public NotInheritable Class clsFile
         Dim byteReadData(CInt(aFs.Length - 1)) As Byte
         'RijndaelManagedオブジェクトからICryptoTransformオブジェクトを作成
         Using DeStream As New System.Security.Cryptography.CryptoStream(aFs, rijndael.CreateDecryptor(), System.Security.Cryptography.CryptoStreamMode.Read)
-          'byteReadDataに書き出し
-          DeStream.Read(byteReadData, 0, byteReadData.Length)
-          Return byteReadData
+          '復号した全バイトを書き出す（暗号文の長さはパディング分だけ長い）
+          Using ms As New System.IO.MemoryStream
+            DeStream.CopyTo(ms)
+            Return ms.ToArray()
+          End Using
         End Using
       End Using
     Catch ex As System.UnauthorizedAccessException

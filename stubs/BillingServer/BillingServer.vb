@@ -278,7 +278,7 @@ Module Server
             For Each o As DataRow In db.Tables("Oshirase").Rows
                 If Visible(o, userId) AndAlso F(o, "SakujoFlag") <> "1" AndAlso String.CompareOrdinal(F(o, "JitsuKoushinNichiji"), since) > 0 AndAlso Not IsRead(o, userId) Then count += 1
             Next
-            t.Rows.Add(userId, If(Find("User", "UserId", userId) Is Nothing, "1", "0"), If(count > 0, "新着のお知らせが" & count & "件あります。", ""))
+            t.Rows.Add(userId, If(Find("User", "UserId", userId) Is Nothing, "1", "0"), If(count > 0, "新着のお知らせが" & count & "件あります。", "新着のお知らせはありません。"))
         Next
         Dim latest As DataRow = Nothing
         For Each a As DataRow In db.Tables("Asset").Rows
