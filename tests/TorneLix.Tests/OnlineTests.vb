@@ -1,0 +1,162 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports TorneLix.TS
+Imports Xunit
+
+''' <summary>
+''' 新着情報・お知らせ・送信履歴の通信を clsDenshiSeikyuRenkei（画面が呼ぶとおり）で、請求受付サーバーの
+''' スタンドイン（127.0.0.1 の空きポート、データフォルダは一時フォルダ）に対して行う。
+''' </summary>
+<Collection("TSDATA")>
+Public Class OnlineTests
+    Implements IDisposable
+
+    Private Const No As String = "1310000001"
+    Private Const UserId As String = "HJ1310000001"
+    Private Const Flags As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance
+    Private Shared ReadOnly UrlField As FieldInfo = GetType(TorneLix.CM.clsConstNetwork).GetField("URL")
+    Private ReadOnly bin As String = Path.GetDirectoryName(GetType(OnlineTests).Assembly.Location)
+    Private ReadOnly data As String = Path.Combine(Environment.GetEnvironmentVariable("TEMP"), "online-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly oldUrl As String
+    Private ReadOnly renkei As New clsDenshiSeikyuRenkei
+    Private server As Process
+
+    ''' <summary>利用者、お知らせ 3 件（全員向けの添付付き、利用者向けの作業依頼、提示期限切れ）、通信間隔、請求 1 件と通知文書 1 件。</summary>
+    Public Sub New()
+        If Directory.Exists(clsConstPath.GCstrDataFolder) Then Directory.Delete(clsConstPath.GCstrDataFolder, True)
+        Directory.CreateDirectory(clsConstPath.GCstrDataFolder)
+        oldUrl = TorneLix.CM.clsConstNetwork.URL
+        Directory.CreateDirectory(Path.Combine(data, "files"))
+        File.WriteAllText(Path.Combine(data, "files", "tenpu.txt"), "添付ファイルの中身です。" & vbCrLf)
+        File.WriteAllBytes(Path.Combine(data, "files", "tsuchi.pdf"), Text.Encoding.ASCII.GetBytes("%PDF-1.4 通知文書"))
+        File.WriteAllText(Path.Combine(data, "state.xml"), <BillingServer>
+            <User><UserId><%= UserId %></UserId><Password>Passw0rd</Password></User>
+            <Oshirase><OshiraseBangou>0000000001</OshiraseBangou><OshiraseShikibetsuKubun>01</OshiraseShikibetsuKubun>
+                <OshiraseCategoryMei>お知らせ</OshiraseCategoryMei><Title>受付開始</Title><OshiraseNaiyou>受付を開始しました。</OshiraseNaiyou>
+                <TeijiKaishibi>20240101</TeijiKaishibi><TeijiShuuryoubi>99991231</TeijiShuuryoubi><KoushinNichiji>20240101090000</KoushinNichiji>
+                <JitsuKoushinNichiji>20240101090000</JitsuKoushinNichiji><TenpuFileMei1>tenpu.txt</TenpuFileMei1></Oshirase>
+            <Oshirase><OshiraseBangou>0000000002</OshiraseBangou><UserId><%= UserId %></UserId><OshiraseShikibetsuKubun>04</OshiraseShikibetsuKubun>
+                <OshiraseCategoryMei>作業依頼</OshiraseCategoryMei><Title>確認のお願い</Title><OshiraseNaiyou>登録情報をご確認ください。</OshiraseNaiyou>
+                <TeijiKaishibi>20240101</TeijiKaishibi><TeijiShuuryoubi>99991231</TeijiShuuryoubi><KoushinNichiji>20990101000000</KoushinNichiji>
+                <JitsuKoushinNichiji>20990101000000</JitsuKoushinNichiji></Oshirase>
+            <Oshirase><OshiraseBangou>0000000003</OshiraseBangou><OshiraseShikibetsuKubun>01</OshiraseShikibetsuKubun>
+                <OshiraseCategoryMei>お知らせ</OshiraseCategoryMei><Title>終了した記事</Title><OshiraseNaiyou>提示期限切れ</OshiraseNaiyou>
+                <TeijiKaishibi>20200101</TeijiKaishibi><TeijiShuuryoubi>20200131</TeijiShuuryoubi><KoushinNichiji>20200101090000</KoushinNichiji>
+                <JitsuKoushinNichiji>20200101090000</JitsuKoushinNichiji></Oshirase>
+            <Setting><SeikyuuKikannaiTsuushinKankaku>30</SeikyuuKikannaiTsuushinKankaku><SeikyuuKikangaiTsuushinKankaku>1440</SeikyuuKikangaiTsuushinKankaku></Setting>
+            <Seikyuu><ToutatsuBangou>20240510000001</ToutatsuBangou><ToutatsuNichiji>20240510100000</ToutatsuNichiji><UserId><%= UserId %></UserId>
+                <JigyoushoBangou><%= No %></JigyoushoBangou><SeikyuuNengetsu>202405</SeikyuuNengetsu><SeikyusakiCode>13</SeikyusakiCode>
+                <KihonStatusMei>連合会到達</KihonStatusMei><SubStatusMei>審査中</SubStatusMei></Seikyuu>
+            <TsuuchiBunsho><TsuuchiBunshoBangou>T0001</TsuuchiBunshoBangou><JigyoushoBangou><%= No %></JigyoushoBangou><SeikyuuNengetsu>202405</SeikyuuNengetsu>
+                <SeikyusakiCode>13</SeikyusakiCode><ShoruiMei>支払決定額通知書</ShoruiMei><DataTypeMei>PDF</DataTypeMei><ShokuinHakkouNichiji>20240610090000</ShokuinHakkouNichiji>
+                <JuryouKakuninJoutaiCode>0</JuryouKakuninJoutaiCode><JuryouKakuninJoutaiMei>未受領</JuryouKakuninJoutaiMei><FileMei>tsuchi.pdf</FileMei></TsuuchiBunsho>
+        </BillingServer>.ToString())
+        StartServer()
+        TorneLix.CM.clsSessionManager.CreateSession(UserId, "Passw0rd")
+        clsTSLoginData.LoginJigyoshoNo = No
+    End Sub
+
+    Private Sub StartServer()
+        Dim l As New TcpListener(IPAddress.Loopback, 0)
+        l.Start()
+        Dim port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
+        l.Stop()
+        server = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" {1} ""{2}""", Path.Combine(bin, "BillingServer.exe"), port, data)) With {
+            .UseShellExecute = False, .RedirectStandardOutput = True})
+        server.StandardOutput.ReadLine() ' listening
+        UrlField.SetValue(Nothing, "http://127.0.0.1:" & port & "/Shinsei/main")
+    End Sub
+
+    Private Sub StopServer()
+        If Not server.HasExited Then server.Kill()
+        server.WaitForExit()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        StopServer()
+        UrlField.SetValue(Nothing, oldUrl)
+        TorneLix.CM.clsSessionManager.ClearAllSession()
+    End Sub
+
+    Private Function ServerState() As String
+        StopServer()
+        Return File.ReadAllText(Path.Combine(data, "state.xml"))
+    End Function
+
+    Private Function Search() As TorneLix.CM.clsNetworkManager.Response
+        Return renkei.gfnOshiraseSearch(UserId, True, SystemKubun.J, No, "20240401", New List(Of String), New Dictionary(Of String, String), New Dictionary(Of String, String))
+    End Function
+
+    Private Shared Function Notices() As dstTransaction.T02OshiraseDataTable
+        Dim dst As New dstTransaction
+        Call New dstTransactionTableAdapters.clsT02OshiraseTableAdapter().FillByUserId(dst.T02Oshirase, UserId)
+        Return dst.T02Oshirase
+    End Function
+
+    <Fact>
+    Public Sub NewArrivalsLandInT03WithTheServersIntervals()
+        Assert.NotNull(Search())
+        Dim list As DataTable = renkei.gsbShinchakuJohoShutoku(No, False, SystemKubun.J, "1.0.0", True)
+        Assert.Equal({"最新バージョン", "お知らせ"}, list.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("ShinchakuTitle")).Split(CChar(vbCr))(0)).ToArray())
+        Assert.Equal("ご利用のバージョン(Ver1.0.0)は最新です。", list.Rows(0)("ShinchakuData"))
+        ' 作業依頼は前回のお知らせ取得より後に更新された未読のお知らせ
+        Assert.Equal("新着のお知らせが1件あります。", list.Rows(1)("ShinchakuData"))
+        Assert.Equal(UserId, list.Rows(1)("UserId"))
+        Dim dst As New dstTransaction
+        Call New dstTransactionTableAdapters.clsT03InfoTableAdapter().Fill(dst.T03Info)
+        Assert.Equal(New Integer() {30, 1440}, New Integer() {dst.T03Info(0).SeikyuKikannaiTsushinKankaku, dst.T03Info(0).SeikyuKikangaiTsushinKankaku})
+        Assert.Equal(If(Today.Day <= 10, 30, 1440), renkei.gfnGetShinchakuTsuchinKankaku())
+        Assert.Matches("^\d{14}$", renkei.gfnGetShinchakuSaishuShutokuNichiji(False, True))
+        ' 自動通信を切ると、次の自動取得は通信しない
+        renkei.gsbUpdateShinchakuJidoTsushin(False)
+        Assert.False(renkei.gfnShinchakuIsJidoTsuchin())
+        Assert.Equal("MISHORI", renkei.gsbShinchakuJohoShutoku(No, False, SystemKubun.J, "1.0.0", False).Rows(0)("ResultInfo"))
+    End Sub
+
+    <Fact>
+    Public Sub NoticeSearchLandsInT02AndAReadFlagIsSent()
+        Dim r = Search()
+        Assert.Equal("0001", r.DataSet.Tables("ShoriKekkaJouhou").Rows(0)("KekkaCode"))
+        Assert.Equal(3, Notices().Count)
+        ' 次の検索で、提示期限から 365 日を過ぎたお知らせは消える
+        Search()
+        Dim t02 = Notices()
+        Assert.Equal({"0000000001", "0000000002"}, t02.Select("", "OshiraseBangou").Select(Function(x) CStr(x("OshiraseBangou"))).ToArray())
+        ' 画面の既読タイマーと同じく既読にして保存し、画面を閉じるときの送信を行う
+        Dim irai = t02.Select("OshiraseBangou = '0000000002'")(0)
+        Dim adapter As New dstTransactionTableAdapters.clsT02OshiraseTableAdapter()
+        irai("KidokuFlag") = "1"
+        adapter.Update(t02, UserId)
+        renkei.gfnKidokuJohoSoshin(New List(Of String) From {UserId})
+        Assert.Equal("1", Notices().Select("OshiraseBangou = '0000000002'")(0)("KidokuJohoSoshinzumiFlag"))
+        Assert.Contains("<OshiraseBangou>0000000002</OshiraseBangou>" & vbLf & "    <KoushinNichiji>20990101000000</KoushinNichiji>",
+                        ServerState().Replace(vbCrLf, vbLf))
+    End Sub
+
+    <Fact>
+    Public Sub AttachmentDownloadDecryptsToTheServersBytes()
+        Search()
+        Dim row = Notices().Select("OshiraseBangou = '0000000001'")(0)
+        Dim bytes As Byte() = renkei.gfnTenpuFileDownload(UserId, True, "0000000001", CStr(row("JitsuKoushinNichiji")), "1", "01")
+        Dim local As String = String.Format(clsConstPath.GCstrOshiraseTenpuFile, "0000000001", row("JitsuKoushinNichiji"), "1", "tenpu.txt")
+        clsFile.gsbCreateFileEnc(local, bytes, "情報")
+        Assert.NotEqual(bytes, File.ReadAllBytes(local))
+        Assert.Equal(File.ReadAllBytes(Path.Combine(data, "files", "tenpu.txt")), clsFile.gfnReadBinaryFileEnc(local, "情報"))
+    End Sub
+
+    <Fact>
+    Public Sub StoppedServerAndMaintenanceBecomeTheListsMessageRows()
+        StopServer()
+        Dim offline As DataTable = renkei.gsbShinchakuJohoShutoku(No, False, SystemKubun.J, "1.0.0", False)
+        Assert.Equal("T03Error", offline.Rows(0)("ResultInfo"))
+        Assert.Contains("新着のお知らせ情報が取得できません。", CStr(offline.Rows(1)("ShinchakuData")))
+        File.WriteAllText(Path.Combine(data, "maintenance"), "ISF-IWS")
+        StartServer()
+        Dim maintenance As DataTable = renkei.gsbShinchakuJohoShutoku(No, False, SystemKubun.J, "1.0.0", False)
+        Assert.Equal("T03Error", maintenance.Rows(0)("ResultInfo"))
+        Assert.Contains("コード：ISF-IWS" & vbCrLf & "ご迷惑をお掛けしています。", CStr(maintenance.Rows(1)("ShinchakuData")))
+    End Sub
+End Class
