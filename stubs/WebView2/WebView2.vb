@@ -80,7 +80,8 @@ Namespace Global.Microsoft.Web.WebView2.WinForms
         Inherits Control
         Implements ISupportInitialize
 
-        Private ReadOnly _text As New TextBox With {.Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Both, .WordWrap = False, .Dock = DockStyle.Fill, .BackColor = Color.White}
+        ' A RichTextBox: Mono's TextBox sets its height back to its own (one line) when its handle is made, under Dock Fill.
+        Private ReadOnly _text As New RichTextBox With {.ReadOnly = True, .ScrollBars = RichTextBoxScrollBars.Both, .WordWrap = False, .Dock = DockStyle.Fill, .BackColor = Color.White}
         Private ReadOnly _actions As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .AutoSize = True}
         Private _source As Uri
         Private _html As String = ""

@@ -76,12 +76,14 @@ Public Class ReportsTests
         Assert.Matches("(?m)^\s*2\s.*2000000002", text)
     End Sub
 
-    ''' <summary>到達結果確認画面は、保存した T01_RESULT の画面 HTML から到達番号の注意書きを除き、保存ボタンを差し替えて表示する。閉じると一時ファイルを消す。</summary>
-    <Fact>
-    Public Sub ArrivalResultScreenShowsTheStoredPage()
+    ''' <summary>到達結果確認画面は、保存した T01_RESULT の画面 HTML から到達番号の注意書きを除き、保存ボタンがあれば差し替えて、画面いっぱいに表示する。閉じると一時ファイルを消す。</summary>
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub ArrivalResultScreenShowsTheStoredPage(withSaveButton As Boolean)
         Dim notice As String = "「到達番号」は、この後の取扱状況を照会する時などに必須となりますので、内容を確認の上、<strong>【印刷】</strong>ボタンにより印刷するか、メモに取るなどして、必ず控えるようにしてください。"
         Dim html As String = "<html><body><h1>到達結果</h1><p>到達番号：T2024050100001</p><p>" & notice & "</p>" &
-                             "<input type=""button"" value=""保存"" onClick=""return document.execCommand('SaveAs')""></body></html>"
+                             If(withSaveButton, "<input type=""button"" value=""保存"" onClick=""return document.execCommand('SaveAs')"">", "") & "</body></html>"
         Dim resultFile As String = Path.Combine(Path.GetTempPath(), "T01_RESULT_" & Guid.NewGuid().ToString("N") & ".xml")
         File.WriteAllText(resultFile, "<?xml version=""1.0"" encoding=""utf-8""?><Kekka><totatsuBango>T2024050100001</totatsuBango><gamenHtml>" &
                           Convert.ToBase64String(Text.Encoding.UTF8.GetBytes(html)) & "</gamenHtml></Kekka>")
@@ -95,10 +97,14 @@ Public Class ReportsTests
             Dim page As String = File.ReadAllText(shown)
             Assert.Contains("T2024050100001", page)
             Assert.DoesNotContain("必ず控える", page)
-            Assert.Contains("onClick=""saveHtml()""", page)
-            Assert.Contains("function saveHtml()", page)
+            Assert.Equal(withSaveButton, page.Contains("onClick=""saveHtml()"""))
+            Assert.Equal(withSaveButton, page.Contains("function saveHtml()"))
             Dim browser = screen.Controls.OfType(Of Microsoft.Web.WebView2.WinForms.WebView2)().Single()
             Assert.Equal(shown, browser.Source.LocalPath)
+            ' 表示欄は到達番号を持ち、ブラウザ欄の大半を占める（空白の画面にならない）
+            Dim view As TextBoxBase = browser.Controls.OfType(Of TextBoxBase)().Single()
+            Assert.Contains("T2024050100001", view.Text)
+            Assert.True(view.Height > browser.Height \ 2, $"表示欄の高さ {view.Height} / {browser.Height}")
             form.Close()
         End Using
         Assert.False(File.Exists(shown))
