@@ -351,6 +351,15 @@ Module Server
             End If
             files.Add(F(b, "FileMei"))
         Next
+        ' 取得した通知文書は受領済みになる（次の最新情報取得で受領確認日時が返る）
+        For Each no As String In Items(V(p, "tsuchiBunshoNo"))
+            Dim b As DataRow = Find("TsuuchiBunsho", "TsuuchiBunshoBangou", no)
+            If F(b, "JuryouKakuninJoutaiCode") = "1" Then Continue For
+            b("JuryouKakuninJoutaiCode") = "1"
+            b("JuryouKakuninJoutaiMei") = "受領済"
+            b("JuryouKakuninNichiji") = Stamp()
+        Next
+        Save()
         If files.Count = 1 Then Return SendFile(ctx, files(0))
         Return SendZip(ctx, "TsuuchiBunsho.zip", files.ToDictionary(Function(x) x, Function(x) FilePath(x)))
     End Function

@@ -24,7 +24,7 @@ Public Class OnlineTests
     Private ReadOnly renkei As New clsDenshiSeikyuRenkei
     Private server As Process
 
-    ''' <summary>利用者、お知らせ 3 件（全員向けの添付付き、利用者向けの作業依頼、提示期限切れ）、通信間隔、請求 1 件と通知文書 1 件。</summary>
+    ''' <summary>利用者、お知らせ 3 件（全員向けの添付付き、利用者向けの作業依頼、提示期限切れ）、通信間隔、令和6年5月分の請求 2 件（連合会到達・審査中、到達）と未受領の通知文書 1 件。</summary>
     Public Sub New()
         If Directory.Exists(clsConstPath.GCstrDataFolder) Then Directory.Delete(clsConstPath.GCstrDataFolder, True)
         Directory.CreateDirectory(clsConstPath.GCstrDataFolder)
@@ -50,6 +50,9 @@ Public Class OnlineTests
             <Seikyuu><ToutatsuBangou>20240510000001</ToutatsuBangou><ToutatsuNichiji>20240510100000</ToutatsuNichiji><UserId><%= UserId %></UserId>
                 <JigyoushoBangou><%= No %></JigyoushoBangou><SeikyuuNengetsu>202405</SeikyuuNengetsu><SeikyusakiCode>13</SeikyusakiCode>
                 <KihonStatusMei>連合会到達</KihonStatusMei><SubStatusMei>審査中</SubStatusMei></Seikyuu>
+            <Seikyuu><ToutatsuBangou>20240510000002</ToutatsuBangou><ToutatsuNichiji>20240510110000</ToutatsuNichiji><UserId><%= UserId %></UserId>
+                <JigyoushoBangou><%= No %></JigyoushoBangou><SeikyuuNengetsu>202405</SeikyuuNengetsu><SeikyusakiCode>13</SeikyusakiCode>
+                <KihonStatusMei>到達</KihonStatusMei></Seikyuu>
             <TsuuchiBunsho><TsuuchiBunshoBangou>T0001</TsuuchiBunshoBangou><JigyoushoBangou><%= No %></JigyoushoBangou><SeikyuuNengetsu>202405</SeikyuuNengetsu>
                 <SeikyusakiCode>13</SeikyusakiCode><ShoruiMei>支払決定額通知書</ShoruiMei><DataTypeMei>PDF</DataTypeMei><ShokuinHakkouNichiji>20240610090000</ShokuinHakkouNichiji>
                 <JuryouKakuninJoutaiCode>0</JuryouKakuninJoutaiCode><JuryouKakuninJoutaiMei>未受領</JuryouKakuninJoutaiMei><FileMei>tsuchi.pdf</FileMei></TsuuchiBunsho>
@@ -145,6 +148,90 @@ Public Class OnlineTests
         clsFile.gsbCreateFileEnc(local, bytes, "情報")
         Assert.NotEqual(bytes, File.ReadAllBytes(local))
         Assert.Equal(File.ReadAllBytes(Path.Combine(data, "files", "tenpu.txt")), clsFile.gfnReadBinaryFileEnc(local, "情報"))
+    End Sub
+
+    ''' <summary>開いたメッセージボックスに OK で答え、その文言を記録する。</summary>
+    Private NotInheritable Class Answerer
+        Implements IDisposable
+        Public ReadOnly Seen As New List(Of String)
+        Private ReadOnly _timer As New Timer With {.Interval = 50}
+
+        Public Sub New()
+            AddHandler _timer.Tick,
+                Sub()
+                    For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList()
+                        Seen.Add(CStr(f.GetType().GetField("msgbox_text", Flags).GetValue(f)))
+                        f.DialogResult = DialogResult.OK
+                    Next
+                End Sub
+            _timer.Start()
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            _timer.Dispose()
+        End Sub
+    End Class
+
+    ''' <summary>送信確認画面が保存するとおりの送信履歴（T01）。</summary>
+    Private Shared Sub SeedSent(totatsuNo As String, soshinNichiji As String)
+        Dim dst As New dstTransaction
+        Dim row = dst.T01.NewT01Row()
+        row.JigyoshoNo = No
+        row.SeikyuNengappi = clsDate.ConvertToWarekiString(New Date(2024, 5, 10), WarekiDateFormat.Numeric)
+        row.SoshinNichiji = soshinNichiji
+        row.SoshinKekka = "正常到達"
+        row.SeikyushoMeisaisho = "1件"
+        row.Seikyusaki = "東京都"
+        row.TotatsuNo = totatsuNo
+        row.UserId = UserId
+        dst.T01.AddT01Row(row)
+        Call New dstTransactionTableAdapters.clsT01TableAdapter().Update(dst.T01, ApplicationMode.StandAlone)
+    End Sub
+
+    <Fact>
+    Public Sub LatestStatusAndWithdrawalChangeTheHistory()
+        SeedSent("20240510000001", "20240510100000")
+        SeedSent("20240510000002", "20240510110000")
+        Using host As New frmChildFormBase("1.0.0")
+            Dim screen As New clsFormSoshinRirekiNew With {.LoginJigyoshoNo = No}
+            host.pnlHome.Controls.Add(screen)
+            host.Show()
+            Dim part = Function(name As String) screen.GetType().GetProperty(name, Flags).GetValue(screen)
+            Dim t01 = DirectCast(part("dstTransaction"), dstTransaction)
+            Dim status = Function(no As String) CStr(t01.T01.Select("TotatsuNo = '" & no & "'")(0)("SoshinKekka"))
+            Assert.Equal("令和06年05月", DirectCast(part("cmbSeikyuNengetsu"), ComboBox).Text)
+            Using a As New Answerer()
+                DirectCast(part("cmdSaishin"), Button).PerformClick()
+                Assert.Equal({"最新情報更新が正常に終了しました。"}, a.Seen.ToArray())
+            End Using
+            Assert.Equal("連合会到達" & vbCrLf & "審査中", status("20240510000001"))
+            Assert.Equal("到達", status("20240510000002"))
+            Assert.Equal("支払決定額通知書", t01.T04Tsuchi(0).ShoruiMei)
+            ' 取下げは「到達」の請求だけ：新しい順の先頭がそれ
+            Dim torisage = DirectCast(part("cmdTorisage"), Button)
+            Assert.True(torisage.Enabled)
+            Using a As New Answerer()
+                torisage.PerformClick()
+                Assert.Equal(2, a.Seen.Count)
+            End Using
+            Assert.Equal("削除済み", status("20240510000002"))
+            Assert.False(torisage.Enabled)
+        End Using
+        Dim stored As New dstTransaction
+        Call New dstTransactionTableAdapters.clsT01TableAdapter().FillBySearchKey(stored.T01, No)
+        Assert.Equal("削除済み", stored.T01.Select("TotatsuNo = '20240510000002'")(0)("SoshinKekka"))
+        Assert.Contains("<KihonStatusMei>削除済み</KihonStatusMei>", ServerState())
+    End Sub
+
+    <Fact>
+    Public Sub DocumentIsSavedAndMarkedReceived()
+        Dim doc As clsDenshiSeikyuRenkei.FileData = renkei.gfnTsuchiBunshoShutoku(No, False, "202405", "13", New List(Of String) From {"T0001"})
+        Dim saved As String = Path.Combine(data, "saved.pdf")
+        clsFile.gsbCreateFile(saved, doc.Data, "通知書類")
+        Assert.Equal("tsuchi.pdf", doc.Name)
+        Assert.Equal(File.ReadAllBytes(Path.Combine(data, "files", "tsuchi.pdf")), File.ReadAllBytes(saved))
+        Dim latest As DataSet = renkei.gfnSaishinJohoShutoku(No, False, "202405", "13", New List(Of String))
+        Assert.Equal("1", latest.Tables("TsuuchiBunshoJouhou").Rows(0)("JuryouKakuninJoutaiCode"))
     End Sub
 
     <Fact>
