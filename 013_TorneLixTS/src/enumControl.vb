@@ -35,7 +35,8 @@ End Enum
 Public Enum ServiceMode
     J = 1
     K = 2
-    J_Mukou = 3
+    ' 処遇改善画面（clsFormShoguKaizenBasic）が J の行を呼ぶ別名
+    J_Mukou = J
 End Enum
 
 ''' <summary>パス選択の対象（ラベルはメッセージに使う名称）</summary>

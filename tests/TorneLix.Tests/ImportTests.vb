@@ -1,0 +1,202 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Text
+Imports System.Windows.Forms
+Imports TorneLix.TS
+Imports Xunit
+
+''' <summary>
+''' 請求情報取込/送信：メイン画面（frmStandAloneForm）の左メニューから開いた取込画面で請求ファイルを取り込み、
+''' 検証を経て送信確認画面または取込エラーリストに至る。処遇改善情報は取込画面から開いて M03 に登録する。
+''' メッセージボックスと子画面は UI スレッドのタイマーで応答し、見たものを記録する。
+''' </summary>
+<Collection("TSDATA")>
+Public Class ImportTests
+    Implements IDisposable
+
+    Private Const No As String = "1310000001"
+    Private Const Flags As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance
+    Private ReadOnly _master As String = MasterTests.CreateSeededMaster()
+    Private ReadOnly _files As New List(Of String)
+    Private ReadOnly _main As frmStandAloneForm
+    Private ReadOnly _screen As clsFormTorikomiSoshin
+
+    ''' <summary>開いたメッセージボックスには OK で答え、子画面は中の部品を onChild に渡してから閉じる。</summary>
+    Private NotInheritable Class Driver
+        Implements IDisposable
+        Public ReadOnly Seen As New List(Of Object)
+        Private ReadOnly _done As New List(Of Form)
+        Private ReadOnly _timer As New Timer With {.Interval = 50}
+
+        Public Sub New(Optional onChild As Action(Of Control) = Nothing)
+            AddHandler _timer.Tick,
+                Sub()
+                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                        If _done.Contains(f) OrElse Not f.Visible Then Continue For
+                        If f.GetType().Name = "MessageBoxForm" Then
+                            _done.Add(f)
+                            Seen.Add(CStr(f.GetType().GetField("msgbox_text", Flags).GetValue(f)))
+                            f.DialogResult = DialogResult.OK
+                        ElseIf TypeOf f Is frmChildFormBase Then
+                            _done.Add(f)
+                            Dim panel As Control = DirectCast(f, frmChildFormBase).pnlHome.Controls(0)
+                            Seen.Add(panel)
+                            ' 子画面の操作は別のメッセージで行い、そこで開くダイアログにもタイマーが応答できるようにする
+                            f.BeginInvoke(New MethodInvoker(Sub()
+                                                                Try
+                                                                    If onChild IsNot Nothing Then onChild(panel)
+                                                                Catch ex As Exception
+                                                                    Seen.Add(ex)
+                                                                End Try
+                                                                f.Close()
+                                                            End Sub))
+                        End If
+                    Next
+                End Sub
+            _timer.Start()
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            _timer.Dispose()
+        End Sub
+    End Class
+
+    Private Shared Function Part(Of T)(owner As Object, name As String) As T
+        Dim p As PropertyInfo = owner.GetType().GetProperty(name, Flags)
+        Return DirectCast(If(p IsNot Nothing, p.GetValue(owner), owner.GetType().GetField(name, Flags).GetValue(owner)), T)
+    End Function
+
+    Public Sub New()
+        If Directory.Exists(clsConstPath.GCstrDataFolder) Then Directory.Delete(clsConstPath.GCstrDataFolder, True)
+        clsTanisuhyoMaster.SetTanisuhyoMasterFilePath(_master)
+        clsTanisuhyoMaster.ClearAllCache()
+        Dim dst As New dstMaster
+        Dim row As dstMaster.M01Row = dst.M01.NewM01Row()
+        row(dst.M01.JigyoshoNoColumn) = No
+        row.Password = "pass1234"
+        row.MeishoKanji = "テスト事業所"
+        dst.M01.AddM01Row(row)
+        Call New dstMasterTableAdapters.clsM01TableAdapter().Update(dst.M01, True)
+        clsTSLoginData.LoginJigyoshoNo = No
+
+        ' メイン画面を開き、左メニューの「請求情報取込/送信」で取込画面に切り替える
+        _main = New frmStandAloneForm()
+        Using New Driver()
+            _main.Show()
+        End Using
+        Part(Of Button)(Part(Of Object)(_main, "clsFormLeftMenu"), "cmdTorikomiSoshin").PerformClick()
+        _screen = Part(Of clsFormTorikomiSoshin)(_main, "pFormTorikomiSoshin")
+        Assert.True(_screen.Visible)
+        Part(Of TextBox)(_screen, "txtSeikyuYear").Text = "6"
+        Part(Of TextBox)(_screen, "txtSeikyuMonth").Text = "5"
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _main.Dispose()
+        clsTanisuhyoMaster.ClearAllCache()
+        File.Delete(_master)
+        For Each f As String In _files : File.Delete(f) : Next
+    End Sub
+
+    ''' <summary>項目数 n のデータレコード（先頭8項目は共通、以降は values で上書き）</summary>
+    Private Shared Function Rec(n As Integer, id As String, kind As String, Optional jukyusha As String = "",
+                                Optional values As Dictionary(Of Integer, String) = Nothing) As String
+        Dim f(n - 1) As String
+        For i As Integer = 0 To n - 1 : f(i) = "" : Next
+        f(0) = "2" : f(2) = id : f(3) = kind : f(4) = "202404" : f(5) = "131016" : f(6) = No : f(7) = jukyusha
+        If values IsNot Nothing Then
+            For Each kv In values : f(kv.Key) = kv.Value : Next
+        End If
+        Return String.Join(",", f)
+    End Function
+
+    ''' <summary>請求書・明細書情報（J11）の取込ファイルを Shift_JIS で書き、取込画面の1つ目のファイル欄に指定する。</summary>
+    Private Sub SelectSeikyushoFile(Optional recordCount As Integer = 3)
+        Dim records As String() = {Rec(20, "J111", "01"), Rec(20, "J111", "02", values:=New Dictionary(Of Integer, String) From {{8, "11"}}),
+                                   Rec(40, "J121", "01", "1234567890")}
+        Dim lines As New List(Of String) From {String.Format("1,1,0,{0},J11,0,{1},0,1,202405", recordCount, No)}
+        For i As Integer = 0 To records.Length - 1
+            lines.Add(records(i).Insert(2, CStr(i + 2)))
+        Next
+        lines.Add("3," & (records.Length + 2))
+        Dim path As String = IO.Path.GetTempFileName()
+        _files.Add(path)
+        File.WriteAllText(path, String.Join(vbCrLf, lines) & vbCrLf, Encoding.GetEncoding("Shift_JIS"))
+        Dim slot As clsSelectPath = Part(Of clsSelectPath)(Part(Of Object)(_screen, "ClsSelectWorkPath"), "ClsSelectPath1")
+        Assert.Equal(DataType.J11, slot.DataType)
+        slot.Checked = True
+        slot.Path = path
+    End Sub
+
+    Private Function Import() As Driver
+        Dim d As New Driver()
+        Using d
+            Part(Of Button)(_screen, "cmdTorikomi").PerformClick()
+        End Using
+        Return d
+    End Function
+
+    <Fact>
+    Public Sub WellFormedFileReachesTheConfirmationWithItsCounts()
+        SelectSeikyushoFile()
+        Dim seen = Import().Seen
+        Dim kakunin = Assert.IsType(Of clsFormSoshinKakunin)(Assert.Single(seen))
+        Assert.Equal("202405" & "01", kakunin.SoshinInfo.SeikyuDate)
+        Assert.Equal("13", kakunin.SoshinInfo.KokuhoRengokaiCode)
+        Dim grid As DataGridView = Part(Of DataGridView)(kakunin, "dgvDetails")
+        Dim counts = grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) r.Cells(1).Value & "=" & r.Cells(2).Value).ToArray()
+        Assert.Equal(kakunin.SoshinInfo.DataCountArray.Length, counts.Length)
+        Assert.Equal({"介護給付費等請求書情報=1", "介護給付費等明細書情報=1"}, counts)
+        Assert.Equal(64, kakunin.SoshinInfo.SeikyuFileArray(0).FileHash.Length)
+    End Sub
+
+    <Fact>
+    Public Sub BrokenFileReachesTheErrorListWithItsRowsAndNoSending()
+        SelectSeikyushoFile(recordCount:=5)
+        Dim seen = Import().Seen
+        Dim errorList = Assert.IsType(Of clsFormTorikomiError)(Assert.Single(seen))
+        Assert.Contains(errorList.DataSetError.Errors.Cast(Of dstError.ErrorsRow), Function(r) r.ErrorCode = "TS011")
+        Assert.True(Part(Of DataGridView)(errorList, "dgvDetailes").Rows.Count >= 1)
+        Assert.False(Part(Of Button)(errorList, "cmdSend").Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub EmptyMonthOrNoFileIsRefusedByTheScreen()
+        Part(Of TextBox)(_screen, "txtSeikyuMonth").Text = ""
+        SelectSeikyushoFile()
+        Assert.Equal({"請求年月を入力してください。"}, Import().Seen.ToArray())
+        Part(Of TextBox)(_screen, "txtSeikyuMonth").Text = "5"
+        Part(Of clsSelectPath)(Part(Of Object)(_screen, "ClsSelectWorkPath"), "ClsSelectPath1").Checked = False
+        Assert.Equal({"取込ファイルを選択してください。"}, Import().Seen.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub TreatmentImprovementRowIsAddedAndSavedToM03()
+        Dim detailShown As Boolean = False
+        Dim d As New Driver(
+            Sub(panel)
+                If TypeOf panel Is clsFormShoguKaizenBasic Then
+                    Dim basic = DirectCast(panel, clsFormShoguKaizenBasic)
+                    Assert.True(Part(Of Control)(basic, "ClsShoguKaizenJ").Visible)
+                    Assert.False(Part(Of Control)(basic, "ClsShoguKaizenK").Visible)
+                    Dim service = clsControl.gfnGetControls(Of clsServiceShurui)(Part(Of Control)(basic, "ClsShoguKaizenJ")).First(Function(s) Part(Of Button)(s, "cmdServiceDetail").Enabled)
+                    Part(Of Button)(service, "cmdServiceDetail").PerformClick()
+                ElseIf TypeOf panel Is clsFormShoguKaizenDetail Then
+                    detailShown = True
+                    Part(Of TextBox)(panel, "txtYear").Text = "22"
+                    Part(Of TextBox)(panel, "txtMonth").Text = "4"
+                    Part(Of ComboBox)(panel, "cmbSyoKaiJyoCarKbn").SelectedIndex = 0
+                    Part(Of Button)(panel, "cmdDetailAdd").PerformClick()
+                    Part(Of Button)(panel, "cmdRegister").PerformClick()
+                End If
+            End Sub)
+        Using d
+            Part(Of Button)(_screen, "cmdShoguKaizen").PerformClick()
+        End Using
+        Assert.True(detailShown, String.Join("|", d.Seen))
+        Dim dst As New dstMaster
+        Assert.True(1 = New dstMasterTableAdapters.clsM03TableAdapter().FillBySearchKey(dst.M03, No), String.Join("|", d.Seen))
+        Assert.Equal("201004", dst.M03(0).TekiyouKaishiNengetsu)
+    End Sub
+
+End Class
