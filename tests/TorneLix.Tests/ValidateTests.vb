@@ -10,6 +10,7 @@ Public Class ValidateTests
     Implements IDisposable
 
     Private Const JigyoshoNo As String = "1310000001"
+    <ThreadStatic> Private Shared _jigyoshoNo As String
     Private ReadOnly _master As String = MasterTests.CreateSeededMaster()
 
     Public Sub New()
@@ -27,7 +28,7 @@ Public Class ValidateTests
                                Optional values As Dictionary(Of Integer, String) = Nothing) As String
         Dim f(n - 1) As String
         For i As Integer = 0 To n - 1 : f(i) = "" : Next
-        f(0) = "2" : f(2) = id : f(3) = kind : f(4) = ym : f(5) = "131016" : f(6) = JigyoshoNo : f(7) = jukyusha
+        f(0) = "2" : f(2) = id : f(3) = kind : f(4) = ym : f(5) = "131016" : f(6) = If(_jigyoshoNo, JigyoshoNo) : f(7) = jukyusha
         If values IsNot Nothing Then
             For Each kv In values : f(kv.Key) = kv.Value : Next
         End If
@@ -36,9 +37,9 @@ Public Class ValidateTests
 
     ''' <summary>コントロール・データ・エンドレコードを付けて Shift_JIS で書き、取込チェックを通してエラー表を返す</summary>
     Friend Shared Function Validate(dataType As String, records As String(), Optional seikyuDate As String = "20240510",
-                                    Optional control As String = Nothing) As dstError.ErrorsDataTable
+                                    Optional control As String = Nothing, Optional jigyoshoNo As String = JigyoshoNo) As dstError.ErrorsDataTable
         Dim lines As New List(Of String)
-        lines.Add(If(control, String.Format("1,1,0,{0},{1},0,{2},0,1,{3}", records.Length, dataType, JigyoshoNo, seikyuDate.Substring(0, 6))))
+        lines.Add(If(control, String.Format("1,1,0,{0},{1},0,{2},0,1,{3}", records.Length, dataType, jigyoshoNo, seikyuDate.Substring(0, 6))))
         For i As Integer = 0 To records.Length - 1
             Dim f As String() = records(i).Split(","c)
             f(1) = CStr(i + 2)
@@ -50,7 +51,7 @@ Public Class ValidateTests
         Try
             clsProgress.FileWeights(dataType) = New clsProgress.clsValidateWeight(1, False)
             Dim validator As New clsValidateFile()
-            validator.gfnValidateFile(path, dataType, JigyoshoNo, seikyuDate, "13", clsCsv.gfnGetCSVFileData(path))
+            validator.gfnValidateFile(path, dataType, jigyoshoNo, seikyuDate, "13", clsCsv.gfnGetCSVFileData(path))
             Return validator.Errors
         Finally
             File.Delete(path)
@@ -86,5 +87,73 @@ Public Class ValidateTests
     Public Sub WrongCodeValueIsRefused()
         Dim errors = Validate("J11", Seikyusho(New Dictionary(Of Integer, String) From {{8, "99"}}))
         Assert.Contains(Rows(errors), Function(r) r.ErrorCode = "EA02" AndAlso r.ErrorJouhoShosai.Contains("「99」"))
+    End Sub
+    <Fact>
+    Public Sub UnclaimableMonthIsRefused()
+        ' 就労選択支援（48）は令和7年10月以降のサービス提供分から
+        Dim errors = Validate("J11", Seikyusho(New Dictionary(Of Integer, String) From {{8, "48"}}))
+        Assert.Contains(Rows(errors), Function(r) r.ErrorCode = "TS056" AndAlso r.ErrorNaiyo.Contains("令和7年09月以前") AndAlso r.TaishoHoho.Contains("令和7年10月以降"))
+    End Sub
+
+    <Fact>
+    Public Sub BusinessCheckRefusesSummaryWithoutDetail()
+        Dim records = Seikyusho().Concat({Rec(30, "J121", "04", "202404", "1234567890", New Dictionary(Of Integer, String) From {{8, "11"}})}).ToArray()
+        Dim errors = Validate("J11", records)
+        Assert.Contains(Rows(errors), Function(r) r.ErrorCode = "EE26" AndAlso r.ErrorJouhoShosai.Contains("「11」"))
+    End Sub
+
+    ''' <summary>基本情報（01）の項目数：請求書20、明細書40、計画20、上限額30、実績80</summary>
+    Private Shared Function BasicColumns(id As String) As Integer
+        Select Case id.Substring(1, 2)
+            Case "11", "21" : Return 20
+            Case "41", "42" : Return 30
+            Case "31", "32" : Return 20
+            Case "61" : Return 80
+            Case Else : Return 40
+        End Select
+    End Function
+
+    ''' <summary>取込画面が扱う各データ種別の、事業所区分に合う交換情報の最小ファイルが定義どおりに読めて通る</summary>
+    <Theory>
+    <InlineData("J11", "1", "J111,J121")>
+    <InlineData("J21", "4", "J211,J221")>
+    <InlineData("J31", "3", "J311,J312")>
+    <InlineData("J41", "1", "J411")>
+    <InlineData("J41", "1", "J421")>
+    <InlineData("J61", "1", "J611")>
+    <InlineData("K11", "5", "K111,K112,K121,K122")>
+    <InlineData("K21", "8", "K211,K221")>
+    <InlineData("K31", "7", "K311")>
+    <InlineData("K41", "5", "K411")>
+    <InlineData("K41", "5", "K421")>
+    <InlineData("K61", "5", "K611")>
+    <InlineData("L11", "6", "L111,L121")>
+    Public Sub EachDataTypePassesItsDefinition(dataType As String, kubun As String, ids As String)
+        _jigyoshoNo = "13" & kubun & "0000001"
+        Try
+            ' 上限額管理（x41/x42）の基本情報は上限額管理事業所番号（9項目目）と総費用額（14項目目）が必須、食事提供基準費用額（12項目目）は 202404 から 0 不可
+            Dim jogen As New Dictionary(Of Integer, String) From {{8, _jigyoshoNo}, {11, "1445"}, {13, "1000"}}
+            Dim records = ids.Split(","c).Select(Function(id) Rec(BasicColumns(id), id, "01", "202404", "1234567890", If(id(1) = "4"c, jogen, Nothing))).ToArray()
+            Dim errors = Validate(dataType, records, jigyoshoNo:=_jigyoshoNo)
+            Assert.True(errors.Count = 0, Codes(errors))
+        Finally
+            _jigyoshoNo = Nothing
+        End Try
+    End Sub
+    ''' <summary>定義の桁数・必須・コード表に反する項目は、定義が指すエラーコードで返る</summary>
+    <Theory>
+    <InlineData(7, "12345678901", "TS024")>
+    <InlineData(7, "", "TS025")>
+    <InlineData(9, "ｱｲｳ", "")>
+    <InlineData(9, "漢字", "TS021")>
+    Public Sub ColumnAgainstItsDefinition(column As Integer, value As String, code As String)
+        Dim records = Seikyusho()
+        records(2) = Rec(40, "J121", "01", "202404", "1234567890", New Dictionary(Of Integer, String) From {{column, value}})
+        Dim errors = Validate("J11", records)
+        If code = "" Then
+            Assert.True(errors.Count = 0, Codes(errors))
+        Else
+            Assert.Contains(Rows(errors), Function(r) r.ErrorCode = code AndAlso r.ErrorJouhoShosai.StartsWith("4行目 " & (column + 1) & "項目目"))
+        End If
     End Sub
 End Class
