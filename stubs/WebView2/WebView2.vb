@@ -149,8 +149,6 @@ Namespace Global.Microsoft.Web.WebView2.WinForms
                 AddHandler link.LinkClicked, Sub() action()
                 _actions.Controls.Add(link)
             Next
-            ' Mono は表示後の複数行 TextBox（Dock=Fill）を既定の 1 行の高さのまま残すので、改めて配置する
-            PerformLayout()
         End Sub
 
         Private Shared Function Attribute(attributes As String, name As String) As String
