@@ -74,6 +74,8 @@ Partial Public Class frmStandAloneForm
 
         ' InitializeComponent() 呼び出しの後で初期化を追加します。
 
+        ' Windows では ThreadException への追加はスレッドの処理（アプリケーションのもの）を置き換える。Mono は追加するだけなので、先に外す
+        GetType(Application).GetField("ThreadException", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)?.SetValue(Nothing, Nothing)
         AddHandler Application.ThreadException, AddressOf Application_ThreadException
         AddHandler clsXml.XmlException, AddressOf clsXml_XmlException
         '--------------------------------------------------------------
