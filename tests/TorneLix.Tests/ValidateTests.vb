@@ -37,7 +37,8 @@ Public Class ValidateTests
 
     ''' <summary>コントロール・データ・エンドレコードを付けて Shift_JIS で書き、取込チェックを通してエラー表を返す</summary>
     Friend Shared Function Validate(dataType As String, records As String(), Optional seikyuDate As String = "20240510",
-                                    Optional control As String = Nothing, Optional jigyoshoNo As String = JigyoshoNo) As dstError.ErrorsDataTable
+                                    Optional control As String = Nothing, Optional jigyoshoNo As String = JigyoshoNo,
+                                    Optional validator As clsValidateFile = Nothing) As dstError.ErrorsDataTable
         Dim lines As New List(Of String)
         lines.Add(If(control, String.Format("1,1,0,{0},{1},0,{2},0,1,{3}", records.Length, dataType, jigyoshoNo, seikyuDate.Substring(0, 6))))
         For i As Integer = 0 To records.Length - 1
@@ -50,7 +51,7 @@ Public Class ValidateTests
         File.WriteAllText(path, String.Join(vbCrLf, lines) & vbCrLf, Encoding.GetEncoding("Shift_JIS"))
         Try
             clsProgress.FileWeights(dataType) = New clsProgress.clsValidateWeight(1, False)
-            Dim validator As New clsValidateFile()
+            validator = If(validator, New clsValidateFile())
             validator.gfnValidateFile(path, dataType, jigyoshoNo, seikyuDate, "13", clsCsv.gfnGetCSVFileData(path))
             Return validator.Errors
         Finally
@@ -155,5 +156,16 @@ Public Class ValidateTests
         Else
             Assert.Contains(Rows(errors), Function(r) r.ErrorCode = code AndAlso r.ErrorJouhoShosai.StartsWith("4行目 " & (column + 1) & "項目目"))
         End If
+    End Sub
+    <Fact>
+    Public Sub CrossFileCheckWantsTheUpperLimitFile()
+        ' 指定事業所（17項目目）が自事業所の明細書は、上限額管理結果票（J41）のファイルと一緒に送る
+        Dim records = Seikyusho()
+        records(2) = Rec(40, "J121", "01", "202404", "1234567890", New Dictionary(Of Integer, String) From {{16, JigyoshoNo}})
+        Dim validator As New clsValidateFile()
+        Assert.True(Validate("J11", records, validator:=validator).Count = 0)
+        Dim files = {New clsSendData.FileInfo With {.FileType = DataType.J11}}
+        Assert.False(validator.gfnYoshikiCheck(files, JigyoshoNo))
+        Assert.Contains(Rows(validator.Errors), Function(r) r.ErrorCode = "PP20" AndAlso r.ErrorNaiyo.Contains("上限額管理結果"))
     End Sub
 End Class
