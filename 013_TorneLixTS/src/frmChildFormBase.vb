@@ -59,7 +59,9 @@ Public Class frmChildFormBase
             Me.MaximumSize = New System.Drawing.Size((Me.MaximumSize.Width - zh), Me.MaximumSize.Height)
             Me.MinimumSize = New System.Drawing.Size((Me.MinimumSize.Width - zh), Me.MinimumSize.Height)
             ' The designer sets CenterParent; switching to Manual keeps the shifted Location
-            ' below.
+            ' below. Mono centres only after Load, so the window is centred here first (on
+            ' Windows it already is, over its owner or, shown without one, the active window).
+            If Me.Owner Is Nothing Then Me.CenterToScreen() Else Me.CenterToParent()
             Me.StartPosition = FormStartPosition.Manual
             ' Moving right by half the width removed keeps the narrower window where the centred
             ' one was, e.g. 25 pixels for 50.
