@@ -113,10 +113,23 @@ Public Class OnlineTests
         Assert.Equal(New Integer() {30, 1440}, New Integer() {dst.T03Info(0).SeikyuKikannaiTsushinKankaku, dst.T03Info(0).SeikyuKikangaiTsushinKankaku})
         Assert.Equal(If(Today.Day <= 10, 30, 1440), renkei.gfnGetShinchakuTsuchinKankaku())
         Assert.Matches("^\d{14}$", renkei.gfnGetShinchakuSaishuShutokuNichiji(False, True))
-        ' 自動通信を切ると、次の自動取得は通信しない
+        ' 自動取得は、サーバーの通信間隔が前回の取得から過ぎるまで通信しない
+        Dim auto = Function() renkei.gsbShinchakuJohoShutoku(No, False, SystemKubun.J, "1.0.0", False).Rows(0)("ResultInfo")
+        Assert.Equal("MISHORI", auto())
+        Dim twoDaysAgo = Sub()
+                             Dim t03 As New dstTransaction
+                             Dim adapter As New dstTransactionTableAdapters.clsT03OshiraseTableAdapter()
+                             adapter.FillByJigyoshoNo(t03.T03Oshirase, No)
+                             t03.T03Oshirase(0).ComparSaishuShutokuNichiji = Now.AddDays(-2).ToString("yyyyMMddHHmmss")
+                             adapter.Update(t03.T03Oshirase)
+                         End Sub
+        twoDaysAgo()
+        Assert.IsType(Of DBNull)(auto())
+        ' 自動通信を切ると、間隔が過ぎていても通信しない
         renkei.gsbUpdateShinchakuJidoTsushin(False)
         Assert.False(renkei.gfnShinchakuIsJidoTsuchin())
-        Assert.Equal("MISHORI", renkei.gsbShinchakuJohoShutoku(No, False, SystemKubun.J, "1.0.0", False).Rows(0)("ResultInfo"))
+        twoDaysAgo()
+        Assert.Equal("MISHORI", auto())
     End Sub
 
     <Fact>
@@ -232,6 +245,29 @@ Public Class OnlineTests
         Assert.Equal(File.ReadAllBytes(Path.Combine(data, "files", "tsuchi.pdf")), File.ReadAllBytes(saved))
         Dim latest As DataSet = renkei.gfnSaishinJohoShutoku(No, False, "202405", "13", New List(Of String))
         Assert.Equal("1", latest.Tables("TsuuchiBunshoJouhou").Rows(0)("JuryouKakuninJoutaiCode"))
+    End Sub
+
+    <Fact>
+    Public Sub ConnectionErrorShowsOnlyTheMainMenusOwnMessage()
+        Dim dst As New dstMaster
+        Dim office As dstMaster.M01Row = dst.M01.NewM01Row()
+        office(dst.M01.JigyoshoNoColumn) = No
+        office.Password = "pass1234"
+        office.MeishoKanji = "テスト事業所"
+        dst.M01.AddM01Row(office)
+        Call New dstMasterTableAdapters.clsM01TableAdapter().Update(dst.M01, True)
+        ' アプリケーションの処理（My.Application が付けるもの）はメイン画面の処理に置き換わる
+        Dim applicationHandled As Boolean = False
+        AddHandler Application.ThreadException, Sub() applicationHandled = True
+        Using a As New Answerer(), main As New frmStandAloneForm()
+            main.Show()
+            StopServer()
+            Dim ex As New WebException("Error: ConnectFailure (Connection refused)", WebExceptionStatus.ConnectFailure)
+            GetType(Application).GetMethod("OnThreadException", BindingFlags.Static Or BindingFlags.Public).Invoke(Nothing, {ex})
+            Assert.Equal(1, a.Seen.Count)
+            Assert.Contains("S1CLM0015E", a.Seen(0))
+        End Using
+        Assert.False(applicationHandled)
     End Sub
 
     <Fact>
