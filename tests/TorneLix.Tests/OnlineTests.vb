@@ -17,10 +17,8 @@ Public Class OnlineTests
     Private Const No As String = "1310000001"
     Private Const UserId As String = "HJ1310000001"
     Private Const Flags As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance
-    Private Shared ReadOnly UrlField As FieldInfo = GetType(TorneLix.CM.clsConstNetwork).GetField("URL")
     Private ReadOnly bin As String = Path.GetDirectoryName(GetType(OnlineTests).Assembly.Location)
     Private ReadOnly data As String = Path.Combine(Environment.GetEnvironmentVariable("TEMP"), "online-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly oldUrl As String
     Private ReadOnly renkei As New clsDenshiSeikyuRenkei
     Private server As Process
 
@@ -28,7 +26,6 @@ Public Class OnlineTests
     Public Sub New()
         If Directory.Exists(clsConstPath.GCstrDataFolder) Then Directory.Delete(clsConstPath.GCstrDataFolder, True)
         Directory.CreateDirectory(clsConstPath.GCstrDataFolder)
-        oldUrl = TorneLix.CM.clsConstNetwork.URL
         Directory.CreateDirectory(Path.Combine(data, "files"))
         File.WriteAllText(Path.Combine(data, "files", "tenpu.txt"), "添付ファイルの中身です。" & vbCrLf)
         File.WriteAllBytes(Path.Combine(data, "files", "tsuchi.pdf"), Text.Encoding.ASCII.GetBytes("%PDF-1.4 通知文書"))
@@ -70,7 +67,10 @@ Public Class OnlineTests
         server = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" {1} ""{2}""", Path.Combine(bin, "BillingServer.exe"), port, data)) With {
             .UseShellExecute = False, .RedirectStandardOutput = True})
         server.StandardOutput.ReadLine() ' listening
-        UrlField.SetValue(Nothing, "http://127.0.0.1:" & port & "/Shinsei/main")
+        ' CM's and the main program's clsConstNetwork.URL are read once per process; they stay on 127.0.0.1 after the test, as the other tests expect
+        For Each t As Type In {GetType(TorneLix.CM.clsConstNetwork), GetType(clsConstNetwork)}
+            t.GetField("URL").SetValue(Nothing, "http://127.0.0.1:" & port & "/Shinsei/main")
+        Next
     End Sub
 
     Private Sub StopServer()
@@ -80,7 +80,6 @@ Public Class OnlineTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         StopServer()
-        UrlField.SetValue(Nothing, oldUrl)
         TorneLix.CM.clsSessionManager.ClearAllSession()
     End Sub
 
