@@ -465,9 +465,10 @@ Partial Public Class dstTanisuhyoMaster
             End Get
         End Property
 
+        '''<summary>マスタの SELECT に無い列。空 (加算なし) と読むと PA65 が回数のある明細すべてを警告するので、どのデータも持たない値を返す。</summary>
         Public ReadOnly Property houmonshien_add() As String
             Get
-                Return Value()
+                Return "-"
             End Get
         End Property
 

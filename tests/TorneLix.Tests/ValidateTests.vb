@@ -74,7 +74,8 @@ Public Class ValidateTests
 
     <Fact>
     Public Sub ValidFilePasses()
-        Dim errors = Validate("J11", Seikyusho())
+        ' 明細（03）は種の 111111（202404 は 263 単位）を 1 回：201810 以降の業務チェックが単位数表を引く
+        Dim errors = Validate("J11", Seikyusho().Concat({Rec(15, "J121", "03", "202404", "1234567890", New Dictionary(Of Integer, String) From {{8, "111111"}, {9, "263"}, {10, "1"}, {11, "263"}})}).ToArray())
         Assert.True(errors.Count = 0, Codes(errors))
     End Sub
 
