@@ -128,8 +128,8 @@ Public Class ImportTests
         slot.Path = path
     End Sub
 
-    Private Function Import() As Driver
-        Dim d As New Driver()
+    Private Function Import(Optional onChild As Action(Of Control) = Nothing) As Driver
+        Dim d As New Driver(onChild)
         Using d
             Part(Of Button)(_screen, "cmdTorikomi").PerformClick()
         End Using
@@ -151,13 +151,22 @@ Public Class ImportTests
     End Sub
 
     <Fact>
-    Public Sub BrokenFileReachesTheErrorListWithItsRowsAndNoSending()
+    Public Sub BrokenFileReachesTheErrorListWithItsRowsItsDetailAndNoSending()
         SelectSeikyushoFile(recordCount:=5)
-        Dim seen = Import().Seen
-        Dim errorList = Assert.IsType(Of clsFormTorikomiError)(Assert.Single(seen))
+        Dim seen = Import(
+            Sub(panel)
+                If Not TypeOf panel Is clsFormTorikomiError Then Return
+                ' 行ヘッダのダブルクリックで行を選び、エラー詳細表示を開く
+                Dim grid As DataGridView = Part(Of DataGridView)(panel, "dgvDetailes")
+                Dim r As Rectangle = grid.GetCellDisplayRectangle(-1, 0, False)
+                GetType(Control).GetMethod("OnMouseDoubleClick", Flags).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 2, r.X + 3, r.Y + 3, 0)})
+                Part(Of Button)(panel, "cmdSyosai").PerformClick()
+            End Sub).Seen
+        Dim errorList = Assert.IsType(Of clsFormTorikomiError)(seen(0))
         Assert.Contains(errorList.DataSetError.Errors.Cast(Of dstError.ErrorsRow), Function(r) r.ErrorCode = "TS011")
-        Assert.True(Part(Of DataGridView)(errorList, "dgvDetailes").Rows.Count >= 1)
         Assert.False(Part(Of Button)(errorList, "cmdSend").Enabled)
+        Dim detail = Assert.IsType(Of clsFormTorikomiErrorDetail)(seen(1))
+        Assert.Equal("TS011", Part(Of dstError)(detail, "DstError").Errors(0).ErrorCode)
     End Sub
 
     <Fact>
