@@ -78,6 +78,16 @@ Public Class ImportTests
         dst.M01.AddM01Row(row)
         Call New dstMasterTableAdapters.clsM01TableAdapter().Update(dst.M01, True)
         clsTSLoginData.LoginJigyoshoNo = No
+        ' 新着情報の取得先（clsConstNetwork.URL はプロセスで一度だけ NetworkInfo から読む）は 127.0.0.1 の空きポート
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        Dim network As New DataTable("ネットワーク情報")
+        network.Columns.Add("URL")
+        network.Columns.Add("SessionTime", GetType(Long))
+        network.Rows.Add("http://127.0.0.1:" & CType(l.LocalEndpoint, Net.IPEndPoint).Port & "/Shinsei/main", 1800000L)
+        l.Stop()
+        Call New DataSet("設定情報").Tables.Add(network)
+        clsXml.gsbWriteXmlEnc(Path.Combine(clsConstPath.GCstrDataFolder, "SETTING DATA", "NetworkInfo"), network)
 
         ' メイン画面を開き、左メニューの「請求情報取込/送信」で取込画面に切り替える
         _main = New frmStandAloneForm()
@@ -158,7 +168,7 @@ Public Class ImportTests
                 If Not TypeOf panel Is clsFormTorikomiError Then Return
                 ' 行ヘッダのダブルクリックで行を選び、エラー詳細表示を開く
                 Dim grid As DataGridView = Part(Of DataGridView)(panel, "dgvDetailes")
-                Dim r As Rectangle = grid.GetCellDisplayRectangle(-1, 0, False)
+                Dim r As System.Drawing.Rectangle = grid.GetCellDisplayRectangle(-1, 0, False)
                 GetType(Control).GetMethod("OnMouseDoubleClick", Flags).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 2, r.X + 3, r.Y + 3, 0)})
                 Part(Of Button)(panel, "cmdSyosai").PerformClick()
             End Sub).Seen
