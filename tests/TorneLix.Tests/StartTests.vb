@@ -48,6 +48,15 @@ Public Class StartTests
         Return DirectCast(owner.GetType().GetProperty(name, Flags).GetValue(owner), T)
     End Function
 
+    '''<summary>入力欄に値を入れ、欄を離れたときと同じくバインド先の行へ書く（名前, 値, 名前, 値, ...）。</summary>
+    Private Shared Sub Fill(master As Object, ParamArray nameValues As String())
+        For i As Integer = 0 To nameValues.Length - 1 Step 2
+            Dim box = Part(Of Control)(master, nameValues(i))
+            box.Text = nameValues(i + 1)
+            box.DataBindings("Text").WriteValue()
+        Next
+    End Sub
+
     Private Shared Sub SetVersion(value As String)
         Using k As RegistryKey = Registry.LocalMachine.CreateSubKey(KeyTS)
             If value Is Nothing Then k.DeleteValue("Version", False) Else k.SetValue("Version", value)
@@ -165,15 +174,9 @@ Public Class StartTests
             Using frm As New frmJigyoshoToroku()
                 frm.Show()
                 Dim master As Object = Part(Of Object)(Part(Of Object)(frm, "ClsFormJigyosho"), "clsMaster")
-                Dim values As New Dictionary(Of String, String) From {
-                    {"txtJigyoshoNo", No}, {"txtMeishoKanji", "テスト事業所"}, {"txtYubinBango", "1000001"},
-                    {"txtJushoKana", "ﾄｳｷｮｳﾄ"}, {"txtJushoKanji", "東京都"}, {"txtDenwa", "03-1234-5678"},
-                    {"txtDaihyoshaSimeiKana", "ﾃｽﾄ ﾀﾛｳ"}, {"txtDaihyoshaSimeiKanji", "テスト太郎"}, {"txtDaihyoshaShokumei", "代表"}}
-                For Each kv In values
-                    Dim box = Part(Of Control)(master, kv.Key)
-                    box.Text = kv.Value
-                    box.DataBindings("Text").WriteValue()
-                Next
+                Fill(master, "txtJigyoshoNo", No)
+                Fill(master, "txtMeishoKanji", "テスト事業所", "txtYubinBango", "1000001", "txtJushoKana", "ﾄｳｷｮｳﾄ", "txtJushoKanji", "東京都",
+                     "txtDenwa", "03-1234-5678", "txtDaihyoshaSimeiKana", "ﾃｽﾄ ﾀﾛｳ", "txtDaihyoshaSimeiKanji", "テスト太郎", "txtDaihyoshaShokumei", "代表")
                 Dim register = Part(Of Button)(master, "cmdRegisterBottom")
 
                 Using a As New Answerer(DialogResult.OK)
@@ -183,9 +186,7 @@ Public Class StartTests
                 End Using
                 Assert.Null(FindOffice(No))
 
-                Dim kana = Part(Of Control)(master, "txtMeishoKana")
-                kana.Text = "ﾃｽﾄｼﾞｷﾞｮｳｼｮ"
-                kana.DataBindings("Text").WriteValue()
+                Fill(master, "txtMeishoKana", "ﾃｽﾄｼﾞｷﾞｮｳｼｮ")
                 Using a As New Answerer(DialogResult.OK)
                     register.PerformClick()
                     Assert.Equal(2, a.Seen.Count)
@@ -233,6 +234,46 @@ Public Class StartTests
         Dim dst As New dstSetting
         Assert.Equal(1, New dstSettingTableAdapters.clsPathInfoTableAdapter().Fill(dst.PathInfo))
         Assert.Equal(csv, dst.PathInfo(0).Path1)
+    End Sub
+
+    <Fact>
+    Public Sub OfficeMaintenanceUpdatesThenDeletesTheOfficeWithItsRows()
+        Const No As String = "1310000005"
+        SeedOffice(No, "pass1234", "保守前")
+        Dim ms As New dstMaster
+        Dim m03 = ms.M03.NewM03Row()
+        m03("JigyoshoNo") = No : m03("ServiceShuruiCode") = "11" : m03("RegisterDate") = "20240401000000000"
+        m03("TekiyouKaishiNengetsu") = "202404" : m03("KoufuJyoutai") = "届出済"
+        ms.M03.AddM03Row(m03)
+        Call New dstMasterTableAdapters.clsM03TableAdapter().Update(ms.M03)
+        clsTSLoginData.LoginJigyoshoNo = No
+        Try
+            Using frm As New Form()
+                Dim jigyosho As New clsFormJigyosho With {.ButtonPosition = ButtonPosition.Right}
+                frm.Controls.Add(jigyosho)
+                frm.Show()
+                jigyosho.gsbInit()
+                Dim master As Object = Part(Of Object)(jigyosho, "clsMaster")
+                Fill(master, "txtMeishoKana", "ﾎｼｭｺﾞ", "txtMeishoKanji", "保守後", "txtYubinBango", "1000001", "txtJushoKana", "ﾄｳｷｮｳﾄ",
+                     "txtJushoKanji", "東京都", "txtDenwa", "03-1234-5678", "txtDaihyoshaSimeiKana", "ﾃｽﾄ ﾀﾛｳ", "txtDaihyoshaSimeiKanji", "テスト太郎",
+                     "txtDaihyoshaShokumei", "代表")
+                Using a As New Answerer(DialogResult.OK)
+                    Part(Of Button)(master, "cmdRegisterRight").PerformClick()
+                    Assert.Equal(2, a.Seen.Count)
+                End Using
+                Assert.Equal("保守後", FindOffice(No).MeishoKanji)
+
+                Using a As New Answerer(DialogResult.OK)
+                    Part(Of Button)(master, "cmdDeleteRight").PerformClick()
+                    Assert.Contains(No, a.Seen(0))
+                End Using
+            End Using
+            Assert.Null(FindOffice(No))
+            Assert.Equal(0, New dstMasterTableAdapters.clsM03TableAdapter().FillBySearchKey(ms.M03, No))
+        Finally
+            clsTSLoginData.LoginJigyoshoNo = String.Empty
+            DeleteOffice(No)
+        End Try
     End Sub
 
 End Class
