@@ -218,4 +218,25 @@ Public Class ImportTests
         Assert.Equal("201004", dst.M03(0).TekiyouKaishiNengetsu)
     End Sub
 
+    <Fact>
+    Public Sub MainMenuSwitchesScreensOpensTheHistoryAndLogsOut()
+        Dim menu As Object = Part(Of Object)(_main, "clsFormLeftMenu")
+        Dim screens As String() = {"pFormJigyosho", "pFormSettei", "pFormShinchaku", "pFormTorikomiSoshin"}
+        For Each pair In {({"cmdJigyosho2", "pFormJigyosho"}), ({"cmdFolderSettei", "pFormSettei"}), ({"cmdShinchaku", "pFormShinchaku"}), ({"cmdTorikomiSoshin", "pFormTorikomiSoshin"})}
+            Using New Driver()
+                Part(Of Button)(menu, pair(0)).PerformClick()
+            End Using
+            Assert.Equal({pair(1)}, screens.Where(Function(n) Part(Of Control)(_main, n).Visible).ToArray())
+        Next
+        Assert.Contains("請求情報取込/送信", _main.Text)
+        Using d As New Driver()
+            Part(Of Button)(menu, "cmdSoshinRireki").PerformClick()
+            Assert.IsType(Of clsFormSoshinRirekiNew)(Assert.Single(d.Seen))
+        End Using
+        Using New Driver()
+            Part(Of Button)(menu, "cmdSystemLogout").PerformClick()
+        End Using
+        Assert.False(_main.Visible)
+    End Sub
+
 End Class
