@@ -61,7 +61,7 @@ Public Class clsFormShoguKaizenBasic
         lblJgsNamJ.Text = Me.JigyoushoMeisho
 
         ' 現在日時の取得
-        Dim strToday As String = Now.ToString("yyyyMMdd")
+        Dim strToday As String = If(Now.ToString("yyyyMMdd") > "20120331", "20120331", Now.ToString("yyyyMMdd")) ' 元号欄は平成のため、上限(平成24年3月)を超える今日は上限とする
 
         ' 和暦年月設定
         txtYear.Text = clsDate.ConvertToWarekiYear(strToday)
@@ -237,7 +237,7 @@ Public Class clsFormShoguKaizenBasic
 
         If Me.txtYear.Text.Equals(String.Empty) OrElse Me.txtMonth.Text.Equals(String.Empty) Then
             ' 現在日時の取得
-            Dim strToday As String = Now.ToString("yyyyMMdd")
+            Dim strToday As String = If(Now.ToString("yyyyMMdd") > "20120331", "20120331", Now.ToString("yyyyMMdd")) ' 元号欄は平成のため、上限(平成24年3月)を超える今日は上限とする
 
             ' 和暦年月設定
             ''GAPS②の42-------------------2019/09/基準年月日範囲の拡張  CHANGE BEGIN

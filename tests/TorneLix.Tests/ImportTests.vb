@@ -58,6 +58,9 @@ Public Class ImportTests
 
         Public Sub Dispose() Implements IDisposable.Dispose
             _timer.Dispose()
+            ' 子画面の操作で起きた例外（失敗した Assert を含む）はテストの失敗にする
+            Dim ex As Exception = Seen.OfType(Of Exception).FirstOrDefault()
+            If ex IsNot Nothing Then Throw New InvalidOperationException("子画面の操作に失敗しました。", ex)
         End Sub
     End Class
 
@@ -200,6 +203,9 @@ Public Class ImportTests
                     Assert.False(Part(Of Control)(basic, "ClsShoguKaizenK").Visible)
                     Dim service = clsControl.gfnGetControls(Of clsServiceShurui)(Part(Of Control)(basic, "ClsShoguKaizenJ")).First(Function(s) Part(Of Button)(s, "cmdServiceDetail").Enabled)
                     Part(Of Button)(service, "cmdServiceDetail").PerformClick()
+                    ' 詳細を閉じると基準年月（平成24年3月）時点の状態を表示し直す
+                    Assert.Equal("24", Part(Of TextBox)(basic, "txtYear").Text)
+                    Assert.Equal(Mode.Ari, service.Mode)
                 ElseIf TypeOf panel Is clsFormShoguKaizenDetail Then
                     detailShown = True
                     Part(Of TextBox)(panel, "txtYear").Text = "22"
