@@ -98,6 +98,7 @@ Partial Class frmFormBase
         Me.KeyPreview = True
         Me.MainMenuStrip = Me.mnuMain
         Me.MaximizeBox = False
+        Me.MinimizeBox = False
         Me.Name = "frmFormBase"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.mnuMain.ResumeLayout(False)

@@ -276,4 +276,37 @@ Public Class StartTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub RegisteringAnAgentRefusesAnEmptyRequiredFieldThenSaves()
+        Dim m02 As New dstMaster
+        Dim adapter As New dstMasterTableAdapters.clsM02TableAdapter()
+        Try
+            Using frm As New frmDairininToroku()
+                frm.Show()
+                Dim master As Object = Part(Of Object)(Part(Of Object)(frm, "ClsFormDairinin"), "clsMaster")
+                Fill(master, "txtJushoKanji", "東京都", "txtDaihyoshaSimeiKanji", "代理太郎", "txtDaihyoshaShokumei", "代表")
+                Dim register = Part(Of Button)(master, "cmdRegisterRight")
+                Using a As New Answerer(DialogResult.OK)
+                    register.PerformClick()
+                    Assert.Equal(1, a.Seen.Count)
+                    Assert.Contains("名称(漢字)", a.Seen(0))
+                End Using
+                Assert.Equal(0, adapter.FillByKey(m02.M02))
+
+                Fill(master, "txtMeishoKanji", "テスト代理人")
+                Using a As New Answerer(DialogResult.OK)
+                    register.PerformClick()
+                    Assert.Equal(2, a.Seen.Count)
+                End Using
+            End Using
+            Assert.Equal(1, adapter.FillByKey(m02.M02))
+            Assert.Equal("テスト代理人", m02.M02(0)(m02.M02.MeishoKanjiColumn))
+        Finally
+            If adapter.FillByKey(m02.M02) > 0 Then
+                m02.M02(0).Delete()
+                adapter.Update(m02.M02)
+            End If
+        End Try
+    End Sub
+
 End Class
