@@ -157,6 +157,8 @@ Public Class frmFormBase
                 Me.lblStatusText.Text = strCaption & "を起動します"
             ElseIf TypeOf sender Is clsButtonMenu AndAlso CType(sender, clsButtonMenu).MenuMode = MenuMode.SystemLogout Then
                 Me.lblStatusText.Text = "ログアウトします"
+            ElseIf TypeOf sender Is clsButtonBase AndAlso CType(sender, clsButtonBase).Text = "参照" Then
+                Me.lblStatusText.Text = strCaption & "の参照を行います"
             Else
                 Me.lblStatusText.Text = strCaption
             End If
