@@ -48,6 +48,16 @@ Public Class StartTests
         Return DirectCast(owner.GetType().GetProperty(name, Flags).GetValue(owner), T)
     End Function
 
+    '''<summary>旧版（Version1.0）の事業所ファイル：暗号化されていない M01_番号.xml を、アダプタと同じ名前で書く。</summary>
+    Private NotInheritable Class OldM01Writer
+        Inherits dstMasterTableAdapters.clsM01TableAdapter
+        Public Sub Write(table As dstMaster.M01DataTable, no As String)
+            ConvertNameForXmlFile(table)
+            clsXml.gsbWriteXml(String.Format(clsConstPath.GCstrJigyoshoFile, no), table)
+            RestoreNameForProgram(table)
+        End Sub
+    End Class
+
     '''<summary>入力欄に値を入れ、欄を離れたときと同じくバインド先の行へ書く（名前, 値, 名前, 値, ...）。</summary>
     Private Shared Sub Fill(master As Object, ParamArray nameValues As String())
         For i As Integer = 0 To nameValues.Length - 1 Step 2
@@ -110,11 +120,24 @@ Public Class StartTests
 
     <Fact>
     Public Sub StartupReachesOfficeSelectionAndLogsTheConversions()
+        ' パスワードのない旧版の事業所ファイルは、起動時の変換 C001 でパスワード "0000" を得て暗号化される
+        Const Old As String = "1310000006"
+        Dim oldDst As New dstMaster
+        Dim oldRow As dstMaster.M01Row = oldDst.M01.NewM01Row()
+        oldRow(oldDst.M01.JigyoshoNoColumn) = Old
+        oldRow.MeishoKanji = "旧版事業所"
+        oldDst.M01.AddM01Row(oldRow)
+        Call New OldM01Writer().Write(oldDst.M01, Old)
+
         Dim appType As Type = GetType(frmFormBase).Assembly.GetType("TorneLix.TS.My.MyApplication")
         Dim app As Object = Activator.CreateInstance(appType, True)
-        Using New Answerer(DialogResult.OK)
+        Using a As New Answerer(DialogResult.OK)
             Assert.False(RunStartup(app).Cancel)
+            Assert.Equal(1, a.Seen.Count)
         End Using
+        Assert.Equal("0000", FindOffice(Old).Password)
+        Assert.False(IO.File.Exists(String.Format(clsConstPath.GCstrJigyoshoFile, Old)))
+        DeleteOffice(Old)
         appType.GetMethod("OnCreateMainForm", Flags).Invoke(app, Nothing)
         Assert.IsType(Of frmJigyoshoSentaku)(appType.GetProperty("MainForm", Flags).GetValue(app))
 
