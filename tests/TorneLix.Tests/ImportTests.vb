@@ -245,4 +245,20 @@ Public Class ImportTests
         Assert.False(_main.Visible)
     End Sub
 
+    <Fact>
+    Public Sub AgentModeNeedsAnAgentAndShowsIt()
+        Using screen As New clsFormTorikomiSoshin With {.DairininMode = True}
+            Dim ex = Assert.Throws(Of clsOpenFormException)(Sub() screen.gsbInit())
+            Assert.Equal("代理人情報保守", ex.FormName)
+            Dim dst As New dstMaster
+            Dim row As DataRow = dst.M02.NewRow()
+            row("MeishoKanji") = "テスト代理人"
+            dst.M02.Rows.Add(row)
+            Call New dstMasterTableAdapters.clsM02TableAdapter().Update(dst.M02)
+            screen.gsbInit()
+            Assert.Equal("テスト代理人", Part(Of Label)(screen, "lblDairininName").Text)
+            Assert.True(Part(Of Control)(screen, "pnlDairinin").Visible)
+        End Using
+    End Sub
+
 End Class
