@@ -146,7 +146,7 @@ Public Class clsDownloadLogic
                 Return False
             End If
         Next ii
-        Return True
+        Return Not isErrOrCancell
     End Function
 
     ''' <summary>
@@ -308,6 +308,7 @@ Public Class clsDownloadLogic
             End Try
         Finally
             isFileSaving = False
+            isBusy = False
         End Try
     End Sub
 

@@ -2081,9 +2081,9 @@ Module UpdateHelpers
 
         End Select
 
-        strRunningPath = My.Application.Info.DirectoryPath.Replace("/", "")
+        strRunningPath = My.Application.Info.DirectoryPath.Replace("/", "\")
 
-        If Array.IndexOf(Array.ConvertAll(arrInstallPath, Function(p) p.Replace("/", "")), strRunningPath) = -1 Then
+        If Array.IndexOf(Array.ConvertAll(arrInstallPath, Function(p) p.Replace("/", "\")), strRunningPath) = -1 Then
 
             MsgBox("現在起動中の" & UpdateManager.SystemName & "は、インストール先のフォルダから移動されている可能性があるため、アップデートを行うことができません。", MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical, "注意")
             blnResult = False

@@ -1,0 +1,194 @@
+Imports System.IO
+Imports System.Net
+Imports System.Reflection
+Imports System.Security.Cryptography
+Imports System.Text
+Imports System.Threading
+Imports System.Windows.Forms
+
+''' <summary>
+''' Shared by the Cm*/Update* tests: the installed layout around the runner (tests/run), the
+''' program's NetworkInfo pointing at a billing-server listener on 127.0.0.1, and a driver that
+''' answers the dialogs the code shows.
+''' </summary>
+Public Class CmTestSupport
+
+    Public Class Reply
+        Public ContentType As String = "text/xml; charset=UTF-8"
+        Public Body As Byte()
+        Public Disposition As String
+    End Class
+
+    ''' <summary>Answers one request (form or query fields); the default answers 0001.</summary>
+    Public Shared Handler As Func(Of Dictionary(Of String, String), Reply)
+    Public Shared ReadOnly Requests As New List(Of Dictionary(Of String, String))
+    Public Shared ReadOnly Port As Integer
+    Public Shared ReadOnly AppDir As String
+    Private Shared ReadOnly listener As New HttpListener
+
+    Shared Sub New()
+        AppDir = Directory.GetParent(Application.ExecutablePath).Parent.FullName
+        Dim probe As New Sockets.TcpListener(IPAddress.Loopback, 0)
+        probe.Start()
+        Port = DirectCast(probe.LocalEndpoint, IPEndPoint).Port
+        probe.Stop()
+        listener.Prefixes.Add("http://127.0.0.1:" & Port & "/")
+        listener.Start()
+        Dim t As New Thread(AddressOf Serve) With {.IsBackground = True}
+        t.Start()
+        WriteNetworkInfo(BaseUrl & "Shinsei/main", 1800000)
+    End Sub
+
+    Public Shared ReadOnly Property BaseUrl As String
+        Get
+            Return "http://127.0.0.1:" & Port & "/"
+        End Get
+    End Property
+
+    ''' <summary>Resets the server's handler and request log for one test.</summary>
+    Public Shared Sub Reset(handler As Func(Of Dictionary(Of String, String), Reply))
+        CmTestSupport.Handler = handler
+        SyncLock Requests
+            Requests.Clear()
+        End SyncLock
+    End Sub
+
+    Public Shared Function Xml(body As String) As Reply
+        Return New Reply With {.Body = Encoding.UTF8.GetBytes("<?xml version=""1.0"" encoding=""UTF-8""?><Response>" & body & "</Response>")}
+    End Function
+
+    Public Shared Function Kekka(code As String, Optional messageId As String = "", Optional naiyou As String = "") As String
+        Return "<ShoriKekkaJouhou><KekkaCode>" & code & "</KekkaCode><MessageId>" & messageId & "</MessageId><MessageNaiyou>" & naiyou & "</MessageNaiyou></ShoriKekkaJouhou>"
+    End Function
+
+    Private Shared Sub Serve()
+        Do
+            Dim ctx As HttpListenerContext = listener.GetContext()
+            Try
+                Dim query As String = ctx.Request.Url.Query.TrimStart("?"c)
+                If ctx.Request.HttpMethod = "POST" Then
+                    Using r As New StreamReader(ctx.Request.InputStream)
+                        query = r.ReadToEnd()
+                    End Using
+                End If
+                Dim form As New Dictionary(Of String, String)
+                form("path") = ctx.Request.Url.AbsolutePath
+                Dim parsed = Web.HttpUtility.ParseQueryString(query, Encoding.UTF8)
+                For Each key As String In parsed.AllKeys
+                    form(key) = parsed(key)
+                Next
+                SyncLock Requests
+                    Requests.Add(form)
+                End SyncLock
+                Dim rep As Reply = If(Handler Is Nothing, Xml(Kekka("0001")), Handler(form))
+                ctx.Response.ContentType = rep.ContentType
+                If rep.Disposition IsNot Nothing Then ctx.Response.AddHeader("Content-Disposition", rep.Disposition)
+                ctx.Response.OutputStream.Write(rep.Body, 0, rep.Body.Length)
+            Catch ex As Exception
+            End Try
+            Try
+                ctx.Response.Close()
+            Catch ex As Exception
+            End Try
+        Loop
+    End Sub
+
+    ''' <summary>Writes TSDATA/SETTING DATA/NetworkInfo as the program reads it (encrypted XML).</summary>
+    Private Shared Sub WriteNetworkInfo(url As String, sessionTime As Long)
+        Dim folder As String = Path.Combine(AppDir, "TSDATA", "SETTING DATA")
+        Directory.CreateDirectory(folder)
+        Dim ds As New TorneLix.CM.dstSetting
+        ds.NetworkInfo.AddNetworkInfoRow(url, sessionTime)
+        ds.DataSetName = TorneLix.CM.clsConstFile.GCstrSettingDataRootName
+        ds.NetworkInfo.TableName = TorneLix.CM.clsConstFile.GCstrNetworkDataName
+        Dim plain As Byte() = Encoding.UTF8.GetBytes(ds.GetXml())
+        Dim key As Byte() = Encoding.UTF8.GetBytes(TorneLix.CM.clsConstFile.GCstrEncPassword)
+        Using aes As New RijndaelManaged()
+            aes.Key = Fit(key, aes.Key.Length)
+            aes.IV = Fit(key, aes.IV.Length)
+            File.WriteAllBytes(Path.Combine(folder, "NetworkInfo"), aes.CreateEncryptor().TransformFinalBlock(plain, 0, plain.Length))
+        End Using
+    End Sub
+
+    Private Shared Function Fit(bytes As Byte(), size As Integer) As Byte()
+        Dim result(size - 1) As Byte
+        For i As Integer = 0 To bytes.Length - 1
+            result(i Mod size) = result(i Mod size) Xor bytes(i)
+        Next
+        Return result
+    End Function
+
+    Private Shared uiControl As Control
+    Private Shared currentAnswer As Action(Of Form, String)
+    Private Shared ReadOnly handled As New HashSet(Of Form)
+
+    ''' <summary>
+    ''' One UI thread for the whole run (Mono's WinForms keeps to one): a message loop with a timer
+    ''' that hands each modal dialog that opens to the current answer.
+    ''' </summary>
+    Private Shared Sub StartUiThread()
+        Dim ready As New ManualResetEvent(False)
+        Dim th As New Thread(
+            Sub()
+                uiControl = New Control()
+                uiControl.CreateControl()
+                Dim h As IntPtr = uiControl.Handle
+                Dim timer As New Windows.Forms.Timer With {.Interval = 100}
+                AddHandler timer.Tick,
+                    Sub()
+                        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                            If f.Visible AndAlso f.Modal AndAlso Not handled.Contains(f) AndAlso IsTop(f) AndAlso currentAnswer IsNot Nothing Then
+                                handled.Add(f)
+                                currentAnswer(f, MessageText(f))
+                            End If
+                        Next
+                    End Sub
+                timer.Start()
+                ready.Set()
+                Application.Run()
+            End Sub) With {.IsBackground = True}
+        th.SetApartmentState(ApartmentState.STA)
+        th.Start()
+        ready.WaitOne()
+    End Sub
+
+    ''' <summary>
+    ''' Runs body on the UI thread while answer handles each modal dialog that opens (message boxes
+    ''' arrive with their text). Returns body's result.
+    ''' </summary>
+    Public Shared Function RunUi(Of T)(body As Func(Of T), answer As Action(Of Form, String)) As T
+        If uiControl Is Nothing Then StartUiThread()
+        Dim result As T
+        Dim failure As Exception = Nothing
+        Dim ar As IAsyncResult = uiControl.BeginInvoke(New MethodInvoker(
+            Sub()
+                handled.Clear()
+                currentAnswer = answer
+                Try
+                    result = body()
+                Catch ex As Exception
+                    failure = ex
+                End Try
+                currentAnswer = Nothing
+            End Sub))
+        If Not ar.AsyncWaitHandle.WaitOne(60000) Then Throw New TimeoutException("UI did not finish")
+        If failure IsNot Nothing Then Throw New Exception("UI thread failed", failure)
+        Return result
+    End Function
+
+    Private Shared Function IsTop(f As Form) As Boolean
+        ' The last opened modal form is the one waiting for input.
+        Return Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso x.Modal).LastOrDefault() Is f
+    End Function
+
+    Private Shared Function MessageText(f As Form) As String
+        Dim field As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+        Return If(field Is Nothing, f.Text, CStr(field.GetValue(f)))
+    End Function
+
+    ''' <summary>Clicks the named button of a designer form.</summary>
+    Public Shared Sub Click(f As Form, name As String)
+        DirectCast(f.Controls.Find(name, True)(0), Button).PerformClick()
+    End Sub
+
+End Class
