@@ -133,13 +133,22 @@ Public Class CmTestSupport
                 uiControl = New Control()
                 uiControl.CreateControl()
                 Dim h As IntPtr = uiControl.Handle
+                ' Mono's WindowsFormsSynchronizationContext posts (BackgroundWorker completions) to one
+                ' static control, made on whichever thread touched the type first: make it this one.
+                SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+                Dim field As FieldInfo = GetType(WindowsFormsSynchronizationContext).GetField("invoke_control", BindingFlags.Static Or BindingFlags.NonPublic)
+                If field IsNot Nothing Then field.SetValue(Nothing, uiControl)
                 Dim timer As New Windows.Forms.Timer With {.Interval = 100}
                 AddHandler timer.Tick,
                     Sub()
                         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                             If f.Visible AndAlso f.Modal AndAlso Not handled.Contains(f) AndAlso IsTop(f) AndAlso currentAnswer IsNot Nothing Then
                                 handled.Add(f)
-                                currentAnswer(f, MessageText(f))
+                                Try
+                                    currentAnswer(f, MessageText(f))
+                                Catch ex As Exception
+                                    f.Close()
+                                End Try
                             End If
                         Next
                     End Sub
@@ -171,7 +180,7 @@ Public Class CmTestSupport
                 End Try
                 currentAnswer = Nothing
             End Sub))
-        If Not ar.AsyncWaitHandle.WaitOne(60000) Then Throw New TimeoutException("UI did not finish")
+        If Not ar.AsyncWaitHandle.WaitOne(60000) Then Throw New TimeoutException("UI did not finish: " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(f) f.GetType().Name & "/" & f.Visible)) & " requests=" & Requests.Count)
         If failure IsNot Nothing Then Throw New Exception("UI thread failed", failure)
         Return result
     End Function

@@ -131,10 +131,16 @@ Public Class CmTests
     Public Sub UpdateCheckRoundTrip()
         CmTestSupport.Reset(Function(q) CmTestSupport.Xml(CmTestSupport.Kekka("0001") & "<UpdateHanteiJouhou><UpdateHanteiKubun>01</UpdateHanteiKubun></UpdateHanteiJouhou>"))
         Dim resp As DataSet = Nothing
+        Dim messages As New List(Of String)
         Dim ok = CmTestSupport.RunUi(
             Function() New clsCmUketsukeRenkei().gfnUpdateKakunin("4", "1.0.0", "10.0", "2026/01/01 00:00:00", "", "", New List(Of String) From {"131016"},
                                                                  New List(Of String) From {"20260101"}, New List(Of String) From {"1310000001", "1310000002"}, 0, resp),
-            Sub(f, text) Assert.IsType(Of frmCommunicate)(f))
+            Sub(f, text)
+                If TypeOf f Is frmCommunicate Then Exit Sub
+                messages.Add(text)
+                f.DialogResult = DialogResult.OK
+            End Sub)
+        Assert.Empty(messages)
         Assert.True(ok)
         Assert.Equal("01", resp.Tables("UpdateHanteiJouhou").Rows(0)("UpdateHanteiKubun"))
         Dim sent = CmTestSupport.Requests.Single()
