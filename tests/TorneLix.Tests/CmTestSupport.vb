@@ -1,14 +1,13 @@
 Imports System.IO
 Imports System.Net
 Imports System.Reflection
-Imports System.Security.Cryptography
 Imports System.Text
 Imports System.Threading
 Imports System.Windows.Forms
 
 ''' <summary>
 ''' Shared by the Cm*/Update* tests: the installed layout around the runner (tests/run), the
-''' program's NetworkInfo pointing at a billing-server listener on 127.0.0.1, and a driver that
+''' program's server URL pointed at a billing-server listener on 127.0.0.1, and a driver that
 ''' answers the dialogs the code shows.
 ''' </summary>
 Public Class CmTestSupport
@@ -36,7 +35,6 @@ Public Class CmTestSupport
         listener.Start()
         Dim t As New Thread(AddressOf Serve) With {.IsBackground = True}
         t.Start()
-        WriteNetworkInfo(BaseUrl & "Shinsei/main", 1800000)
     End Sub
 
     Public Shared ReadOnly Property BaseUrl As String
@@ -45,12 +43,25 @@ Public Class CmTestSupport
         End Get
     End Property
 
-    ''' <summary>Resets the server's handler and request log for one test.</summary>
+    Private Shared ReadOnly UrlField As FieldInfo = GetType(TorneLix.CM.clsConstNetwork).GetField("URL")
+    Private Shared savedUrl As String
+
+    ''' <summary>
+    ''' Points the program's server URL (clsConstNetwork.URL, read once from NetworkInfo) at the
+    ''' listener and resets its handler and request log for one test; Restore puts the URL back.
+    ''' </summary>
     Public Shared Sub Reset(handler As Func(Of Dictionary(Of String, String), Reply))
+        If savedUrl Is Nothing Then savedUrl = CStr(UrlField.GetValue(Nothing))
+        UrlField.SetValue(Nothing, BaseUrl & "Shinsei/main")
         CmTestSupport.Handler = handler
         SyncLock Requests
             Requests.Clear()
         End SyncLock
+    End Sub
+
+    Public Shared Sub Restore()
+        If savedUrl IsNot Nothing Then UrlField.SetValue(Nothing, savedUrl)
+        savedUrl = Nothing
     End Sub
 
     Public Shared Function Xml(body As String) As Reply
@@ -92,31 +103,6 @@ Public Class CmTestSupport
             End Try
         Loop
     End Sub
-
-    ''' <summary>Writes TSDATA/SETTING DATA/NetworkInfo as the program reads it (encrypted XML).</summary>
-    Private Shared Sub WriteNetworkInfo(url As String, sessionTime As Long)
-        Dim folder As String = Path.Combine(AppDir, "TSDATA", "SETTING DATA")
-        Directory.CreateDirectory(folder)
-        Dim ds As New TorneLix.CM.dstSetting
-        ds.NetworkInfo.AddNetworkInfoRow(url, sessionTime)
-        ds.DataSetName = TorneLix.CM.clsConstFile.GCstrSettingDataRootName
-        ds.NetworkInfo.TableName = TorneLix.CM.clsConstFile.GCstrNetworkDataName
-        Dim plain As Byte() = Encoding.UTF8.GetBytes(ds.GetXml())
-        Dim key As Byte() = Encoding.UTF8.GetBytes(TorneLix.CM.clsConstFile.GCstrEncPassword)
-        Using aes As New RijndaelManaged()
-            aes.Key = Fit(key, aes.Key.Length)
-            aes.IV = Fit(key, aes.IV.Length)
-            File.WriteAllBytes(Path.Combine(folder, "NetworkInfo"), aes.CreateEncryptor().TransformFinalBlock(plain, 0, plain.Length))
-        End Using
-    End Sub
-
-    Private Shared Function Fit(bytes As Byte(), size As Integer) As Byte()
-        Dim result(size - 1) As Byte
-        For i As Integer = 0 To bytes.Length - 1
-            result(i Mod size) = result(i Mod size) Xor bytes(i)
-        Next
-        Return result
-    End Function
 
     Private Shared uiControl As Control
     Private Shared currentAnswer As Action(Of Form, String)

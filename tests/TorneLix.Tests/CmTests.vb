@@ -7,6 +7,11 @@ Imports Xunit
 ''' CM's jobs against a billing-server listener on 127.0.0.1: login, update check, asset download.
 ''' </summary>
 Public Class CmTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CmTestSupport.Restore()
+    End Sub
 
     Private Const User As String = "HJ1312345678"
 
