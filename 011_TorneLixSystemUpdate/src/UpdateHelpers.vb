@@ -1731,15 +1731,15 @@ Module UpdateHelpers
 
             'アプリケーションのパス　+　アプリケーション名
             psiFileProcess.FileName = _
-                UpdateManager.ResourcePath & UpdateManager.AutoUpdateFileName
+                (UpdateManager.ResourcePath & UpdateManager.AutoUpdateFileName).Replace("\", IO.Path.DirectorySeparatorChar)
 
             'アプリケーションの起動パラメータ
             psiFileProcess.Arguments = _
-                astrInstallInfoPass & " " & _
+                (astrInstallInfoPass & " " & _
                 astrAutoUpdateKbn & " " & _
                 astrAppExecuteDirectory & " " & _
                 astrResourcePass & " " & _
-                astrLogFilePass
+                astrLogFilePass).Replace("\", IO.Path.DirectorySeparatorChar)
 
             'プロセスの起動　　※管理者権限起動
             psiFileProcess.Verb = "RunAs"
@@ -1788,15 +1788,15 @@ Module UpdateHelpers
 
             'アプリケーションのパス　+　アプリケーション名
             psiFileProcess.FileName = _
-                UpdateManager.ResourcePath & UpdateManager.AutoUpdateFileName
+                (UpdateManager.ResourcePath & UpdateManager.AutoUpdateFileName).Replace("\", IO.Path.DirectorySeparatorChar)
 
             'アプリケーションの起動パラメータ
             psiFileProcess.Arguments = _
-                astrInstallInfoPass & " " & _
+                (astrInstallInfoPass & " " & _
                 astrAutoUpdateKbn & " " & _
                 astrAppExecuteDirectory & " " & _
                 astrResourcePass & " " & _
-                astrLogFilePass
+                astrLogFilePass).Replace("\", IO.Path.DirectorySeparatorChar)
 
             '実行するプロセスにスタートオブジェクトを割り当て
             pProcess.StartInfo = psiFileProcess

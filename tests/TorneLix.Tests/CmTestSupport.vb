@@ -59,6 +59,12 @@ Public Class CmTestSupport
         End SyncLock
     End Sub
 
+    ''' <summary>Points the program's server URL at another server (the stand-in) until Restore.</summary>
+    Public Shared Sub UseUrl(url As String)
+        If savedUrl Is Nothing Then savedUrl = CStr(UrlField.GetValue(Nothing))
+        UrlField.SetValue(Nothing, url)
+    End Sub
+
     Public Shared Sub Restore()
         If savedUrl IsNot Nothing Then UrlField.SetValue(Nothing, savedUrl)
         savedUrl = Nothing
