@@ -9,7 +9,7 @@ Public Class clsFormSoshinRireki : Inherits clsUserControlBase : Implements impF
     ''' </summary>
     Public Sub gsbInit() Implements impFormControl.gsbInit
         '事業所情報取得
-        If M01KeyViewTableAdapter.Fill(dstMaster.M01KeyView, False) = 0 Then
+        If M01KeyViewTableAdapter.Fill(dstMaster.M01KeyView, True) = 0 Then
             ' With no office on file the screen cannot open, and the error points the user to the
             ' office maintenance screen.
             Throw New clsOpenFormException(clsMessage.gfnGetErrorMessage(ErrorMessage.MSG051E, New String() {"事業所情報"}), "事業所情報保守")
@@ -96,7 +96,7 @@ Public Class clsFormSoshinRireki : Inherits clsUserControlBase : Implements impF
             dgvSoshinRireki.ColumnHeadersVisible = True
 
             '送信履歴を取得
-            If M01TableAdapter.FillByKey(dstMaster.M01, astrJigyoshoNo, False) = 1 Then
+            If M01TableAdapter.FillByKey(dstMaster.M01, astrJigyoshoNo, True) = 1 Then
                 T01TableAdapter.FillBySearchKey(dstTransaction.T01, astrJigyoshoNo)
             Else
                 ' The office did not load as exactly one row, so the office list and the screen

@@ -1,0 +1,216 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports TorneLix.TS
+Imports Xunit
+
+''' <summary>
+''' 連携モード（ApplicationMode.Seamless）で他のプログラムが使う SeamlessUtility の呼び出しと frmForm* の画面。
+''' 請求受付サーバーの代わり（stubs/BillingServer）は 127.0.0.1 の空きポートで一度だけ起動し、NetworkInfo をそこへ向ける。
+''' </summary>
+<Collection("TSDATA")>
+Public Class SeamlessTests
+
+    Private Const JigyoshoNo As String = "1310000001"
+    Private Const UserId As String = "HJ1310000001"
+    Private Shared ReadOnly ServerData As String = Path.Combine(Environment.GetEnvironmentVariable("TEMP"), "seamless-" & Guid.NewGuid().ToString("N"))
+    Private Shared ReadOnly Server As Process = StartServer()
+
+    ''' <summary>利用者・新しい版・通信間隔・請求 3 件（月別）・通知文書 1 件を持つサーバーを起動し、NetworkInfo をそこへ向ける。</summary>
+    Private Shared Function StartServer() As Process
+        Directory.CreateDirectory(Path.Combine(ServerData, "files"))
+        File.WriteAllText(Path.Combine(ServerData, "files", "shiharai.pdf"), "%PDF-1.4 支払決定額通知書")
+        Dim seikyuu = Function(no As String, month As String) "<Seikyuu><ToutatsuBangou>" & no & "</ToutatsuBangou><ToutatsuNichiji>" & month & "10090000</ToutatsuNichiji>" &
+            "<UserId>" & UserId & "</UserId><JigyoushoBangou>" & JigyoshoNo & "</JigyoushoBangou><SeikyuuNengetsu>" & month & "</SeikyuuNengetsu>" &
+            "<SeikyusakiCode>13</SeikyusakiCode><KihonStatusMei>到達</KihonStatusMei><SubStatusMei>-</SubStatusMei></Seikyuu>"
+        File.WriteAllText(Path.Combine(ServerData, "state.xml"), "<BillingServer><User><UserId>" & UserId & "</UserId><Password>Passw0rd</Password></User>" &
+            "<Asset><ShisanKubun>01</ShisanKubun><Version>9.9.9</Version><SystemKubun>5,6</SystemKubun></Asset>" &
+            "<Setting><SeikyuuKikannaiTsuushinKankaku>30</SeikyuuKikannaiTsuushinKankaku><SeikyuuKikangaiTsuushinKankaku>30</SeikyuuKikangaiTsuushinKankaku></Setting>" &
+            seikyuu("20260110000001", "202601") & seikyuu("20260210000002", "202602") &
+            "<TsuuchiBunsho><TsuuchiBunshoBangou>T0001</TsuuchiBunshoBangou><JigyoushoBangou>" & JigyoshoNo & "</JigyoushoBangou><SeikyuuNengetsu>202601</SeikyuuNengetsu>" &
+            "<SeikyusakiCode>13</SeikyusakiCode><ShoruiMei>支払決定額通知書</ShoruiMei><DataTypeMei>PDF</DataTypeMei><ShokuinHakkouNichiji>20260120090000</ShokuinHakkouNichiji>" &
+            "<JuryouKakuninJoutaiCode>0</JuryouKakuninJoutaiCode><JuryouKakuninJoutaiMei>未確認</JuryouKakuninJoutaiMei><FileMei>shiharai.pdf</FileMei></TsuuchiBunsho></BillingServer>")
+        Dim l As New TcpListener(IPAddress.Loopback, 0)
+        l.Start()
+        Dim port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
+        l.Stop()
+        Dim bin As String = Path.GetDirectoryName(GetType(SeamlessTests).Assembly.Location)
+        Dim p As Process = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" {1} ""{2}""", Path.Combine(bin, "BillingServer.exe"), port, ServerData)) With {
+            .UseShellExecute = False, .RedirectStandardOutput = True})
+        p.StandardOutput.ReadLine() ' listening
+        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() If Not p.HasExited Then p.Kill()
+        Dim url As String = "http://127.0.0.1:" & port & "/Shinsei/main"
+        Dim info As New DataSet("設定情報")
+        info.Tables.Add("ネットワーク情報").Columns.Add("URL")
+        info.Tables(0).Columns.Add("SessionTime", GetType(Long))
+        info.Tables(0).Rows.Add(url, 1800000L)
+        clsXml.gsbWriteXmlEnc(clsConstPath.GCstrNetworkInfoFile, info.Tables(0))
+        ' The program reads NetworkInfo once per process: this must be the first use.
+        Assert.Equal(url, TorneLix.CM.clsConstNetwork.URL)
+        Return p
+    End Function
+
+    ''' <summary>開いたメッセージボックスに OK で答え、指定の画面は閉じて、見たものを記録する。</summary>
+    Private NotInheritable Class Answerer
+        Implements IDisposable
+        Public ReadOnly Seen As New List(Of String)
+        Private ReadOnly _timer As New Timer With {.Interval = 50}
+
+        Public Sub New(ParamArray closeForms As String())
+            AddHandler _timer.Tick,
+                Sub()
+                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                        If f.GetType().Name = "MessageBoxForm" Then
+                            Seen.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                            f.DialogResult = DialogResult.OK
+                        ElseIf closeForms.Contains(f.GetType().Name) AndAlso f.Visible Then
+                            Seen.Add(f.GetType().Name)
+                            f.Close()
+                        End If
+                    Next
+                End Sub
+            _timer.Start()
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            _timer.Dispose()
+        End Sub
+    End Class
+
+    Private Shared Sub LogIn()
+        Assert.NotNull(Server)
+        TorneLix.CM.clsSessionManager.CreateSession(UserId, "Passw0rd")
+    End Sub
+
+    <Fact>
+    Public Sub ClearAllSessionForgetsTheLogin()
+        LogIn()
+        SeamlessUtility.ClearAllSession()
+        Assert.True(String.IsNullOrEmpty(TorneLix.CM.clsSessionManager.GetSessionPassword(UserId)))
+    End Sub
+
+    <Fact>
+    Public Sub SoshinNichijiIsReadFromTheHistoryAndDeleteHistoryRemovesIt()
+        Dim dst As New dstTransaction
+        Dim row As dstTransaction.T01Row = dst.T01.NewT01Row()
+        row.JigyoshoNo = JigyoshoNo
+        row.UserId = UserId
+        row.TotatsuNo = "20260110000001"
+        row.SoshinNichiji = "20260110090000"
+        dst.T01.AddT01Row(row)
+        Call New dstTransactionTableAdapters.clsT01TableAdapter().Update(dst.T01)
+        Assert.Equal("20260110090000", SeamlessUtility.GetSoshinNichiji(JigyoshoNo, "20260110000001"))
+        Assert.Equal("", SeamlessUtility.GetSoshinNichiji(JigyoshoNo, "99999999999999"))
+        Assert.True(SeamlessUtility.DeleteHistory(JigyoshoNo))
+        Assert.Equal("", SeamlessUtility.GetSoshinNichiji(JigyoshoNo, "20260110000001"))
+        Assert.False(SeamlessUtility.DeleteHistory(""))
+    End Sub
+
+    <Fact>
+    Public Sub ShinchakuJohoCarriesTheServersNewVersionAndIntervalAndSetsTheIcon()
+        Assert.NotNull(Server)
+        Dim r As clsShinchakuJohoData = SeamlessUtility.GetShinchakuJoho(JigyoshoNo, False, WorkMode.mv, "1.0.0", False, True)
+        Assert.Contains(r.ShinchakuJoho.Rows.Cast(Of DataRow), Function(x) CStr(x("ShinchakuData")).Contains("最新バージョン(Ver9.9.9)"))
+        Assert.Equal(30, r.TsushinKankaku)
+        Assert.InRange(r.SaishuShutokuNichiji, Now.AddMinutes(-5), Now.AddMinutes(1))
+        Assert.False(SeamlessUtility.IsDisplayTsushinIconForMnuMV())
+        Assert.False(SeamlessUtility.IsDisplayTsushinIconForMnuTN())
+        SeamlessUtility.GetShinchakuJoho(JigyoshoNo, False, WorkMode.tn, "1.0.0", True, True)
+        Assert.True(SeamlessUtility.IsDisplayTsushinIconForMnuMV())
+        Assert.True(SeamlessUtility.IsDisplayTsushinIconForMnuTN())
+    End Sub
+
+    <Fact>
+    Public Sub SaishinJohoListsTheBillingAndItsDocument()
+        LogIn()
+        Dim r As clsSaishinJohoData = SeamlessUtility.GetSaishinJoho(JigyoshoNo, "202601", "13", New List(Of String) From {"20260110000001"}, False)
+        Dim billing As DataRow = r.SeikyuuJouhou.Rows(0)
+        Assert.Equal({"20260110000001", "到達", ""}, {billing("ToutatsuBangou"), billing("KihonStatusMei"), billing("SubStatusMei")})
+        Dim doc As DataRow = r.TsuuchiBunshoJouhou.Rows(0)
+        Assert.Equal("支払決定額通知書", doc("ShoruiMei"))
+        Assert.Equal("令和08年01月20日", doc("ShokuinHakkouNichijiDisp"))
+        Assert.Equal("未確認", doc("JuryouKakuninNichijiDisp"))
+    End Sub
+
+    <Fact>
+    Public Sub TsuchiBunshoIsTheServersFile()
+        LogIn()
+        Dim r As clsTsuchiBunshoData = SeamlessUtility.GetTsuchiBunsho(JigyoshoNo, "202601", "13", New List(Of String) From {"T0001"}, False)
+        Assert.Equal("shiharai.pdf", r.FileName)
+        Assert.Equal(File.ReadAllBytes(Path.Combine(ServerData, "files", "shiharai.pdf")), r.FileData)
+    End Sub
+
+    <Fact>
+    Public Sub TorisageWithdrawsAfterTheQuestion()
+        LogIn()
+        Dim r As clsTorisageData
+        Using a As New Answerer()
+            r = SeamlessUtility.Torisage(JigyoshoNo, "202602", "13", "20260210000002", Nothing, False)
+            Assert.Contains(a.Seen, Function(s) s.Contains("取下げ依頼"))
+        End Using
+        Assert.Equal("削除済み", r.SeikyuuJouhou.Rows(0)("KihonStatusMei"))
+        Using a As New Answerer()
+            ' Once withdrawn it can't be withdrawn again: the server's refusal ends in Nothing.
+            Assert.Null(SeamlessUtility.Torisage(JigyoshoNo, "202602", "13", "20260210000002", Nothing, False))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ConfirmTotatsuShowsTheResultFileInItsWindow()
+        Dim resultFile As String = Path.Combine(ServerData, "T01_RESULT_1.xml")
+        File.WriteAllText(resultFile, "<?xml version=""1.0"" encoding=""utf-8""?><Kekka><totatsuBango>20260110000001</totatsuBango><gamenHtml>" &
+                          Convert.ToBase64String(Text.Encoding.UTF8.GetBytes("<html><body>到達番号：20260110000001</body></html>")) & "</gamenHtml></Kekka>")
+        Using a As New Answerer("frmChildFormBase")
+            Assert.True(SeamlessUtility.ConfirmTotatsu("到達結果確認", "1.0.0", resultFile))
+            Assert.Equal({"frmChildFormBase"}, a.Seen)
+            Assert.False(SeamlessUtility.ConfirmTotatsu("到達結果確認", "1.0.0", resultFile & ".none"))
+            Assert.Contains("システム連携エラーです。", a.Seen(1))
+        End Using
+    End Sub
+
+    ''' <summary>どの画面も、ログイン中の事業所で開き、メニューに更新確認と（お知らせ以外は）チュートリアル・入力事例を持つ。</summary>
+    <Fact>
+    Public Sub EachWindowOpensWithItsMenu()
+        Dim dst As New dstMaster
+        Dim adapter As New dstMasterTableAdapters.clsM01TableAdapter()
+        If adapter.FillByKey(dst.M01, JigyoshoNo, True) = 0 Then
+            Dim row As dstMaster.M01Row = dst.M01.NewM01Row()
+            row(dst.M01.JigyoshoNoColumn) = JigyoshoNo
+            row.Password = "pass"
+            row.MeishoKanji = "連携事業所"
+            dst.M01.AddM01Row(row)
+            adapter.Update(dst.M01, True)
+        End If
+        LogIn()
+        clsTSLoginData.LoginJigyoshoNo = JigyoshoNo
+        Try
+            Using a As New Answerer()
+                For Each f As frmFormBase In New frmFormBase() {New frmFormTorikomiSoshin, New frmFormSoshinRireki, New frmFormDairinin, New frmFormOshirase}
+                    Dim shown As New List(Of String)
+                    f.DelegateShowTutorial = Sub() shown.Add("tutorial")
+                    f.DelegateShowInputExample = Sub() shown.Add("example")
+                    For Each p As clsFormOshirase In f.Controls.OfType(Of clsFormOshirase)()
+                        p.LoginJigyoshoNo = JigyoshoNo
+                    Next
+                    f.Show()
+                    Application.DoEvents()
+                    Dim items = f.mnuMain.Items.Cast(Of ToolStripItem).ToList()
+                    Assert.NotEqual("電子請求受付システム（送信）", f.Text) ' the designer's caption until Load sets the screen's
+                    Assert.Contains(items.OfType(Of ToolStripMenuItem).Single(Function(i) i.Text = "ヘルプ(&H)").DropDownItems.Cast(Of ToolStripItem), Function(i) i.Text = "更新確認(&U)")
+                    items.FirstOrDefault(Function(i) i.Text = "チュートリアル(&T)")?.PerformClick()
+                    items.FirstOrDefault(Function(i) i.Text = "入力事例(&I)")?.PerformClick()
+                    ' The notices window has neither item.
+                    Assert.Equal(If(TypeOf f Is frmFormOshirase, {}, {"tutorial", "example"}), shown)
+                    f.Close()
+                    f.Dispose()
+                Next
+                Assert.Empty(a.Seen)
+            End Using
+        Finally
+            clsTSLoginData.LoginJigyoshoNo = String.Empty
+        End Try
+    End Sub
+
+End Class
