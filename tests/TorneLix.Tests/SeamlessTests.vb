@@ -8,7 +8,7 @@ Imports Xunit
 
 ''' <summary>
 ''' 連携モード（ApplicationMode.Seamless）で他のプログラムが使う SeamlessUtility の呼び出しと frmForm* の画面。
-''' 請求受付サーバーの代わり（stubs/BillingServer）は 127.0.0.1 の空きポートで一度だけ起動し、NetworkInfo をそこへ向ける。
+''' 請求受付サーバーの代わり（stubs/BillingServer）は 127.0.0.1 の空きポートで一度だけ起動し、CM の URL をそこへ向ける。
 ''' </summary>
 <Collection("TSDATA")>
 Public Class SeamlessTests
@@ -16,10 +16,15 @@ Public Class SeamlessTests
     Private Const JigyoshoNo As String = "1310000001"
     Private Const UserId As String = "HJ1310000001"
     Private Shared ReadOnly ServerData As String = Path.Combine(Environment.GetEnvironmentVariable("TEMP"), "seamless-" & Guid.NewGuid().ToString("N"))
-    Private Shared ReadOnly Server As Process = StartServer()
+    Private Shared ReadOnly Url As String = StartServer()
 
-    ''' <summary>利用者・新しい版・通信間隔・請求 3 件（月別）・通知文書 1 件を持つサーバーを起動し、NetworkInfo をそこへ向ける。</summary>
-    Private Shared Function StartServer() As Process
+    Public Sub New()
+        ' CM's clsConstNetwork.URL (read once per process from NetworkInfo) is pointed at the stand-in, as the other tests do.
+        GetType(TorneLix.CM.clsConstNetwork).GetField("URL").SetValue(Nothing, Url)
+    End Sub
+
+    ''' <summary>利用者・新しい版・通信間隔・請求 2 件（月別）・通知文書 1 件を持つサーバーを起動し、その URL を返す。</summary>
+    Private Shared Function StartServer() As String
         Directory.CreateDirectory(Path.Combine(ServerData, "files"))
         File.WriteAllText(Path.Combine(ServerData, "files", "shiharai.pdf"), "%PDF-1.4 支払決定額通知書")
         Dim seikyuu = Function(no As String, month As String) "<Seikyuu><ToutatsuBangou>" & no & "</ToutatsuBangou><ToutatsuNichiji>" & month & "10090000</ToutatsuNichiji>" &
@@ -41,15 +46,7 @@ Public Class SeamlessTests
             .UseShellExecute = False, .RedirectStandardOutput = True})
         p.StandardOutput.ReadLine() ' listening
         AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() If Not p.HasExited Then p.Kill()
-        Dim url As String = "http://127.0.0.1:" & port & "/Shinsei/main"
-        Dim info As New DataSet("設定情報")
-        info.Tables.Add("ネットワーク情報").Columns.Add("URL")
-        info.Tables(0).Columns.Add("SessionTime", GetType(Long))
-        info.Tables(0).Rows.Add(url, 1800000L)
-        clsXml.gsbWriteXmlEnc(clsConstPath.GCstrNetworkInfoFile, info.Tables(0))
-        ' The program reads NetworkInfo once per process: this must be the first use.
-        Assert.Equal(url, TorneLix.CM.clsConstNetwork.URL)
-        Return p
+        Return "http://127.0.0.1:" & port & "/Shinsei/main"
     End Function
 
     ''' <summary>開いたメッセージボックスに OK で答え、指定の画面は閉じて、見たものを記録する。</summary>
@@ -80,7 +77,6 @@ Public Class SeamlessTests
     End Class
 
     Private Shared Sub LogIn()
-        Assert.NotNull(Server)
         TorneLix.CM.clsSessionManager.CreateSession(UserId, "Passw0rd")
     End Sub
 
@@ -110,7 +106,6 @@ Public Class SeamlessTests
 
     <Fact>
     Public Sub ShinchakuJohoCarriesTheServersNewVersionAndIntervalAndSetsTheIcon()
-        Assert.NotNull(Server)
         Dim r As clsShinchakuJohoData = SeamlessUtility.GetShinchakuJoho(JigyoshoNo, False, WorkMode.mv, "1.0.0", False, True)
         Assert.Contains(r.ShinchakuJoho.Rows.Cast(Of DataRow), Function(x) CStr(x("ShinchakuData")).Contains("最新バージョン(Ver9.9.9)"))
         Assert.Equal(30, r.TsushinKankaku)
