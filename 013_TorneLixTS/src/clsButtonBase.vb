@@ -33,6 +33,10 @@ Partial Public Class clsButtonBase
         InitializeComponent()
 
         'InitializeComponent() 呼び出しの後で初期化を追加します。
+        ' Mono draws an overlaid caption in the client area less 4 px a side and leaves out a line that
+        ' doesn't fit; its line of IPA Gothic is 1 px taller than Font.Height, so a 21 px button lost its
+        ' caption. Beside an image (none but the communication icon) the caption box is the measured text.
+        Me.TextImageRelation = TextImageRelation.ImageBeforeText
 
     End Sub
 
