@@ -25,7 +25,7 @@ Partial Class frmFormOshirase
         'ClsFormOshirase
         '
         Me.ClsFormOshirase.DairininMode = False
-        Me.ClsFormOshirase.Location = New System.Drawing.Point(12, 12)
+        Me.ClsFormOshirase.Location = New System.Drawing.Point(12, 36)
         Me.ClsFormOshirase.LoginJigyoshoName = Nothing
         Me.ClsFormOshirase.LoginJigyoshoNo = Nothing
         Me.ClsFormOshirase.LoginUserId = Nothing
@@ -38,7 +38,7 @@ Partial Class frmFormOshirase
         '
         'frmFormOshirase
         '
-        Me.ClientSize = New System.Drawing.Size(773, 589)
+        Me.ClientSize = New System.Drawing.Size(773, 613)
         Me.Controls.Add(Me.ClsFormOshirase)
         Me.Name = "frmFormOshirase"
         Me.Text = "電子請求受付システム（送信）"

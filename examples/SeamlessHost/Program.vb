@@ -10,6 +10,7 @@ Imports TorneLix.TS
 Module Program
     Sub Main(a As String())
         Application.EnableVisualStyles()
+        Console.OutputEncoding = New Text.UTF8Encoding(False)
         Dim arg = Function(i As Integer) If(i < a.Length, a(i), Nothing)
         Dim list = Function(i As Integer) If(i < a.Length, New List(Of String)(a(i).Split(","c)), Nothing)
         Select Case a(0)
