@@ -39,9 +39,10 @@ Module Program
         End Select
     End Sub
 
-    ''' <summary>ログイン中の事業所と、チュートリアル・入力事例の表示処理を渡して画面を開く。</summary>
+    ''' <summary>ログイン中の事業所（更新確認の事業所一覧にも）と、チュートリアル・入力事例の表示処理を渡して画面を開く。</summary>
     Private Sub Open(frm As frmFormBase, jigyoshoNo As String)
         clsTSLoginData.LoginJigyoshoNo = jigyoshoNo
+        frm.JigyosyoNoList = {jigyoshoNo}
         For Each p As clsFormOshirase In frm.Controls.OfType(Of clsFormOshirase)()
             p.LoginJigyoshoNo = jigyoshoNo
         Next
