@@ -29,7 +29,7 @@ Partial Class frmFormTorikomiSoshin
         Me.clsFormTorikomiSoshin.DairininMode = Me.IsDairininMode
         Me.clsFormTorikomiSoshin.Location = New System.Drawing.Point(10, 40)
         Me.clsFormTorikomiSoshin.Name = "clsFormTorikomiSoshin"
-        Me.clsFormTorikomiSoshin.Size = New System.Drawing.Size(721, 141)
+        Me.clsFormTorikomiSoshin.Size = New System.Drawing.Size(625, 430)
         Me.clsFormTorikomiSoshin.SoshinInfo = Nothing
         Me.clsFormTorikomiSoshin.ApplicationMode = ApplicationMode.TorikomiSoshin
         Me.clsFormTorikomiSoshin.TabIndex = 10
@@ -37,7 +37,7 @@ Partial Class frmFormTorikomiSoshin
         '
         'frmFormTorikomiSoshin
         '
-        Me.ClientSize = New System.Drawing.Size(735, 209)
+        Me.ClientSize = New System.Drawing.Size(639, 498)
         Me.Controls.Add(Me.clsFormTorikomiSoshin)
         Me.Name = "frmFormTorikomiSoshin"
         Me.Text = "電子請求受付システム（送信）"

@@ -191,6 +191,13 @@ Public Class SeamlessTests
                     Next
                     f.Show()
                     Application.DoEvents()
+                    ' The screen sits between the menu and the status bar, and the import screen shows down to its import button.
+                    Dim pnl As UserControl = f.Controls.OfType(Of UserControl)().Single()
+                    Assert.InRange(pnl.Top, f.mnuMain.Bottom, f.Controls.OfType(Of StatusStrip)().Single().Top - pnl.Height)
+                    If TypeOf f Is frmFormTorikomiSoshin Then
+                        Dim b As Control = pnl.Controls.Find("cmdTorikomi", True).Single()
+                        Assert.True(pnl.ClientRectangle.Contains(pnl.RectangleToClient(b.RectangleToScreen(b.ClientRectangle))))
+                    End If
                     Dim items = f.mnuMain.Items.Cast(Of ToolStripItem).ToList()
                     Assert.NotEqual("電子請求受付システム（送信）", f.Text) ' the designer's caption until Load sets the screen's
                     Assert.Contains(items.OfType(Of ToolStripMenuItem).Single(Function(i) i.Text = "ヘルプ(&H)").DropDownItems.Cast(Of ToolStripItem), Function(i) i.Text = "更新確認(&U)")
