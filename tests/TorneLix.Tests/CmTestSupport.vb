@@ -111,6 +111,7 @@ Public Class CmTestSupport
     End Sub
 
     Private Shared uiControl As Control
+    Private Shared uiTimer As Windows.Forms.Timer
     Private Shared currentAnswer As Action(Of Form, String)
     Private Shared ReadOnly handled As New HashSet(Of Form)
 
@@ -130,8 +131,8 @@ Public Class CmTestSupport
                 SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
                 Dim field As FieldInfo = GetType(WindowsFormsSynchronizationContext).GetField("invoke_control", BindingFlags.Static Or BindingFlags.NonPublic)
                 If field IsNot Nothing Then field.SetValue(Nothing, uiControl)
-                Dim timer As New Windows.Forms.Timer With {.Interval = 100}
-                AddHandler timer.Tick,
+                uiTimer = New Windows.Forms.Timer With {.Interval = 100}
+                AddHandler uiTimer.Tick,
                     Sub()
                         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                             If f.Visible AndAlso f.Modal AndAlso Not handled.Contains(f) AndAlso IsTop(f) AndAlso currentAnswer IsNot Nothing Then
@@ -144,13 +145,18 @@ Public Class CmTestSupport
                             End If
                         Next
                     End Sub
-                timer.Start()
                 ready.Set()
                 Application.Run()
             End Sub) With {.IsBackground = True}
         th.SetApartmentState(ApartmentState.STA)
         th.Start()
         ready.WaitOne()
+        ' Leave the message loop before the runner unloads the tests, so WinForms is not torn down under it.
+        AddHandler AppDomain.CurrentDomain.DomainUnload,
+            Sub()
+                uiControl.BeginInvoke(New MethodInvoker(AddressOf Application.ExitThread))
+                th.Join(5000)
+            End Sub
     End Sub
 
     ''' <summary>
@@ -165,11 +171,14 @@ Public Class CmTestSupport
             Sub()
                 handled.Clear()
                 currentAnswer = answer
+                ' The timer runs only while a test drives the UI, so the idle thread leaves other tests' forms alone.
+                uiTimer.Start()
                 Try
                     result = body()
                 Catch ex As Exception
                     failure = ex
                 End Try
+                uiTimer.Stop()
                 currentAnswer = Nothing
             End Sub))
         If Not ar.AsyncWaitHandle.WaitOne(60000) Then Throw New TimeoutException("UI did not finish: " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(f) f.GetType().Name & "/" & f.Visible)) & " requests=" & Requests.Count)
