@@ -41,8 +41,8 @@ Public Class UpdateTests
     End Sub
 
     ''' <summary>Starts the stand-in with the given assets (SystemKubun 4, UpdateKubun = kubun) and points the program at it.</summary>
-    Private Sub StartServer(updateKubun As String, withAssets As Boolean)
-        Dim assets As String = ""
+    Private Sub StartServer(updateKubun As String, withAssets As Boolean, Optional extraAssets As String = "")
+        Dim assets As String = extraAssets
         If withAssets Then
             File.Copy(Path.Combine(bin, "UpdateProgram.exe"), Path.Combine(data, "files", "UpdateProgram"))
             Using zip As ZipArchive = ZipFile.Open(Path.Combine(data, "files", "TorneLixTS-2.0.0"), ZipArchiveMode.Create)
@@ -138,6 +138,26 @@ Public Class UpdateTests
         Assert.True(Check(Function() UpdateManager.gfnCheckUpdateSeikyuSend("1.0.0", canSend, {"1310000001"}, Nothing, Nothing, Nothing)))
         Assert.False(canSend)
         Assert.Equal("E0040", messages.Single().Split(":"c)(0))
+    End Sub
+
+    <Fact>
+    Public Sub MasterChangeInstallsTheCityMasterAtOnce()
+        ' City masters (13) belong to the community-support input system (SystemKbn 3).
+        Dim info As String = Path.Combine(upd, "SETTING DATA", "UpdateInfo.xml")
+        File.WriteAllText(info, File.ReadAllText(info).Replace("<SystemKbn>4</SystemKbn>", "<SystemKbn>3</SystemKbn>"))
+        File.Copy(Path.Combine(bin, "UpdateProgram.exe"), Path.Combine(data, "files", "UpdateProgram"))
+        File.WriteAllText(Path.Combine(data, "files", "131016master"), "131016,千代田区,20250101")
+        StartServer("03", False,
+                    "<Asset><ShisanKubun>00</ShisanKubun><Version>2.0.0</Version><FileMei>UpdateProgram</FileMei><SystemKubun>3</SystemKubun><UpdateKubun>03</UpdateKubun></Asset>" &
+                    "<Asset><ShisanKubun>13</ShisanKubun><ShichousonBangou>131016</ShichousonBangou><Version>20250101</Version>" &
+                    "<FileMei>131016master</FileMei><SystemKubun>3</SystemKubun><UpdateKubun>03</UpdateKubun><MessageHyoujiFlag>1</MessageHyoujiFlag></Asset>")
+        Dim mc01 As Boolean = False
+
+        Assert.True(Check(Function() UpdateManager.gfnCheckUpdateMasterChange("1.0.0", mc01, {"1310000001"}, {"131016"}, {"千代田区"}, {"20240101"})))
+
+        Assert.True(mc01)
+        Assert.Equal("131016,千代田区,20250101", File.ReadAllText(Path.Combine(CmTestSupport.AppDir, "CONVERT", "131016master.CSV")))
+        Assert.Contains("20240101 -> 20250101 OK", File.ReadAllText(Path.Combine(upd, "Install.log")))
     End Sub
 
     <Fact>
