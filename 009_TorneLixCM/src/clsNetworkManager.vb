@@ -149,6 +149,11 @@ Public Class clsNetworkManager
     End Function
 
     ''' <summary>
+    ''' 問い合わせ（Question）・接続（Connect）の画面：ログイン画面を受け取り、結果をその ResponseData に残す（上位の TS が渡す）
+    ''' </summary>
+    Public Shared Property AsyncDialog As Action(Of frmLogin, AsyncMode)
+
+    ''' <summary>
     ''' 電子請求受付システム連携処理
     ''' </summary>
     ''' <param name="processName">処理名（shoriMeiとして送信）</param>
@@ -189,8 +194,12 @@ Public Class clsNetworkManager
                     frm.Proxy = proxy
                     frm.UseSession = True
                     frm.Password = clsSessionManager.GetSessionPassword(userId)
+                    If asyncMode <> AsyncMode.NotDisplay AndAlso AsyncDialog IsNot Nothing Then
+                        ' 問い合わせ・接続の画面（TSが渡す）：セッションのパスワードは確認済み、無ければ画面で入力する
+                        frm.HasValidatedPassword = Not String.IsNullOrEmpty(frm.Password)
+                        AsyncDialog.Invoke(frm, asyncMode)
                     ' セッションが無い、またはパスワードの再入力を求められた場合はログイン画面を表示する
-                    If String.IsNullOrEmpty(frm.Password) OrElse frm.gfnDenshiSeikyuRenkeiOfLogin() = frmLogin.RenkeiStatus.[Continue] Then
+                    ElseIf String.IsNullOrEmpty(frm.Password) OrElse frm.gfnDenshiSeikyuRenkeiOfLogin() = frmLogin.RenkeiStatus.[Continue] Then
                         frm.ResponseData = Nothing
                         frm.Password = String.Empty
                         frm.ShowDialog()

@@ -7,6 +7,15 @@ Imports System.IO.Compression
 ''' <summary>電子請求情報連系クラス</summary>
 Public Class clsDenshiSeikyuRenkei
 
+    ''' <summary>既読情報送信の問い合わせ・接続の画面（frmAsync）を CM に渡す（モードは名前で対応させる）</summary>
+    Shared Sub New()
+        clsNetworkManager.AsyncDialog = Sub(login, mode)
+                                            Using frm As New frmAsync With {.LoginForm = login, .StartAsyncMode = CType([Enum].Parse(GetType(frmAsync.AsyncMode), mode.ToString()), frmAsync.AsyncMode)}
+                                                frm.ShowDialog()
+                                            End Using
+                                        End Sub
+    End Sub
+
 #Region "定数"
 
     ''' <summary>最終取得日時の空文字置換え文字「-」</summary>

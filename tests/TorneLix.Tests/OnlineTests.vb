@@ -145,10 +145,28 @@ Public Class OnlineTests
         Dim adapter As New dstTransactionTableAdapters.clsT02OshiraseTableAdapter()
         irai("KidokuFlag") = "1"
         adapter.Update(t02, UserId)
-        renkei.gfnKidokuJohoSoshin(New List(Of String) From {UserId})
+        ' 問い合わせ画面で「キャンセル」なら送らず、「OK」で送る
+        SendReadFlags("cmdNo")
+        Assert.Equal("0", Notices().Select("OshiraseBangou = '0000000002'")(0)("KidokuJohoSoshinzumiFlag"))
+        Assert.DoesNotContain("<Kidoku>", File.ReadAllText(Path.Combine(data, "state.xml")))
+        SendReadFlags("cmdYes")
         Assert.Equal("1", Notices().Select("OshiraseBangou = '0000000002'")(0)("KidokuJohoSoshinzumiFlag"))
         Assert.Contains("<OshiraseBangou>0000000002</OshiraseBangou>" & vbLf & "    <KoushinNichiji>20990101000000</KoushinNichiji>",
                         ServerState().Replace(vbCrLf, vbLf))
+    End Sub
+
+    ''' <summary>既読情報を送り、開いた問い合わせ画面（frmAsync）にボタン名で答える。</summary>
+    Private Sub SendReadFlags(answer As String)
+        Using t As New Timer With {.Interval = 50}
+            AddHandler t.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.OfType(Of frmAsync).Where(Function(x) x.Visible).ToList()
+                                       Dim b = f.Controls.Find(answer, True)(0)
+                                       If b.Visible Then DirectCast(b, Button).PerformClick()
+                                   Next
+                               End Sub
+            t.Start()
+            renkei.gfnKidokuJohoSoshin(New List(Of String) From {UserId})
+        End Using
     End Sub
 
     <Fact>
