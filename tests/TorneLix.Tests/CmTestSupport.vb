@@ -27,10 +27,7 @@ Public Class CmTestSupport
 
     Shared Sub New()
         AppDir = Directory.GetParent(Application.ExecutablePath).Parent.FullName
-        Dim probe As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        probe.Start()
-        Port = DirectCast(probe.LocalEndpoint, IPEndPoint).Port
-        probe.Stop()
+        Port = FreePort()
         listener.Prefixes.Add("http://127.0.0.1:" & Port & "/")
         listener.Start()
         Dim t As New Thread(AddressOf Serve) With {.IsBackground = True}

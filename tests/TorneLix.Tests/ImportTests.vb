@@ -73,24 +73,10 @@ Public Class ImportTests
         If Directory.Exists(clsConstPath.GCstrDataFolder) Then Directory.Delete(clsConstPath.GCstrDataFolder, True)
         clsTanisuhyoMaster.SetTanisuhyoMasterFilePath(_master)
         clsTanisuhyoMaster.ClearAllCache()
-        Dim dst As New dstMaster
-        Dim row As dstMaster.M01Row = dst.M01.NewM01Row()
-        row(dst.M01.JigyoshoNoColumn) = No
-        row.Password = "pass1234"
-        row.MeishoKanji = "テスト事業所"
-        dst.M01.AddM01Row(row)
-        Call New dstMasterTableAdapters.clsM01TableAdapter().Update(dst.M01, True)
+        SeedOffice(No, "pass1234", "テスト事業所")
         clsTSLoginData.LoginJigyoshoNo = No
         ' 新着情報の取得先（clsConstNetwork.URL はプロセスで一度だけ NetworkInfo から読む）は 127.0.0.1 の空きポート
-        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        l.Start()
-        Dim network As New DataTable("ネットワーク情報")
-        network.Columns.Add("URL")
-        network.Columns.Add("SessionTime", GetType(Long))
-        network.Rows.Add("http://127.0.0.1:" & CType(l.LocalEndpoint, Net.IPEndPoint).Port & "/Shinsei/main", 1800000L)
-        l.Stop()
-        Call New DataSet("設定情報").Tables.Add(network)
-        clsXml.gsbWriteXmlEnc(Path.Combine(clsConstPath.GCstrDataFolder, "SETTING DATA", "NetworkInfo"), network)
+        WriteNetworkInfo()
 
         ' メイン画面を開き、左メニューの「請求情報取込/送信」で取込画面に切り替える
         _main = New frmStandAloneForm()

@@ -1,7 +1,4 @@
 Imports System.IO
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Reflection
 Imports System.Windows.Forms
 Imports TorneLix.TS
 Imports Xunit
@@ -37,44 +34,11 @@ Public Class SeamlessTests
             "<TsuuchiBunsho><TsuuchiBunshoBangou>T0001</TsuuchiBunshoBangou><JigyoushoBangou>" & JigyoshoNo & "</JigyoushoBangou><SeikyuuNengetsu>202601</SeikyuuNengetsu>" &
             "<SeikyusakiCode>13</SeikyusakiCode><ShoruiMei>支払決定額通知書</ShoruiMei><DataTypeMei>PDF</DataTypeMei><ShokuinHakkouNichiji>20260120090000</ShokuinHakkouNichiji>" &
             "<JuryouKakuninJoutaiCode>0</JuryouKakuninJoutaiCode><JuryouKakuninJoutaiMei>未確認</JuryouKakuninJoutaiMei><FileMei>shiharai.pdf</FileMei></TsuuchiBunsho></BillingServer>")
-        Dim l As New TcpListener(IPAddress.Loopback, 0)
-        l.Start()
-        Dim port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
-        l.Stop()
-        Dim bin As String = Path.GetDirectoryName(GetType(SeamlessTests).Assembly.Location)
-        Dim p As Process = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" {1} ""{2}""", Path.Combine(bin, "BillingServer.exe"), port, ServerData)) With {
-            .UseShellExecute = False, .RedirectStandardOutput = True})
-        p.StandardOutput.ReadLine() ' listening
+        Dim port As Integer = FreePort()
+        Dim p As Process = StartBillingServer(port, ServerData)
         AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() If Not p.HasExited Then p.Kill()
         Return "http://127.0.0.1:" & port & "/Shinsei/main"
     End Function
-
-    ''' <summary>開いたメッセージボックスに OK で答え、指定の画面は閉じて、見たものを記録する。</summary>
-    Private NotInheritable Class Answerer
-        Implements IDisposable
-        Public ReadOnly Seen As New List(Of String)
-        Private ReadOnly _timer As New Timer With {.Interval = 50}
-
-        Public Sub New(ParamArray closeForms As String())
-            AddHandler _timer.Tick,
-                Sub()
-                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                        If f.GetType().Name = "MessageBoxForm" Then
-                            Seen.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                            f.DialogResult = DialogResult.OK
-                        ElseIf closeForms.Contains(f.GetType().Name) AndAlso f.Visible Then
-                            Seen.Add(f.GetType().Name)
-                            f.Close()
-                        End If
-                    Next
-                End Sub
-            _timer.Start()
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            _timer.Dispose()
-        End Sub
-    End Class
 
     Private Shared Sub LogIn()
         TorneLix.CM.clsSessionManager.CreateSession(UserId, "Passw0rd")
@@ -170,14 +134,7 @@ Public Class SeamlessTests
     Public Sub EachWindowOpensWithItsMenu()
         Dim dst As New dstMaster
         Dim adapter As New dstMasterTableAdapters.clsM01TableAdapter()
-        If adapter.FillByKey(dst.M01, JigyoshoNo, True) = 0 Then
-            Dim row As dstMaster.M01Row = dst.M01.NewM01Row()
-            row(dst.M01.JigyoshoNoColumn) = JigyoshoNo
-            row.Password = "pass"
-            row.MeishoKanji = "連携事業所"
-            dst.M01.AddM01Row(row)
-            adapter.Update(dst.M01, True)
-        End If
+        If adapter.FillByKey(dst.M01, JigyoshoNo, True) = 0 Then SeedOffice(JigyoshoNo, "pass", "連携事業所")
         LogIn()
         clsTSLoginData.LoginJigyoshoNo = JigyoshoNo
         Try

@@ -2,7 +2,6 @@ Imports System.Collections.Specialized
 Imports System.IO
 Imports System.IO.Compression
 Imports System.Net
-Imports System.Net.Sockets
 Imports System.Reflection
 Imports System.Security.Cryptography
 Imports System.Windows.Forms
@@ -30,21 +29,11 @@ Public Class SendTests
         File.WriteAllText(Path.Combine(work, "server", "state.xml"),
             "<BillingServer><User><UserId>" & UserId & "</UserId><Password>Passw0rd</Password></User></BillingServer>")
         ' The program's server URL (clsConstNetwork.URL, read once per process from NetworkInfo) names a free 127.0.0.1 port.
-        Dim l As New TcpListener(IPAddress.Loopback, 0)
-        l.Start()
-        Dim network As New DataTable("ネットワーク情報")
-        network.Columns.Add("URL")
-        network.Columns.Add("SessionTime", GetType(Long))
-        network.Rows.Add("http://127.0.0.1:" & CType(l.LocalEndpoint, IPEndPoint).Port & "/Shinsei/main", 1800000L)
-        l.Stop()
-        Call New DataSet("設定情報").Tables.Add(network)
-        clsXml.gsbWriteXmlEnc(Path.Combine(clsConstPath.GCstrDataFolder, "SETTING DATA", "NetworkInfo"), network)
+        WriteNetworkInfo()
         url = clsConstNetwork.URL
         Assert.Equal("127.0.0.1", New Uri(url).Host)
         Dim port As Integer = New Uri(url).Port
-        server = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" {1} ""{2}""", Path.Combine(bin, "BillingServer.exe"), port, Path.Combine(work, "server"))) With {
-            .UseShellExecute = False, .RedirectStandardOutput = True})
-        server.StandardOutput.ReadLine() ' listening
+        server = StartBillingServer(port, Path.Combine(work, "server"))
         Using k As RegistryKey = Registry.LocalMachine.CreateSubKey(clsRegistry.GCstrKeyS1CLOfficeClient)
             k.SetValue(clsRegistry.GCstrValueNameS1CLOfficeClient, Path.Combine(bin, "SendingClient.exe"))
         End Using

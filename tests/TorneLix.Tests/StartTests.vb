@@ -17,32 +17,6 @@ Public Class StartTests
     Private Const Flags As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance
 
     ''' <summary>開いたメッセージボックスに answer で答え、指定の画面は閉じて、見たものを記録する。</summary>
-    Private NotInheritable Class Answerer
-        Implements IDisposable
-        Public ReadOnly Seen As New List(Of String)
-        Private ReadOnly _timer As New Timer With {.Interval = 50}
-
-        Public Sub New(answer As DialogResult, ParamArray closeForms As String())
-            AddHandler _timer.Tick,
-                Sub()
-                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                        If f.GetType().Name = "MessageBoxForm" Then
-                            Seen.Add(CStr(f.GetType().GetField("msgbox_text", Flags).GetValue(f)))
-                            f.DialogResult = answer
-                        ElseIf closeForms.Contains(f.GetType().Name) AndAlso f.Visible Then
-                            Seen.Add(f.GetType().Name)
-                            f.Close()
-                        End If
-                    Next
-                End Sub
-            _timer.Start()
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            _timer.Dispose()
-        End Sub
-    End Class
-
     ''' <summary>画面の Friend な部品（WithEvents のプロパティ）を名前で取り出す。</summary>
     Private Shared Function Part(Of T)(owner As Object, name As String) As T
         Return DirectCast(owner.GetType().GetProperty(name, Flags).GetValue(owner), T)
@@ -71,17 +45,6 @@ Public Class StartTests
         Using k As RegistryKey = Registry.LocalMachine.CreateSubKey(KeyTS)
             If value Is Nothing Then k.DeleteValue("Version", False) Else k.SetValue("Version", value)
         End Using
-    End Sub
-
-    ''' <summary>事業所を M01 に直接登録する（ログインの前提）。</summary>
-    Private Shared Sub SeedOffice(no As String, password As String, name As String)
-        Dim dst As New dstMaster
-        Dim row As dstMaster.M01Row = dst.M01.NewM01Row()
-        row(dst.M01.JigyoshoNoColumn) = no
-        row.Password = password
-        row.MeishoKanji = name
-        dst.M01.AddM01Row(row)
-        Call New dstMasterTableAdapters.clsM01TableAdapter().Update(dst.M01, True)
     End Sub
 
     Private Shared Function FindOffice(no As String) As dstMaster.M01Row
@@ -131,7 +94,7 @@ Public Class StartTests
 
         Dim appType As Type = GetType(frmFormBase).Assembly.GetType("TorneLix.TS.My.MyApplication")
         Dim app As Object = Activator.CreateInstance(appType, True)
-        Using a As New Answerer(DialogResult.OK)
+        Using a As New Answerer()
             Assert.False(RunStartup(app).Cancel)
             Assert.Equal(1, a.Seen.Count)
         End Using
@@ -169,7 +132,7 @@ Public Class StartTests
                 Assert.Equal("テスト事業所", Part(Of Label)(frm, "lblJigyoshoName").Text)
 
                 txt.Text = "wrong"
-                Using a As New Answerer(DialogResult.OK, "frmStandAloneForm")
+                Using a As New Answerer("frmStandAloneForm")
                     login.PerformClick()
                     Assert.Equal(1, a.Seen.Count)
                     Assert.Contains("パスワード", a.Seen(0))
@@ -177,7 +140,7 @@ Public Class StartTests
                 Assert.Equal(String.Empty, clsTSLoginData.LoginJigyoshoNo)
 
                 txt.Text = "pass1234"
-                Using a As New Answerer(DialogResult.OK, "frmStandAloneForm")
+                Using a As New Answerer("frmStandAloneForm")
                     login.PerformClick()
                     Assert.Equal({"frmStandAloneForm"}, a.Seen.ToArray())
                 End Using
@@ -202,7 +165,7 @@ Public Class StartTests
                      "txtDenwa", "03-1234-5678", "txtDaihyoshaSimeiKana", "ﾃｽﾄ ﾀﾛｳ", "txtDaihyoshaSimeiKanji", "テスト太郎", "txtDaihyoshaShokumei", "代表")
                 Dim register = Part(Of Button)(master, "cmdRegisterBottom")
 
-                Using a As New Answerer(DialogResult.OK)
+                Using a As New Answerer()
                     register.PerformClick()
                     Assert.Equal(1, a.Seen.Count)
                     Assert.Contains("名称(カナ)", a.Seen(0))
@@ -210,7 +173,7 @@ Public Class StartTests
                 Assert.Null(FindOffice(No))
 
                 Fill(master, "txtMeishoKana", "ﾃｽﾄｼﾞｷﾞｮｳｼｮ")
-                Using a As New Answerer(DialogResult.OK)
+                Using a As New Answerer()
                     register.PerformClick()
                     Assert.Equal(2, a.Seen.Count)
                 End Using
@@ -242,14 +205,14 @@ Public Class StartTests
 
             path1.Checked = True
             path1.Path = csv & ".none"
-            Using a As New Answerer(DialogResult.OK)
+            Using a As New Answerer()
                 register.PerformClick()
                 Assert.Equal(1, a.Seen.Count)
                 Assert.Contains("ありません", a.Seen(0))
             End Using
 
             path1.Path = csv
-            Using a As New Answerer(DialogResult.OK)
+            Using a As New Answerer()
                 register.PerformClick()
                 Assert.Equal(2, a.Seen.Count)
             End Using
@@ -280,13 +243,13 @@ Public Class StartTests
                 Fill(master, "txtMeishoKana", "ﾎｼｭｺﾞ", "txtMeishoKanji", "保守後", "txtYubinBango", "1000001", "txtJushoKana", "ﾄｳｷｮｳﾄ",
                      "txtJushoKanji", "東京都", "txtDenwa", "03-1234-5678", "txtDaihyoshaSimeiKana", "ﾃｽﾄ ﾀﾛｳ", "txtDaihyoshaSimeiKanji", "テスト太郎",
                      "txtDaihyoshaShokumei", "代表")
-                Using a As New Answerer(DialogResult.OK)
+                Using a As New Answerer()
                     Part(Of Button)(master, "cmdRegisterRight").PerformClick()
                     Assert.Equal(2, a.Seen.Count)
                 End Using
                 Assert.Equal("保守後", FindOffice(No).MeishoKanji)
 
-                Using a As New Answerer(DialogResult.OK)
+                Using a As New Answerer()
                     Part(Of Button)(master, "cmdDeleteRight").PerformClick()
                     Assert.Contains(No, a.Seen(0))
                 End Using
@@ -309,7 +272,7 @@ Public Class StartTests
                 Dim master As Object = Part(Of Object)(Part(Of Object)(frm, "ClsFormDairinin"), "clsMaster")
                 Fill(master, "txtJushoKanji", "東京都", "txtDaihyoshaSimeiKanji", "代理太郎", "txtDaihyoshaShokumei", "代表")
                 Dim register = Part(Of Button)(master, "cmdRegisterRight")
-                Using a As New Answerer(DialogResult.OK)
+                Using a As New Answerer()
                     register.PerformClick()
                     Assert.Equal(1, a.Seen.Count)
                     Assert.Contains("名称(漢字)", a.Seen(0))
@@ -317,7 +280,7 @@ Public Class StartTests
                 Assert.Equal(0, adapter.FillByKey(m02.M02))
 
                 Fill(master, "txtMeishoKanji", "テスト代理人")
-                Using a As New Answerer(DialogResult.OK)
+                Using a As New Answerer()
                     register.PerformClick()
                     Assert.Equal(2, a.Seen.Count)
                 End Using

@@ -1,7 +1,5 @@
 Imports System.IO
 Imports System.IO.Compression
-Imports System.Net
-Imports System.Net.Sockets
 Imports System.Windows.Forms
 Imports Microsoft.Win32
 Imports TorneLix.SystemUpdate
@@ -56,13 +54,8 @@ Public Class UpdateTests
             Next
         End If
         File.WriteAllText(Path.Combine(data, "state.xml"), "<BillingServer>" & assets & "</BillingServer>")
-        Dim l As New TcpListener(IPAddress.Loopback, 0)
-        l.Start()
-        Dim port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
-        l.Stop()
-        server = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" {1} ""{2}""", Path.Combine(bin, "BillingServer.exe"), port, data)) With {
-            .UseShellExecute = False, .RedirectStandardOutput = True})
-        server.StandardOutput.ReadLine() ' listening
+        Dim port As Integer = FreePort()
+        server = StartBillingServer(port, data)
         CmTestSupport.UseUrl("http://127.0.0.1:" & port & "/Shinsei/main")
     End Sub
 
