@@ -40,7 +40,6 @@ Namespace Global.Microsoft.Web.WebView2.Core
     Public Class CoreWebView2InitializationCompletedEventArgs
         Inherits EventArgs
         Public Property IsSuccess As Boolean = True
-        Public Property InitializationException As Exception
     End Class
 
     Public Class CoreWebView2NewWindowRequestedEventArgs
