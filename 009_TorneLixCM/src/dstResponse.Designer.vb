@@ -161,20 +161,6 @@ Public Class dstResponse
         End Property
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-        Public Overloads Sub AddShoriKekkaJouhouRow(ByVal row As ShoriKekkaJouhouRow)
-            Me.Rows.Add(row)
-        End Sub
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-        Public Overloads Function AddShoriKekkaJouhouRow(ByVal KekkaCode As String, ByVal MessageId As String, ByVal MessageNaiyou As String) As ShoriKekkaJouhouRow
-            Dim rowShoriKekkaJouhouRow As ShoriKekkaJouhouRow = CType(Me.NewRow,ShoriKekkaJouhouRow)
-            Dim columnValuesArray() As Object = New Object() {KekkaCode, MessageId, MessageNaiyou}
-            rowShoriKekkaJouhouRow.ItemArray = columnValuesArray
-            Me.Rows.Add(rowShoriKekkaJouhouRow)
-            Return rowShoriKekkaJouhouRow
-        End Function
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
         Public Overridable Function GetEnumerator() As Global.System.Collections.IEnumerator Implements Global.System.Collections.IEnumerable.GetEnumerator
             Return Me.Rows.GetEnumerator
         End Function
@@ -207,11 +193,6 @@ Public Class dstResponse
             Me.columnMessageNaiyou = New Global.System.Data.DataColumn("MessageNaiyou", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnMessageNaiyou)
         End Sub
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-        Public Function NewShoriKekkaJouhouRow() As ShoriKekkaJouhouRow
-            Return CType(Me.NewRow,ShoriKekkaJouhouRow)
-        End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
@@ -254,11 +235,6 @@ Public Class dstResponse
         End Property
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-        Public Function IsKekkaCodeNull() As Boolean
-            Return Me.IsNull(Me.tableShoriKekkaJouhou.KekkaCodeColumn)
-        End Function
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
         Public Property MessageId() As String
             Get
                 Try 
@@ -273,11 +249,6 @@ Public Class dstResponse
         End Property
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-        Public Function IsMessageIdNull() As Boolean
-            Return Me.IsNull(Me.tableShoriKekkaJouhou.MessageIdColumn)
-        End Function
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
         Public Property MessageNaiyou() As String
             Get
                 Try 
@@ -290,11 +261,6 @@ Public Class dstResponse
                 Me(Me.tableShoriKekkaJouhou.MessageNaiyouColumn) = value
             End Set
         End Property
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-        Public Function IsMessageNaiyouNull() As Boolean
-            Return Me.IsNull(Me.tableShoriKekkaJouhou.MessageNaiyouColumn)
-        End Function
     End Class
     '''<summary>
     '''Represents the strongly named DataTable class.
@@ -340,20 +306,6 @@ Public Class dstResponse
         End Property
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-        Public Overloads Sub AddDownloadFileJouhouRow(ByVal row As DownloadFileJouhouRow)
-            Me.Rows.Add(row)
-        End Sub
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-        Public Overloads Function AddDownloadFileJouhouRow(ByVal DownloadURL As String) As DownloadFileJouhouRow
-            Dim rowDownloadFileJouhouRow As DownloadFileJouhouRow = CType(Me.NewRow,DownloadFileJouhouRow)
-            Dim columnValuesArray() As Object = New Object() {DownloadURL}
-            rowDownloadFileJouhouRow.ItemArray = columnValuesArray
-            Me.Rows.Add(rowDownloadFileJouhouRow)
-            Return rowDownloadFileJouhouRow
-        End Function
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
         Public Overridable Function GetEnumerator() As Global.System.Collections.IEnumerator Implements Global.System.Collections.IEnumerable.GetEnumerator
             Return Me.Rows.GetEnumerator
         End Function
@@ -380,11 +332,6 @@ Public Class dstResponse
             Me.columnDownloadURL = New Global.System.Data.DataColumn("DownloadURL", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnDownloadURL)
         End Sub
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-        Public Function NewDownloadFileJouhouRow() As DownloadFileJouhouRow
-            Return CType(Me.NewRow,DownloadFileJouhouRow)
-        End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
@@ -425,10 +372,5 @@ Public Class dstResponse
                 Me(Me.tableDownloadFileJouhou.DownloadURLColumn) = value
             End Set
         End Property
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-        Public Function IsDownloadURLNull() As Boolean
-            Return Me.IsNull(Me.tableDownloadFileJouhou.DownloadURLColumn)
-        End Function
     End Class
 End Class

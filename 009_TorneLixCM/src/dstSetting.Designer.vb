@@ -133,20 +133,6 @@ Public Class dstSetting
         End Property
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-        Public Overloads Sub AddNetworkInfoRow(ByVal row As NetworkInfoRow)
-            Me.Rows.Add(row)
-        End Sub
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-        Public Overloads Function AddNetworkInfoRow(ByVal URL As String, ByVal SessionTime As Long) As NetworkInfoRow
-            Dim rowNetworkInfoRow As NetworkInfoRow = CType(Me.NewRow,NetworkInfoRow)
-            Dim columnValuesArray() As Object = New Object() {URL, SessionTime}
-            rowNetworkInfoRow.ItemArray = columnValuesArray
-            Me.Rows.Add(rowNetworkInfoRow)
-            Return rowNetworkInfoRow
-        End Function
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
         Public Overridable Function GetEnumerator() As Global.System.Collections.IEnumerator Implements Global.System.Collections.IEnumerable.GetEnumerator
             Return Me.Rows.GetEnumerator
         End Function
@@ -176,11 +162,6 @@ Public Class dstSetting
             Me.columnSessionTime = New Global.System.Data.DataColumn("SessionTime", GetType(Long), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnSessionTime)
         End Sub
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-        Public Function NewNetworkInfoRow() As NetworkInfoRow
-            Return CType(Me.NewRow,NetworkInfoRow)
-        End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
@@ -223,11 +204,6 @@ Public Class dstSetting
         End Property
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-        Public Function IsURLNull() As Boolean
-            Return Me.IsNull(Me.tableNetworkInfo.URLColumn)
-        End Function
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
         Public Property SessionTime() As Long
             Get
                 Try 
@@ -240,10 +216,5 @@ Public Class dstSetting
                 Me(Me.tableNetworkInfo.SessionTimeColumn) = value
             End Set
         End Property
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-        Public Function IsSessionTimeNull() As Boolean
-            Return Me.IsNull(Me.tableNetworkInfo.SessionTimeColumn)
-        End Function
     End Class
 End Class

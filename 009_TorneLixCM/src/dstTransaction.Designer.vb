@@ -209,10 +209,5 @@ Public Class dstTransaction
                 Me(Me.tableT05.UserIdColumn) = value
             End Set
         End Property
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-        Public Function IsUserIdNull() As Boolean
-            Return Me.IsNull(Me.tableT05.UserIdColumn)
-        End Function
     End Class
 End Class

@@ -113,17 +113,6 @@ Partial Public Class dstSettingFile
 
         Public Event FileListRowChanged As FileListRowChangeEventHandler
 
-        Public Overloads Sub AddFileListRow(ByVal row As FileListRow)
-            Me.Rows.Add(row)
-        End Sub
-
-        Public Overloads Function AddFileListRow(ByVal FileName As String, ByVal IsBaseFile As Boolean, ByVal TeikyouDateFrom As String, ByVal TeikyouDateTo As String) As FileListRow
-            Dim rowFileListRow As FileListRow = CType(Me.NewRow, FileListRow)
-            rowFileListRow.ItemArray = New Object() {FileName, IsBaseFile, TeikyouDateFrom, TeikyouDateTo}
-            Me.Rows.Add(rowFileListRow)
-            Return rowFileListRow
-        End Function
-
         Public Overrides Function Clone() As Global.System.Data.DataTable
             Dim cln As FileListDataTable = CType(MyBase.Clone, FileListDataTable)
             cln.InitVars
@@ -152,10 +141,6 @@ Partial Public Class dstSettingFile
             MyBase.Columns.Add(Me.columnTeikyouDateTo)
         End Sub
 
-        Public Function NewFileListRow() As FileListRow
-            Return CType(Me.NewRow, FileListRow)
-        End Function
-
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New FileListRow(builder)
         End Function
@@ -172,10 +157,6 @@ Partial Public Class dstSettingFile
         Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
             MyBase.OnRowChanging(e)
             RaiseEvent FileListRowChanging(Me, New FileListRowChangeEvent(CType(e.Row, FileListRow), e.Action))
-        End Sub
-
-        Public Sub RemoveFileListRow(ByVal row As FileListRow)
-            Me.Rows.Remove(row)
         End Sub
     End Class
 
@@ -205,10 +186,6 @@ Partial Public Class dstSettingFile
             Return Me.IsNull(Me.tableFileList.FileNameColumn)
         End Function
 
-        Public Sub SetFileNameNull()
-            Me(Me.tableFileList.FileNameColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property IsBaseFile() As Boolean
             Get
                 If Me.IsIsBaseFileNull() Then
@@ -224,10 +201,6 @@ Partial Public Class dstSettingFile
         Public Function IsIsBaseFileNull() As Boolean
             Return Me.IsNull(Me.tableFileList.IsBaseFileColumn)
         End Function
-
-        Public Sub SetIsBaseFileNull()
-            Me(Me.tableFileList.IsBaseFileColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Property TeikyouDateFrom() As String
             Get
@@ -245,10 +218,6 @@ Partial Public Class dstSettingFile
             Return Me.IsNull(Me.tableFileList.TeikyouDateFromColumn)
         End Function
 
-        Public Sub SetTeikyouDateFromNull()
-            Me(Me.tableFileList.TeikyouDateFromColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property TeikyouDateTo() As String
             Get
                 If Me.IsTeikyouDateToNull() Then
@@ -264,10 +233,6 @@ Partial Public Class dstSettingFile
         Public Function IsTeikyouDateToNull() As Boolean
             Return Me.IsNull(Me.tableFileList.TeikyouDateToColumn)
         End Function
-
-        Public Sub SetTeikyouDateToNull()
-            Me(Me.tableFileList.TeikyouDateToColumn) = Global.System.Convert.DBNull
-        End Sub
     End Class
 
     Public Class FileListRowChangeEvent

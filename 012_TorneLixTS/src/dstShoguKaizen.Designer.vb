@@ -120,17 +120,6 @@ Partial Public Class dstShoguKaizen
 
         Public Event ShoguKaizenSettingRowChanged As ShoguKaizenSettingRowChangeEventHandler
 
-        Public Overloads Sub AddShoguKaizenSettingRow(ByVal row As ShoguKaizenSettingRow)
-            Me.Rows.Add(row)
-        End Sub
-
-        Public Overloads Function AddShoguKaizenSettingRow(ByVal ServiceShuruiCode As String, ByVal TekiyouKaishiNengetsu As String, ByVal KoufuJyoutai As String, ByVal CareerPath As String, ByVal ShutaruJigyoushoServiceShuruiCode As String) As ShoguKaizenSettingRow
-            Dim rowShoguKaizenSettingRow As ShoguKaizenSettingRow = CType(Me.NewRow, ShoguKaizenSettingRow)
-            rowShoguKaizenSettingRow.ItemArray = New Object() {ServiceShuruiCode, TekiyouKaishiNengetsu, KoufuJyoutai, CareerPath, ShutaruJigyoushoServiceShuruiCode}
-            Me.Rows.Add(rowShoguKaizenSettingRow)
-            Return rowShoguKaizenSettingRow
-        End Function
-
         Public Overrides Function Clone() As Global.System.Data.DataTable
             Dim cln As ShoguKaizenSettingDataTable = CType(MyBase.Clone, ShoguKaizenSettingDataTable)
             cln.InitVars
@@ -162,10 +151,6 @@ Partial Public Class dstShoguKaizen
             MyBase.Columns.Add(Me.columnShutaruJigyoushoServiceShuruiCode)
         End Sub
 
-        Public Function NewShoguKaizenSettingRow() As ShoguKaizenSettingRow
-            Return CType(Me.NewRow, ShoguKaizenSettingRow)
-        End Function
-
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New ShoguKaizenSettingRow(builder)
         End Function
@@ -182,10 +167,6 @@ Partial Public Class dstShoguKaizen
         Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
             MyBase.OnRowChanging(e)
             RaiseEvent ShoguKaizenSettingRowChanging(Me, New ShoguKaizenSettingRowChangeEvent(CType(e.Row, ShoguKaizenSettingRow), e.Action))
-        End Sub
-
-        Public Sub RemoveShoguKaizenSettingRow(ByVal row As ShoguKaizenSettingRow)
-            Me.Rows.Remove(row)
         End Sub
     End Class
 
@@ -215,10 +196,6 @@ Partial Public Class dstShoguKaizen
             Return Me.IsNull(Me.tableShoguKaizenSetting.ServiceShuruiCodeColumn)
         End Function
 
-        Public Sub SetServiceShuruiCodeNull()
-            Me(Me.tableShoguKaizenSetting.ServiceShuruiCodeColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property TekiyouKaishiNengetsu() As String
             Get
                 If Me.IsTekiyouKaishiNengetsuNull() Then
@@ -234,10 +211,6 @@ Partial Public Class dstShoguKaizen
         Public Function IsTekiyouKaishiNengetsuNull() As Boolean
             Return Me.IsNull(Me.tableShoguKaizenSetting.TekiyouKaishiNengetsuColumn)
         End Function
-
-        Public Sub SetTekiyouKaishiNengetsuNull()
-            Me(Me.tableShoguKaizenSetting.TekiyouKaishiNengetsuColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Property KoufuJyoutai() As String
             Get
@@ -255,10 +228,6 @@ Partial Public Class dstShoguKaizen
             Return Me.IsNull(Me.tableShoguKaizenSetting.KoufuJyoutaiColumn)
         End Function
 
-        Public Sub SetKoufuJyoutaiNull()
-            Me(Me.tableShoguKaizenSetting.KoufuJyoutaiColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property CareerPath() As String
             Get
                 If Me.IsCareerPathNull() Then
@@ -275,10 +244,6 @@ Partial Public Class dstShoguKaizen
             Return Me.IsNull(Me.tableShoguKaizenSetting.CareerPathColumn)
         End Function
 
-        Public Sub SetCareerPathNull()
-            Me(Me.tableShoguKaizenSetting.CareerPathColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property ShutaruJigyoushoServiceShuruiCode() As String
             Get
                 If Me.IsShutaruJigyoushoServiceShuruiCodeNull() Then
@@ -294,10 +259,6 @@ Partial Public Class dstShoguKaizen
         Public Function IsShutaruJigyoushoServiceShuruiCodeNull() As Boolean
             Return Me.IsNull(Me.tableShoguKaizenSetting.ShutaruJigyoushoServiceShuruiCodeColumn)
         End Function
-
-        Public Sub SetShutaruJigyoushoServiceShuruiCodeNull()
-            Me(Me.tableShoguKaizenSetting.ShutaruJigyoushoServiceShuruiCodeColumn) = Global.System.Convert.DBNull
-        End Sub
     End Class
 
     Public Class ShoguKaizenSettingRowChangeEvent

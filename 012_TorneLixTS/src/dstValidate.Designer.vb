@@ -170,17 +170,6 @@ Partial Public Class dstValidate
 
         Public Event ChangeInfoRowChanged As ChangeInfoRowChangeEventHandler
 
-        Public Overloads Sub AddChangeInfoRow(ByVal row As ChangeInfoRow)
-            Me.Rows.Add(row)
-        End Sub
-
-        Public Overloads Function AddChangeInfoRow(ByVal ChangeInfoId As String, ByVal Name As String, ByVal DataType As String) As ChangeInfoRow
-            Dim rowChangeInfoRow As ChangeInfoRow = CType(Me.NewRow, ChangeInfoRow)
-            rowChangeInfoRow.ItemArray = New Object() {ChangeInfoId, Name, DataType}
-            Me.Rows.Add(rowChangeInfoRow)
-            Return rowChangeInfoRow
-        End Function
-
         Public Function FindByChangeInfoId(ByVal ChangeInfoId As String) As ChangeInfoRow
             Return CType(Me.Rows.Find(New Object() {ChangeInfoId}), ChangeInfoRow)
         End Function
@@ -211,10 +200,6 @@ Partial Public Class dstValidate
             Me.Constraints.Add(New Global.System.Data.UniqueConstraint("ChangeInfoKey", New Global.System.Data.DataColumn() {Me.columnChangeInfoId}, True))
         End Sub
 
-        Public Function NewChangeInfoRow() As ChangeInfoRow
-            Return CType(Me.NewRow, ChangeInfoRow)
-        End Function
-
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New ChangeInfoRow(builder)
         End Function
@@ -231,10 +216,6 @@ Partial Public Class dstValidate
         Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
             MyBase.OnRowChanging(e)
             RaiseEvent ChangeInfoRowChanging(Me, New ChangeInfoRowChangeEvent(CType(e.Row, ChangeInfoRow), e.Action))
-        End Sub
-
-        Public Sub RemoveChangeInfoRow(ByVal row As ChangeInfoRow)
-            Me.Rows.Remove(row)
         End Sub
     End Class
 
@@ -264,10 +245,6 @@ Partial Public Class dstValidate
             Return Me.IsNull(Me.tableChangeInfo.ChangeInfoIdColumn)
         End Function
 
-        Public Sub SetChangeInfoIdNull()
-            Me(Me.tableChangeInfo.ChangeInfoIdColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property Name() As String
             Get
                 If Me.IsNameNull() Then
@@ -284,10 +261,6 @@ Partial Public Class dstValidate
             Return Me.IsNull(Me.tableChangeInfo.NameColumn)
         End Function
 
-        Public Sub SetNameNull()
-            Me(Me.tableChangeInfo.NameColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property DataType() As String
             Get
                 If Me.IsDataTypeNull() Then
@@ -303,10 +276,6 @@ Partial Public Class dstValidate
         Public Function IsDataTypeNull() As Boolean
             Return Me.IsNull(Me.tableChangeInfo.DataTypeColumn)
         End Function
-
-        Public Sub SetDataTypeNull()
-            Me(Me.tableChangeInfo.DataTypeColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Function GetRecordInfoRows() As RecordInfoRow()
             Return CType(Me.GetChildRows(Me.Table.ChildRelations("ChangeInfo_RecordInfo")), RecordInfoRow())
@@ -416,17 +385,6 @@ Partial Public Class dstValidate
 
         Public Event RecordInfoRowChanged As RecordInfoRowChangeEventHandler
 
-        Public Overloads Sub AddRecordInfoRow(ByVal row As RecordInfoRow)
-            Me.Rows.Add(row)
-        End Sub
-
-        Public Overloads Function AddRecordInfoRow(ByVal ChangeInfoId As String, ByVal RecordType As String, ByVal Name As String, ByVal Required As Boolean, ByVal ColumnCount As Integer) As RecordInfoRow
-            Dim rowRecordInfoRow As RecordInfoRow = CType(Me.NewRow, RecordInfoRow)
-            rowRecordInfoRow.ItemArray = New Object() {ChangeInfoId, RecordType, Name, Required, ColumnCount}
-            Me.Rows.Add(rowRecordInfoRow)
-            Return rowRecordInfoRow
-        End Function
-
         Public Function FindByChangeInfoIdRecordType(ByVal ChangeInfoId As String, ByVal RecordType As String) As RecordInfoRow
             Return CType(Me.Rows.Find(New Object() {ChangeInfoId, RecordType}), RecordInfoRow)
         End Function
@@ -463,10 +421,6 @@ Partial Public Class dstValidate
             Me.Constraints.Add(New Global.System.Data.UniqueConstraint("RecordInfoKey", New Global.System.Data.DataColumn() {Me.columnChangeInfoId, Me.columnRecordType}, True))
         End Sub
 
-        Public Function NewRecordInfoRow() As RecordInfoRow
-            Return CType(Me.NewRow, RecordInfoRow)
-        End Function
-
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New RecordInfoRow(builder)
         End Function
@@ -483,10 +437,6 @@ Partial Public Class dstValidate
         Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
             MyBase.OnRowChanging(e)
             RaiseEvent RecordInfoRowChanging(Me, New RecordInfoRowChangeEvent(CType(e.Row, RecordInfoRow), e.Action))
-        End Sub
-
-        Public Sub RemoveRecordInfoRow(ByVal row As RecordInfoRow)
-            Me.Rows.Remove(row)
         End Sub
     End Class
 
@@ -516,10 +466,6 @@ Partial Public Class dstValidate
             Return Me.IsNull(Me.tableRecordInfo.ChangeInfoIdColumn)
         End Function
 
-        Public Sub SetChangeInfoIdNull()
-            Me(Me.tableRecordInfo.ChangeInfoIdColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property RecordType() As String
             Get
                 If Me.IsRecordTypeNull() Then
@@ -535,10 +481,6 @@ Partial Public Class dstValidate
         Public Function IsRecordTypeNull() As Boolean
             Return Me.IsNull(Me.tableRecordInfo.RecordTypeColumn)
         End Function
-
-        Public Sub SetRecordTypeNull()
-            Me(Me.tableRecordInfo.RecordTypeColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Property Name() As String
             Get
@@ -556,10 +498,6 @@ Partial Public Class dstValidate
             Return Me.IsNull(Me.tableRecordInfo.NameColumn)
         End Function
 
-        Public Sub SetNameNull()
-            Me(Me.tableRecordInfo.NameColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property Required() As Boolean
             Get
                 If Me.IsRequiredNull() Then
@@ -576,10 +514,6 @@ Partial Public Class dstValidate
             Return Me.IsNull(Me.tableRecordInfo.RequiredColumn)
         End Function
 
-        Public Sub SetRequiredNull()
-            Me(Me.tableRecordInfo.RequiredColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property ColumnCount() As Integer
             Get
                 If Me.IsColumnCountNull() Then
@@ -595,10 +529,6 @@ Partial Public Class dstValidate
         Public Function IsColumnCountNull() As Boolean
             Return Me.IsNull(Me.tableRecordInfo.ColumnCountColumn)
         End Function
-
-        Public Sub SetColumnCountNull()
-            Me(Me.tableRecordInfo.ColumnCountColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Function GetColumnInfoRows() As ColumnInfoRow()
             Return CType(Me.GetChildRows(Me.Table.ChildRelations("RecordInfo_ColumnInfo")), ColumnInfoRow())
@@ -771,17 +701,6 @@ Partial Public Class dstValidate
 
         Public Event ColumnInfoRowChanged As ColumnInfoRowChangeEventHandler
 
-        Public Overloads Sub AddColumnInfoRow(ByVal row As ColumnInfoRow)
-            Me.Rows.Add(row)
-        End Sub
-
-        Public Overloads Function AddColumnInfoRow(ByVal ChangeInfoId As String, ByVal Sequence As Integer, ByVal RecordType As String, ByVal Name As String, ByVal Attribute As String, ByVal MaxLength As String, ByVal MinLength As String, ByVal MaxValue As String, ByVal MinValue As String, ByVal CodeNumber As String, ByVal ErrorCode As String, ByVal Required As Boolean, ByVal GroupKey As Boolean, ByVal IgnoreZero As Boolean) As ColumnInfoRow
-            Dim rowColumnInfoRow As ColumnInfoRow = CType(Me.NewRow, ColumnInfoRow)
-            rowColumnInfoRow.ItemArray = New Object() {ChangeInfoId, Sequence, RecordType, Name, Attribute, MaxLength, MinLength, MaxValue, MinValue, CodeNumber, ErrorCode, Required, GroupKey, IgnoreZero}
-            Me.Rows.Add(rowColumnInfoRow)
-            Return rowColumnInfoRow
-        End Function
-
         Public Function FindByChangeInfoIdSequenceRecordType(ByVal ChangeInfoId As String, ByVal Sequence As Integer, ByVal RecordType As String) As ColumnInfoRow
             Return CType(Me.Rows.Find(New Object() {ChangeInfoId, Sequence, RecordType}), ColumnInfoRow)
         End Function
@@ -849,10 +768,6 @@ Partial Public Class dstValidate
             Me.Constraints.Add(New Global.System.Data.UniqueConstraint("ColumnInfoKey", New Global.System.Data.DataColumn() {Me.columnChangeInfoId, Me.columnSequence, Me.columnRecordType}, True))
         End Sub
 
-        Public Function NewColumnInfoRow() As ColumnInfoRow
-            Return CType(Me.NewRow, ColumnInfoRow)
-        End Function
-
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New ColumnInfoRow(builder)
         End Function
@@ -869,10 +784,6 @@ Partial Public Class dstValidate
         Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
             MyBase.OnRowChanging(e)
             RaiseEvent ColumnInfoRowChanging(Me, New ColumnInfoRowChangeEvent(CType(e.Row, ColumnInfoRow), e.Action))
-        End Sub
-
-        Public Sub RemoveColumnInfoRow(ByVal row As ColumnInfoRow)
-            Me.Rows.Remove(row)
         End Sub
     End Class
 
@@ -902,10 +813,6 @@ Partial Public Class dstValidate
             Return Me.IsNull(Me.tableColumnInfo.ChangeInfoIdColumn)
         End Function
 
-        Public Sub SetChangeInfoIdNull()
-            Me(Me.tableColumnInfo.ChangeInfoIdColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property Sequence() As Integer
             Get
                 If Me.IsSequenceNull() Then
@@ -921,10 +828,6 @@ Partial Public Class dstValidate
         Public Function IsSequenceNull() As Boolean
             Return Me.IsNull(Me.tableColumnInfo.SequenceColumn)
         End Function
-
-        Public Sub SetSequenceNull()
-            Me(Me.tableColumnInfo.SequenceColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Property RecordType() As String
             Get
@@ -942,10 +845,6 @@ Partial Public Class dstValidate
             Return Me.IsNull(Me.tableColumnInfo.RecordTypeColumn)
         End Function
 
-        Public Sub SetRecordTypeNull()
-            Me(Me.tableColumnInfo.RecordTypeColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property Name() As String
             Get
                 If Me.IsNameNull() Then
@@ -961,10 +860,6 @@ Partial Public Class dstValidate
         Public Function IsNameNull() As Boolean
             Return Me.IsNull(Me.tableColumnInfo.NameColumn)
         End Function
-
-        Public Sub SetNameNull()
-            Me(Me.tableColumnInfo.NameColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Property Attribute() As String
             Get
@@ -982,10 +877,6 @@ Partial Public Class dstValidate
             Return Me.IsNull(Me.tableColumnInfo.AttributeColumn)
         End Function
 
-        Public Sub SetAttributeNull()
-            Me(Me.tableColumnInfo.AttributeColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property MaxLength() As String
             Get
                 If Me.IsMaxLengthNull() Then
@@ -1001,10 +892,6 @@ Partial Public Class dstValidate
         Public Function IsMaxLengthNull() As Boolean
             Return Me.IsNull(Me.tableColumnInfo.MaxLengthColumn)
         End Function
-
-        Public Sub SetMaxLengthNull()
-            Me(Me.tableColumnInfo.MaxLengthColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Property MinLength() As String
             Get
@@ -1022,10 +909,6 @@ Partial Public Class dstValidate
             Return Me.IsNull(Me.tableColumnInfo.MinLengthColumn)
         End Function
 
-        Public Sub SetMinLengthNull()
-            Me(Me.tableColumnInfo.MinLengthColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property MaxValue() As String
             Get
                 If Me.IsMaxValueNull() Then
@@ -1041,10 +924,6 @@ Partial Public Class dstValidate
         Public Function IsMaxValueNull() As Boolean
             Return Me.IsNull(Me.tableColumnInfo.MaxValueColumn)
         End Function
-
-        Public Sub SetMaxValueNull()
-            Me(Me.tableColumnInfo.MaxValueColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Property MinValue() As String
             Get
@@ -1062,10 +941,6 @@ Partial Public Class dstValidate
             Return Me.IsNull(Me.tableColumnInfo.MinValueColumn)
         End Function
 
-        Public Sub SetMinValueNull()
-            Me(Me.tableColumnInfo.MinValueColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property CodeNumber() As String
             Get
                 If Me.IsCodeNumberNull() Then
@@ -1081,10 +956,6 @@ Partial Public Class dstValidate
         Public Function IsCodeNumberNull() As Boolean
             Return Me.IsNull(Me.tableColumnInfo.CodeNumberColumn)
         End Function
-
-        Public Sub SetCodeNumberNull()
-            Me(Me.tableColumnInfo.CodeNumberColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Property ErrorCode() As String
             Get
@@ -1102,10 +973,6 @@ Partial Public Class dstValidate
             Return Me.IsNull(Me.tableColumnInfo.ErrorCodeColumn)
         End Function
 
-        Public Sub SetErrorCodeNull()
-            Me(Me.tableColumnInfo.ErrorCodeColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property Required() As Boolean
             Get
                 If Me.IsRequiredNull() Then
@@ -1121,10 +988,6 @@ Partial Public Class dstValidate
         Public Function IsRequiredNull() As Boolean
             Return Me.IsNull(Me.tableColumnInfo.RequiredColumn)
         End Function
-
-        Public Sub SetRequiredNull()
-            Me(Me.tableColumnInfo.RequiredColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Property GroupKey() As Boolean
             Get
@@ -1142,10 +1005,6 @@ Partial Public Class dstValidate
             Return Me.IsNull(Me.tableColumnInfo.GroupKeyColumn)
         End Function
 
-        Public Sub SetGroupKeyNull()
-            Me(Me.tableColumnInfo.GroupKeyColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property IgnoreZero() As Boolean
             Get
                 If Me.IsIgnoreZeroNull() Then
@@ -1161,10 +1020,6 @@ Partial Public Class dstValidate
         Public Function IsIgnoreZeroNull() As Boolean
             Return Me.IsNull(Me.tableColumnInfo.IgnoreZeroColumn)
         End Function
-
-        Public Sub SetIgnoreZeroNull()
-            Me(Me.tableColumnInfo.IgnoreZeroColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Function GetEnumInfoRows() As EnumInfoRow()
             Return CType(Me.GetChildRows(Me.Table.ChildRelations("ColumnInfo_EnumInfo")), EnumInfoRow())
@@ -1292,17 +1147,6 @@ Partial Public Class dstValidate
 
         Public Event EnumInfoRowChanged As EnumInfoRowChangeEventHandler
 
-        Public Overloads Sub AddEnumInfoRow(ByVal row As EnumInfoRow)
-            Me.Rows.Add(row)
-        End Sub
-
-        Public Overloads Function AddEnumInfoRow(ByVal ChangeInfoId As String, ByVal EnumValue As String, ByVal Sequence As Integer, ByVal RecordType As String, ByVal Name As String, ByVal RequiredColumns As String, ByVal RequiredRecordTypeCode As String) As EnumInfoRow
-            Dim rowEnumInfoRow As EnumInfoRow = CType(Me.NewRow, EnumInfoRow)
-            rowEnumInfoRow.ItemArray = New Object() {ChangeInfoId, EnumValue, Sequence, RecordType, Name, RequiredColumns, RequiredRecordTypeCode}
-            Me.Rows.Add(rowEnumInfoRow)
-            Return rowEnumInfoRow
-        End Function
-
         Public Function FindByChangeInfoIdEnumValueSequenceRecordType(ByVal ChangeInfoId As String, ByVal EnumValue As String, ByVal Sequence As Integer, ByVal RecordType As String) As EnumInfoRow
             Return CType(Me.Rows.Find(New Object() {ChangeInfoId, EnumValue, Sequence, RecordType}), EnumInfoRow)
         End Function
@@ -1345,10 +1189,6 @@ Partial Public Class dstValidate
             Me.Constraints.Add(New Global.System.Data.UniqueConstraint("EnumInfoKey", New Global.System.Data.DataColumn() {Me.columnChangeInfoId, Me.columnEnumValue, Me.columnSequence, Me.columnRecordType}, True))
         End Sub
 
-        Public Function NewEnumInfoRow() As EnumInfoRow
-            Return CType(Me.NewRow, EnumInfoRow)
-        End Function
-
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New EnumInfoRow(builder)
         End Function
@@ -1365,10 +1205,6 @@ Partial Public Class dstValidate
         Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
             MyBase.OnRowChanging(e)
             RaiseEvent EnumInfoRowChanging(Me, New EnumInfoRowChangeEvent(CType(e.Row, EnumInfoRow), e.Action))
-        End Sub
-
-        Public Sub RemoveEnumInfoRow(ByVal row As EnumInfoRow)
-            Me.Rows.Remove(row)
         End Sub
     End Class
 
@@ -1398,10 +1234,6 @@ Partial Public Class dstValidate
             Return Me.IsNull(Me.tableEnumInfo.ChangeInfoIdColumn)
         End Function
 
-        Public Sub SetChangeInfoIdNull()
-            Me(Me.tableEnumInfo.ChangeInfoIdColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property EnumValue() As String
             Get
                 If Me.IsEnumValueNull() Then
@@ -1417,10 +1249,6 @@ Partial Public Class dstValidate
         Public Function IsEnumValueNull() As Boolean
             Return Me.IsNull(Me.tableEnumInfo.EnumValueColumn)
         End Function
-
-        Public Sub SetEnumValueNull()
-            Me(Me.tableEnumInfo.EnumValueColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Property Sequence() As Integer
             Get
@@ -1438,10 +1266,6 @@ Partial Public Class dstValidate
             Return Me.IsNull(Me.tableEnumInfo.SequenceColumn)
         End Function
 
-        Public Sub SetSequenceNull()
-            Me(Me.tableEnumInfo.SequenceColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property RecordType() As String
             Get
                 If Me.IsRecordTypeNull() Then
@@ -1457,10 +1281,6 @@ Partial Public Class dstValidate
         Public Function IsRecordTypeNull() As Boolean
             Return Me.IsNull(Me.tableEnumInfo.RecordTypeColumn)
         End Function
-
-        Public Sub SetRecordTypeNull()
-            Me(Me.tableEnumInfo.RecordTypeColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Property Name() As String
             Get
@@ -1478,10 +1298,6 @@ Partial Public Class dstValidate
             Return Me.IsNull(Me.tableEnumInfo.NameColumn)
         End Function
 
-        Public Sub SetNameNull()
-            Me(Me.tableEnumInfo.NameColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property RequiredColumns() As String
             Get
                 If Me.IsRequiredColumnsNull() Then
@@ -1498,10 +1314,6 @@ Partial Public Class dstValidate
             Return Me.IsNull(Me.tableEnumInfo.RequiredColumnsColumn)
         End Function
 
-        Public Sub SetRequiredColumnsNull()
-            Me(Me.tableEnumInfo.RequiredColumnsColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property RequiredRecordTypeCode() As String
             Get
                 If Me.IsRequiredRecordTypeCodeNull() Then
@@ -1517,10 +1329,6 @@ Partial Public Class dstValidate
         Public Function IsRequiredRecordTypeCodeNull() As Boolean
             Return Me.IsNull(Me.tableEnumInfo.RequiredRecordTypeCodeColumn)
         End Function
-
-        Public Sub SetRequiredRecordTypeCodeNull()
-            Me(Me.tableEnumInfo.RequiredRecordTypeCodeColumn) = Global.System.Convert.DBNull
-        End Sub
     End Class
 
     Public Class EnumInfoRowChangeEvent
@@ -1605,21 +1413,6 @@ Partial Public Class dstValidate
 
         Public Event CodeInfoRowChanged As CodeInfoRowChangeEventHandler
 
-        Public Overloads Sub AddCodeInfoRow(ByVal row As CodeInfoRow)
-            Me.Rows.Add(row)
-        End Sub
-
-        Public Overloads Function AddCodeInfoRow(ByVal CodeNumber As String, ByVal Value As String) As CodeInfoRow
-            Dim rowCodeInfoRow As CodeInfoRow = CType(Me.NewRow, CodeInfoRow)
-            rowCodeInfoRow.ItemArray = New Object() {CodeNumber, Value}
-            Me.Rows.Add(rowCodeInfoRow)
-            Return rowCodeInfoRow
-        End Function
-
-        Public Function FindByCodeNumberValue(ByVal CodeNumber As String, ByVal Value As String) As CodeInfoRow
-            Return CType(Me.Rows.Find(New Object() {CodeNumber, Value}), CodeInfoRow)
-        End Function
-
         Public Overrides Function Clone() As Global.System.Data.DataTable
             Dim cln As CodeInfoDataTable = CType(MyBase.Clone, CodeInfoDataTable)
             cln.InitVars
@@ -1643,10 +1436,6 @@ Partial Public Class dstValidate
             Me.Constraints.Add(New Global.System.Data.UniqueConstraint("CodeInfoKey", New Global.System.Data.DataColumn() {Me.columnCodeNumber, Me.columnValue}, True))
         End Sub
 
-        Public Function NewCodeInfoRow() As CodeInfoRow
-            Return CType(Me.NewRow, CodeInfoRow)
-        End Function
-
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New CodeInfoRow(builder)
         End Function
@@ -1663,10 +1452,6 @@ Partial Public Class dstValidate
         Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
             MyBase.OnRowChanging(e)
             RaiseEvent CodeInfoRowChanging(Me, New CodeInfoRowChangeEvent(CType(e.Row, CodeInfoRow), e.Action))
-        End Sub
-
-        Public Sub RemoveCodeInfoRow(ByVal row As CodeInfoRow)
-            Me.Rows.Remove(row)
         End Sub
     End Class
 
@@ -1696,10 +1481,6 @@ Partial Public Class dstValidate
             Return Me.IsNull(Me.tableCodeInfo.CodeNumberColumn)
         End Function
 
-        Public Sub SetCodeNumberNull()
-            Me(Me.tableCodeInfo.CodeNumberColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property Value() As String
             Get
                 If Me.IsValueNull() Then
@@ -1715,10 +1496,6 @@ Partial Public Class dstValidate
         Public Function IsValueNull() As Boolean
             Return Me.IsNull(Me.tableCodeInfo.ValueColumn)
         End Function
-
-        Public Sub SetValueNull()
-            Me(Me.tableCodeInfo.ValueColumn) = Global.System.Convert.DBNull
-        End Sub
     End Class
 
     Public Class CodeInfoRowChangeEvent
@@ -1803,17 +1580,6 @@ Partial Public Class dstValidate
 
         Public Event BusinessEstablishmentCodeRowChanged As BusinessEstablishmentCodeRowChangeEventHandler
 
-        Public Overloads Sub AddBusinessEstablishmentCodeRow(ByVal row As BusinessEstablishmentCodeRow)
-            Me.Rows.Add(row)
-        End Sub
-
-        Public Overloads Function AddBusinessEstablishmentCodeRow(ByVal ChangeInfoId As String, ByVal BusinessEstablishmentCode As String) As BusinessEstablishmentCodeRow
-            Dim rowBusinessEstablishmentCodeRow As BusinessEstablishmentCodeRow = CType(Me.NewRow, BusinessEstablishmentCodeRow)
-            rowBusinessEstablishmentCodeRow.ItemArray = New Object() {ChangeInfoId, BusinessEstablishmentCode}
-            Me.Rows.Add(rowBusinessEstablishmentCodeRow)
-            Return rowBusinessEstablishmentCodeRow
-        End Function
-
         Public Function FindByChangeInfoIdBusinessEstablishmentCode(ByVal ChangeInfoId As String, ByVal BusinessEstablishmentCode As String) As BusinessEstablishmentCodeRow
             Return CType(Me.Rows.Find(New Object() {ChangeInfoId, BusinessEstablishmentCode}), BusinessEstablishmentCodeRow)
         End Function
@@ -1841,10 +1607,6 @@ Partial Public Class dstValidate
             Me.Constraints.Add(New Global.System.Data.UniqueConstraint("BusinessEstablishmentCodeKey", New Global.System.Data.DataColumn() {Me.columnChangeInfoId, Me.columnBusinessEstablishmentCode}, True))
         End Sub
 
-        Public Function NewBusinessEstablishmentCodeRow() As BusinessEstablishmentCodeRow
-            Return CType(Me.NewRow, BusinessEstablishmentCodeRow)
-        End Function
-
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New BusinessEstablishmentCodeRow(builder)
         End Function
@@ -1861,10 +1623,6 @@ Partial Public Class dstValidate
         Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
             MyBase.OnRowChanging(e)
             RaiseEvent BusinessEstablishmentCodeRowChanging(Me, New BusinessEstablishmentCodeRowChangeEvent(CType(e.Row, BusinessEstablishmentCodeRow), e.Action))
-        End Sub
-
-        Public Sub RemoveBusinessEstablishmentCodeRow(ByVal row As BusinessEstablishmentCodeRow)
-            Me.Rows.Remove(row)
         End Sub
     End Class
 
@@ -1894,10 +1652,6 @@ Partial Public Class dstValidate
             Return Me.IsNull(Me.tableBusinessEstablishmentCode.ChangeInfoIdColumn)
         End Function
 
-        Public Sub SetChangeInfoIdNull()
-            Me(Me.tableBusinessEstablishmentCode.ChangeInfoIdColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property BusinessEstablishmentCode() As String
             Get
                 If Me.IsBusinessEstablishmentCodeNull() Then
@@ -1913,10 +1667,6 @@ Partial Public Class dstValidate
         Public Function IsBusinessEstablishmentCodeNull() As Boolean
             Return Me.IsNull(Me.tableBusinessEstablishmentCode.BusinessEstablishmentCodeColumn)
         End Function
-
-        Public Sub SetBusinessEstablishmentCodeNull()
-            Me(Me.tableBusinessEstablishmentCode.BusinessEstablishmentCodeColumn) = Global.System.Convert.DBNull
-        End Sub
     End Class
 
     Public Class BusinessEstablishmentCodeRowChangeEvent

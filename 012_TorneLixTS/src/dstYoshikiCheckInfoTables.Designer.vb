@@ -67,10 +67,6 @@ Partial Public Class dstYoshikiCheckInfo
             MyBase.Columns.Add(Me.columnJyukyushaShimeiKana)
         End Sub
 
-        Public Function NewSeikyuMeisaiKihonInfoRow() As SeikyuMeisaiKihonInfoRow
-            Return CType(Me.NewRow, SeikyuMeisaiKihonInfoRow)
-        End Function
-
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New SeikyuMeisaiKihonInfoRow(builder)
         End Function
@@ -87,10 +83,6 @@ Partial Public Class dstYoshikiCheckInfo
         Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
             MyBase.OnRowChanging(e)
             RaiseEvent SeikyuMeisaiKihonInfoRowChanging(Me, New SeikyuMeisaiKihonInfoRowChangeEvent(CType(e.Row, SeikyuMeisaiKihonInfoRow), e.Action))
-        End Sub
-
-        Public Sub RemoveSeikyuMeisaiKihonInfoRow(ByVal row As SeikyuMeisaiKihonInfoRow)
-            Me.Rows.Remove(row)
         End Sub
     End Class
 
@@ -120,10 +112,6 @@ Partial Public Class dstYoshikiCheckInfo
             Return Me.IsNull(Me.tableSeikyuMeisaiKihonInfo.ChangeInfoIdColumn)
         End Function
 
-        Public Sub SetChangeInfoIdNull()
-            Me(Me.tableSeikyuMeisaiKihonInfo.ChangeInfoIdColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property ShichosonBango() As String
             Get
                 If Me.IsShichosonBangoNull() Then
@@ -139,10 +127,6 @@ Partial Public Class dstYoshikiCheckInfo
         Public Function IsShichosonBangoNull() As Boolean
             Return Me.IsNull(Me.tableSeikyuMeisaiKihonInfo.ShichosonBangoColumn)
         End Function
-
-        Public Sub SetShichosonBangoNull()
-            Me(Me.tableSeikyuMeisaiKihonInfo.ShichosonBangoColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Property JigyoushoBango() As String
             Get
@@ -160,10 +144,6 @@ Partial Public Class dstYoshikiCheckInfo
             Return Me.IsNull(Me.tableSeikyuMeisaiKihonInfo.JigyoushoBangoColumn)
         End Function
 
-        Public Sub SetJigyoushoBangoNull()
-            Me(Me.tableSeikyuMeisaiKihonInfo.JigyoushoBangoColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property JukyushashoBango() As String
             Get
                 If Me.IsJukyushashoBangoNull() Then
@@ -179,10 +159,6 @@ Partial Public Class dstYoshikiCheckInfo
         Public Function IsJukyushashoBangoNull() As Boolean
             Return Me.IsNull(Me.tableSeikyuMeisaiKihonInfo.JukyushashoBangoColumn)
         End Function
-
-        Public Sub SetJukyushashoBangoNull()
-            Me(Me.tableSeikyuMeisaiKihonInfo.JukyushashoBangoColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Property ServiceTeikyoNengetsu() As String
             Get
@@ -200,10 +176,6 @@ Partial Public Class dstYoshikiCheckInfo
             Return Me.IsNull(Me.tableSeikyuMeisaiKihonInfo.ServiceTeikyoNengetsuColumn)
         End Function
 
-        Public Sub SetServiceTeikyoNengetsuNull()
-            Me(Me.tableSeikyuMeisaiKihonInfo.ServiceTeikyoNengetsuColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property ChiikiKubunCode() As String
             Get
                 If Me.IsChiikiKubunCodeNull() Then
@@ -219,10 +191,6 @@ Partial Public Class dstYoshikiCheckInfo
         Public Function IsChiikiKubunCodeNull() As Boolean
             Return Me.IsNull(Me.tableSeikyuMeisaiKihonInfo.ChiikiKubunCodeColumn)
         End Function
-
-        Public Sub SetChiikiKubunCodeNull()
-            Me(Me.tableSeikyuMeisaiKihonInfo.ChiikiKubunCodeColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Property RiyosyaFutanJyogenGetsuGaku() As String
             Get
@@ -240,10 +208,6 @@ Partial Public Class dstYoshikiCheckInfo
             Return Me.IsNull(Me.tableSeikyuMeisaiKihonInfo.RiyosyaFutanJyogenGetsuGakuColumn)
         End Function
 
-        Public Sub SetRiyosyaFutanJyogenGetsuGakuNull()
-            Me(Me.tableSeikyuMeisaiKihonInfo.RiyosyaFutanJyogenGetsuGakuColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property ShiteJigyoshoBango() As String
             Get
                 If Me.IsShiteJigyoshoBangoNull() Then
@@ -259,10 +223,6 @@ Partial Public Class dstYoshikiCheckInfo
         Public Function IsShiteJigyoshoBangoNull() As Boolean
             Return Me.IsNull(Me.tableSeikyuMeisaiKihonInfo.ShiteJigyoshoBangoColumn)
         End Function
-
-        Public Sub SetShiteJigyoshoBangoNull()
-            Me(Me.tableSeikyuMeisaiKihonInfo.ShiteJigyoshoBangoColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Property KanriKekka() As String
             Get
@@ -280,10 +240,6 @@ Partial Public Class dstYoshikiCheckInfo
             Return Me.IsNull(Me.tableSeikyuMeisaiKihonInfo.KanriKekkaColumn)
         End Function
 
-        Public Sub SetKanriKekkaNull()
-            Me(Me.tableSeikyuMeisaiKihonInfo.KanriKekkaColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property JyukyushaShimeiKana() As String
             Get
                 If Me.IsJyukyushaShimeiKanaNull() Then
@@ -299,10 +255,6 @@ Partial Public Class dstYoshikiCheckInfo
         Public Function IsJyukyushaShimeiKanaNull() As Boolean
             Return Me.IsNull(Me.tableSeikyuMeisaiKihonInfo.JyukyushaShimeiKanaColumn)
         End Function
-
-        Public Sub SetJyukyushaShimeiKanaNull()
-            Me(Me.tableSeikyuMeisaiKihonInfo.JyukyushaShimeiKanaColumn) = Global.System.Convert.DBNull
-        End Sub
     End Class
 
     Public Class SeikyuMeisaiKihonInfoRowChangeEvent
@@ -480,10 +432,6 @@ Partial Public Class dstYoshikiCheckInfo
             MyBase.Columns.Add(Me.columnColumnNum)
         End Sub
 
-        Public Function NewJissekiKihonInfoRow() As JissekiKihonInfoRow
-            Return CType(Me.NewRow, JissekiKihonInfoRow)
-        End Function
-
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New JissekiKihonInfoRow(builder)
         End Function
@@ -500,10 +448,6 @@ Partial Public Class dstYoshikiCheckInfo
         Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
             MyBase.OnRowChanging(e)
             RaiseEvent JissekiKihonInfoRowChanging(Me, New JissekiKihonInfoRowChangeEvent(CType(e.Row, JissekiKihonInfoRow), e.Action))
-        End Sub
-
-        Public Sub RemoveJissekiKihonInfoRow(ByVal row As JissekiKihonInfoRow)
-            Me.Rows.Remove(row)
         End Sub
     End Class
 
@@ -533,10 +477,6 @@ Partial Public Class dstYoshikiCheckInfo
             Return Me.IsNull(Me.tableJissekiKihonInfo.ChangeInfoIdColumn)
         End Function
 
-        Public Sub SetChangeInfoIdNull()
-            Me(Me.tableJissekiKihonInfo.ChangeInfoIdColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property ShichosonBango() As String
             Get
                 If Me.IsShichosonBangoNull() Then
@@ -552,10 +492,6 @@ Partial Public Class dstYoshikiCheckInfo
         Public Function IsShichosonBangoNull() As Boolean
             Return Me.IsNull(Me.tableJissekiKihonInfo.ShichosonBangoColumn)
         End Function
-
-        Public Sub SetShichosonBangoNull()
-            Me(Me.tableJissekiKihonInfo.ShichosonBangoColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Property JigyoushoBango() As String
             Get
@@ -573,10 +509,6 @@ Partial Public Class dstYoshikiCheckInfo
             Return Me.IsNull(Me.tableJissekiKihonInfo.JigyoushoBangoColumn)
         End Function
 
-        Public Sub SetJigyoushoBangoNull()
-            Me(Me.tableJissekiKihonInfo.JigyoushoBangoColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property JukyushashoBango() As String
             Get
                 If Me.IsJukyushashoBangoNull() Then
@@ -592,10 +524,6 @@ Partial Public Class dstYoshikiCheckInfo
         Public Function IsJukyushashoBangoNull() As Boolean
             Return Me.IsNull(Me.tableJissekiKihonInfo.JukyushashoBangoColumn)
         End Function
-
-        Public Sub SetJukyushashoBangoNull()
-            Me(Me.tableJissekiKihonInfo.JukyushashoBangoColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Property ServiceTeikyoNengetsu() As String
             Get
@@ -613,10 +541,6 @@ Partial Public Class dstYoshikiCheckInfo
             Return Me.IsNull(Me.tableJissekiKihonInfo.ServiceTeikyoNengetsuColumn)
         End Function
 
-        Public Sub SetServiceTeikyoNengetsuNull()
-            Me(Me.tableJissekiKihonInfo.ServiceTeikyoNengetsuColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property YoushikiShubetsuBango() As String
             Get
                 If Me.IsYoushikiShubetsuBangoNull() Then
@@ -632,10 +556,6 @@ Partial Public Class dstYoshikiCheckInfo
         Public Function IsYoushikiShubetsuBangoNull() As Boolean
             Return Me.IsNull(Me.tableJissekiKihonInfo.YoushikiShubetsuBangoColumn)
         End Function
-
-        Public Sub SetYoushikiShubetsuBangoNull()
-            Me(Me.tableJissekiKihonInfo.YoushikiShubetsuBangoColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Property RowNum() As Integer
             Get
@@ -653,10 +573,6 @@ Partial Public Class dstYoshikiCheckInfo
             Return Me.IsNull(Me.tableJissekiKihonInfo.RowNumColumn)
         End Function
 
-        Public Sub SetRowNumNull()
-            Me(Me.tableJissekiKihonInfo.RowNumColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property ColumnNum() As Integer
             Get
                 If Me.IsColumnNumNull() Then
@@ -672,10 +588,6 @@ Partial Public Class dstYoshikiCheckInfo
         Public Function IsColumnNumNull() As Boolean
             Return Me.IsNull(Me.tableJissekiKihonInfo.ColumnNumColumn)
         End Function
-
-        Public Sub SetColumnNumNull()
-            Me(Me.tableJissekiKihonInfo.ColumnNumColumn) = Global.System.Convert.DBNull
-        End Sub
     End Class
 
     Public Class JissekiKihonInfoRowChangeEvent
@@ -853,10 +765,6 @@ Partial Public Class dstYoshikiCheckInfo
             MyBase.Columns.Add(Me.columnKanriKekka)
         End Sub
 
-        Public Function NewRiyousyaFutanInfoRow() As RiyousyaFutanInfoRow
-            Return CType(Me.NewRow, RiyousyaFutanInfoRow)
-        End Function
-
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New RiyousyaFutanInfoRow(builder)
         End Function
@@ -873,10 +781,6 @@ Partial Public Class dstYoshikiCheckInfo
         Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
             MyBase.OnRowChanging(e)
             RaiseEvent RiyousyaFutanInfoRowChanging(Me, New RiyousyaFutanInfoRowChangeEvent(CType(e.Row, RiyousyaFutanInfoRow), e.Action))
-        End Sub
-
-        Public Sub RemoveRiyousyaFutanInfoRow(ByVal row As RiyousyaFutanInfoRow)
-            Me.Rows.Remove(row)
         End Sub
     End Class
 
@@ -906,10 +810,6 @@ Partial Public Class dstYoshikiCheckInfo
             Return Me.IsNull(Me.tableRiyousyaFutanInfo.ChangeInfoIdColumn)
         End Function
 
-        Public Sub SetChangeInfoIdNull()
-            Me(Me.tableRiyousyaFutanInfo.ChangeInfoIdColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property ShichosonBango() As String
             Get
                 If Me.IsShichosonBangoNull() Then
@@ -925,10 +825,6 @@ Partial Public Class dstYoshikiCheckInfo
         Public Function IsShichosonBangoNull() As Boolean
             Return Me.IsNull(Me.tableRiyousyaFutanInfo.ShichosonBangoColumn)
         End Function
-
-        Public Sub SetShichosonBangoNull()
-            Me(Me.tableRiyousyaFutanInfo.ShichosonBangoColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Property JukyushashoBango() As String
             Get
@@ -946,10 +842,6 @@ Partial Public Class dstYoshikiCheckInfo
             Return Me.IsNull(Me.tableRiyousyaFutanInfo.JukyushashoBangoColumn)
         End Function
 
-        Public Sub SetJukyushashoBangoNull()
-            Me(Me.tableRiyousyaFutanInfo.JukyushashoBangoColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property JyougenGakuKnriJigyoushoBango() As String
             Get
                 If Me.IsJyougenGakuKnriJigyoushoBangoNull() Then
@@ -965,10 +857,6 @@ Partial Public Class dstYoshikiCheckInfo
         Public Function IsJyougenGakuKnriJigyoushoBangoNull() As Boolean
             Return Me.IsNull(Me.tableRiyousyaFutanInfo.JyougenGakuKnriJigyoushoBangoColumn)
         End Function
-
-        Public Sub SetJyougenGakuKnriJigyoushoBangoNull()
-            Me(Me.tableRiyousyaFutanInfo.JyougenGakuKnriJigyoushoBangoColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Property ServiceTeikyoNengetsu() As String
             Get
@@ -986,10 +874,6 @@ Partial Public Class dstYoshikiCheckInfo
             Return Me.IsNull(Me.tableRiyousyaFutanInfo.ServiceTeikyoNengetsuColumn)
         End Function
 
-        Public Sub SetServiceTeikyoNengetsuNull()
-            Me(Me.tableRiyousyaFutanInfo.ServiceTeikyoNengetsuColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property SouHiyougaku() As Long
             Get
                 If Me.IsSouHiyougakuNull() Then
@@ -1005,10 +889,6 @@ Partial Public Class dstYoshikiCheckInfo
         Public Function IsSouHiyougakuNull() As Boolean
             Return Me.IsNull(Me.tableRiyousyaFutanInfo.SouHiyougakuColumn)
         End Function
-
-        Public Sub SetSouHiyougakuNull()
-            Me(Me.tableRiyousyaFutanInfo.SouHiyougakuColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Property MeisaiUmuFlg() As Boolean
             Get
@@ -1026,10 +906,6 @@ Partial Public Class dstYoshikiCheckInfo
             Return Me.IsNull(Me.tableRiyousyaFutanInfo.MeisaiUmuFlgColumn)
         End Function
 
-        Public Sub SetMeisaiUmuFlgNull()
-            Me(Me.tableRiyousyaFutanInfo.MeisaiUmuFlgColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property KanriKekka() As String
             Get
                 If Me.IsKanriKekkaNull() Then
@@ -1045,10 +921,6 @@ Partial Public Class dstYoshikiCheckInfo
         Public Function IsKanriKekkaNull() As Boolean
             Return Me.IsNull(Me.tableRiyousyaFutanInfo.KanriKekkaColumn)
         End Function
-
-        Public Sub SetKanriKekkaNull()
-            Me(Me.tableRiyousyaFutanInfo.KanriKekkaColumn) = Global.System.Convert.DBNull
-        End Sub
     End Class
 
     Public Class RiyousyaFutanInfoRowChangeEvent
@@ -1246,10 +1118,6 @@ Partial Public Class dstYoshikiCheckInfo
             MyBase.Columns.Add(Me.columnColumnNum)
         End Sub
 
-        Public Function NewSeikyuMeisaiSyukeiInfoRow() As SeikyuMeisaiSyukeiInfoRow
-            Return CType(Me.NewRow, SeikyuMeisaiSyukeiInfoRow)
-        End Function
-
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New SeikyuMeisaiSyukeiInfoRow(builder)
         End Function
@@ -1266,10 +1134,6 @@ Partial Public Class dstYoshikiCheckInfo
         Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
             MyBase.OnRowChanging(e)
             RaiseEvent SeikyuMeisaiSyukeiInfoRowChanging(Me, New SeikyuMeisaiSyukeiInfoRowChangeEvent(CType(e.Row, SeikyuMeisaiSyukeiInfoRow), e.Action))
-        End Sub
-
-        Public Sub RemoveSeikyuMeisaiSyukeiInfoRow(ByVal row As SeikyuMeisaiSyukeiInfoRow)
-            Me.Rows.Remove(row)
         End Sub
     End Class
 
@@ -1299,10 +1163,6 @@ Partial Public Class dstYoshikiCheckInfo
             Return Me.IsNull(Me.tableSeikyuMeisaiSyukeiInfo.ChangeInfoIdColumn)
         End Function
 
-        Public Sub SetChangeInfoIdNull()
-            Me(Me.tableSeikyuMeisaiSyukeiInfo.ChangeInfoIdColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property ShichosonBango() As String
             Get
                 If Me.IsShichosonBangoNull() Then
@@ -1318,10 +1178,6 @@ Partial Public Class dstYoshikiCheckInfo
         Public Function IsShichosonBangoNull() As Boolean
             Return Me.IsNull(Me.tableSeikyuMeisaiSyukeiInfo.ShichosonBangoColumn)
         End Function
-
-        Public Sub SetShichosonBangoNull()
-            Me(Me.tableSeikyuMeisaiSyukeiInfo.ShichosonBangoColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Property JigyoushoBango() As String
             Get
@@ -1339,10 +1195,6 @@ Partial Public Class dstYoshikiCheckInfo
             Return Me.IsNull(Me.tableSeikyuMeisaiSyukeiInfo.JigyoushoBangoColumn)
         End Function
 
-        Public Sub SetJigyoushoBangoNull()
-            Me(Me.tableSeikyuMeisaiSyukeiInfo.JigyoushoBangoColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property JukyushashoBango() As String
             Get
                 If Me.IsJukyushashoBangoNull() Then
@@ -1358,10 +1210,6 @@ Partial Public Class dstYoshikiCheckInfo
         Public Function IsJukyushashoBangoNull() As Boolean
             Return Me.IsNull(Me.tableSeikyuMeisaiSyukeiInfo.JukyushashoBangoColumn)
         End Function
-
-        Public Sub SetJukyushashoBangoNull()
-            Me(Me.tableSeikyuMeisaiSyukeiInfo.JukyushashoBangoColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Property ServiceTeikyoNengetsu() As String
             Get
@@ -1379,10 +1227,6 @@ Partial Public Class dstYoshikiCheckInfo
             Return Me.IsNull(Me.tableSeikyuMeisaiSyukeiInfo.ServiceTeikyoNengetsuColumn)
         End Function
 
-        Public Sub SetServiceTeikyoNengetsuNull()
-            Me(Me.tableSeikyuMeisaiSyukeiInfo.ServiceTeikyoNengetsuColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property ServiceShuruiCode() As String
             Get
                 If Me.IsServiceShuruiCodeNull() Then
@@ -1398,10 +1242,6 @@ Partial Public Class dstYoshikiCheckInfo
         Public Function IsServiceShuruiCodeNull() As Boolean
             Return Me.IsNull(Me.tableSeikyuMeisaiSyukeiInfo.ServiceShuruiCodeColumn)
         End Function
-
-        Public Sub SetServiceShuruiCodeNull()
-            Me(Me.tableSeikyuMeisaiSyukeiInfo.ServiceShuruiCodeColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Property YoushikiShubetsuBango() As String
             Get
@@ -1419,10 +1259,6 @@ Partial Public Class dstYoshikiCheckInfo
             Return Me.IsNull(Me.tableSeikyuMeisaiSyukeiInfo.YoushikiShubetsuBangoColumn)
         End Function
 
-        Public Sub SetYoushikiShubetsuBangoNull()
-            Me(Me.tableSeikyuMeisaiSyukeiInfo.YoushikiShubetsuBangoColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property CheckTaishouFlg() As Boolean
             Get
                 If Me.IsCheckTaishouFlgNull() Then
@@ -1438,10 +1274,6 @@ Partial Public Class dstYoshikiCheckInfo
         Public Function IsCheckTaishouFlgNull() As Boolean
             Return Me.IsNull(Me.tableSeikyuMeisaiSyukeiInfo.CheckTaishouFlgColumn)
         End Function
-
-        Public Sub SetCheckTaishouFlgNull()
-            Me(Me.tableSeikyuMeisaiSyukeiInfo.CheckTaishouFlgColumn) = Global.System.Convert.DBNull
-        End Sub
 
         Public Property RowNum() As Integer
             Get
@@ -1459,10 +1291,6 @@ Partial Public Class dstYoshikiCheckInfo
             Return Me.IsNull(Me.tableSeikyuMeisaiSyukeiInfo.RowNumColumn)
         End Function
 
-        Public Sub SetRowNumNull()
-            Me(Me.tableSeikyuMeisaiSyukeiInfo.RowNumColumn) = Global.System.Convert.DBNull
-        End Sub
-
         Public Property ColumnNum() As Integer
             Get
                 If Me.IsColumnNumNull() Then
@@ -1478,10 +1306,6 @@ Partial Public Class dstYoshikiCheckInfo
         Public Function IsColumnNumNull() As Boolean
             Return Me.IsNull(Me.tableSeikyuMeisaiSyukeiInfo.ColumnNumColumn)
         End Function
-
-        Public Sub SetColumnNumNull()
-            Me(Me.tableSeikyuMeisaiSyukeiInfo.ColumnNumColumn) = Global.System.Convert.DBNull
-        End Sub
     End Class
 
     Public Class SeikyuMeisaiSyukeiInfoRowChangeEvent

@@ -103,9 +103,6 @@ Partial Public Class dstKaninyuryokuRenkei
                 Return CType(Me.Rows(index),TsuuchiBunshoJouhouRow)
             End Get
         End Property
-        Public Overloads Sub AddTsuuchiBunshoJouhouRow(ByVal row As TsuuchiBunshoJouhouRow)
-            Me.Rows.Add(row)
-        End Sub
         Public Overridable Function GetEnumerator() As Global.System.Collections.IEnumerator Implements Global.System.Collections.IEnumerable.GetEnumerator
             Return Me.Rows.GetEnumerator
         End Function

@@ -67,9 +67,6 @@ Partial Public Class dstKidokuKoushinOfServer
                 Return CType(Me.Rows(index),ShoriKekkaJouhouRow)
             End Get
         End Property
-        Public Overloads Sub AddShoriKekkaJouhouRow(ByVal row As ShoriKekkaJouhouRow)
-            Me.Rows.Add(row)
-        End Sub
         Public Overridable Function GetEnumerator() As Global.System.Collections.IEnumerator Implements Global.System.Collections.IEnumerable.GetEnumerator
             Return Me.Rows.GetEnumerator
         End Function
@@ -88,9 +85,6 @@ Partial Public Class dstKidokuKoushinOfServer
             Me.columnKekkaCode = New Global.System.Data.DataColumn("KekkaCode", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnKekkaCode)
         End Sub
-        Public Function NewShoriKekkaJouhouRow() As ShoriKekkaJouhouRow
-            Return CType(Me.NewRow,ShoriKekkaJouhouRow)
-        End Function
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New ShoriKekkaJouhouRow(builder)
         End Function

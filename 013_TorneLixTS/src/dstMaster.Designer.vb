@@ -504,9 +504,6 @@ Partial Public Class dstMaster
                 Return CType(Me.Rows(index),M02Row)
             End Get
         End Property
-        Public Overloads Sub AddM02Row(ByVal row As M02Row)
-            Me.Rows.Add(row)
-        End Sub
         Public Overridable Function GetEnumerator() As Global.System.Collections.IEnumerator Implements Global.System.Collections.IEnumerable.GetEnumerator
             Return Me.Rows.GetEnumerator
         End Function
@@ -574,9 +571,6 @@ Partial Public Class dstMaster
             Me.columnRegisterDate.Caption = "登録日時"
             Me.columnUpdateDate.Caption = "更新日時"
         End Sub
-        Public Function NewM02Row() As M02Row
-            Return CType(Me.NewRow,M02Row)
-        End Function
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New M02Row(builder)
         End Function

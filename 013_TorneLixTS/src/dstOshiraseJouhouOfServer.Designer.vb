@@ -115,9 +115,6 @@ Partial Public Class dstOshiraseJouhouOfServer
                 Return CType(Me.Rows(index),ShoriKekkaJouhouRow)
             End Get
         End Property
-        Public Overloads Sub AddShoriKekkaJouhouRow(ByVal row As ShoriKekkaJouhouRow)
-            Me.Rows.Add(row)
-        End Sub
         Public Overridable Function GetEnumerator() As Global.System.Collections.IEnumerator Implements Global.System.Collections.IEnumerable.GetEnumerator
             Return Me.Rows.GetEnumerator
         End Function
@@ -136,9 +133,6 @@ Partial Public Class dstOshiraseJouhouOfServer
             Me.columnKekkaCode = New Global.System.Data.DataColumn("KekkaCode", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnKekkaCode)
         End Sub
-        Public Function NewShoriKekkaJouhouRow() As ShoriKekkaJouhouRow
-            Return CType(Me.NewRow,ShoriKekkaJouhouRow)
-        End Function
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New ShoriKekkaJouhouRow(builder)
         End Function
@@ -196,9 +190,6 @@ Partial Public Class dstOshiraseJouhouOfServer
                 Return CType(Me.Rows(index),OshiraseJouhouShutokuJouhouRow)
             End Get
         End Property
-        Public Overloads Sub AddOshiraseJouhouShutokuJouhouRow(ByVal row As OshiraseJouhouShutokuJouhouRow)
-            Me.Rows.Add(row)
-        End Sub
         Public Overridable Function GetEnumerator() As Global.System.Collections.IEnumerator Implements Global.System.Collections.IEnumerable.GetEnumerator
             Return Me.Rows.GetEnumerator
         End Function
@@ -217,9 +208,6 @@ Partial Public Class dstOshiraseJouhouOfServer
             Me.columnOshiraseJouhouShutokuNichiji = New Global.System.Data.DataColumn("OshiraseJouhouShutokuNichiji", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnOshiraseJouhouShutokuNichiji)
         End Sub
-        Public Function NewOshiraseJouhouShutokuJouhouRow() As OshiraseJouhouShutokuJouhouRow
-            Return CType(Me.NewRow,OshiraseJouhouShutokuJouhouRow)
-        End Function
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New OshiraseJouhouShutokuJouhouRow(builder)
         End Function
@@ -421,9 +409,6 @@ Partial Public Class dstOshiraseJouhouOfServer
                 Return CType(Me.Rows(index),OshiraseJouhouRow)
             End Get
         End Property
-        Public Overloads Sub AddOshiraseJouhouRow(ByVal row As OshiraseJouhouRow)
-            Me.Rows.Add(row)
-        End Sub
         Public Overridable Function GetEnumerator() As Global.System.Collections.IEnumerator Implements Global.System.Collections.IEnumerable.GetEnumerator
             Return Me.Rows.GetEnumerator
         End Function
@@ -514,9 +499,6 @@ Partial Public Class dstOshiraseJouhouOfServer
             Me.columnTenpuFileSize5 = New Global.System.Data.DataColumn("TenpuFileSize5", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnTenpuFileSize5)
         End Sub
-        Public Function NewOshiraseJouhouRow() As OshiraseJouhouRow
-            Return CType(Me.NewRow,OshiraseJouhouRow)
-        End Function
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New OshiraseJouhouRow(builder)
         End Function
@@ -772,9 +754,6 @@ Partial Public Class dstOshiraseJouhouOfServer
                 Return CType(Me.Rows(index),OshiraseSakujoJouhouRow)
             End Get
         End Property
-        Public Overloads Sub AddOshiraseSakujoJouhouRow(ByVal row As OshiraseSakujoJouhouRow)
-            Me.Rows.Add(row)
-        End Sub
         Public Overridable Function GetEnumerator() As Global.System.Collections.IEnumerator Implements Global.System.Collections.IEnumerable.GetEnumerator
             Return Me.Rows.GetEnumerator
         End Function
@@ -793,9 +772,6 @@ Partial Public Class dstOshiraseJouhouOfServer
             Me.columnOshiraseBangou = New Global.System.Data.DataColumn("OshiraseBangou", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnOshiraseBangou)
         End Sub
-        Public Function NewOshiraseSakujoJouhouRow() As OshiraseSakujoJouhouRow
-            Return CType(Me.NewRow,OshiraseSakujoJouhouRow)
-        End Function
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New OshiraseSakujoJouhouRow(builder)
         End Function
@@ -883,9 +859,6 @@ Partial Public Class dstOshiraseJouhouOfServer
                 Return CType(Me.Rows(index),TanisuuhyouKoushinJouhouRow)
             End Get
         End Property
-        Public Overloads Sub AddTanisuuhyouKoushinJouhouRow(ByVal row As TanisuuhyouKoushinJouhouRow)
-            Me.Rows.Add(row)
-        End Sub
         Public Overridable Function GetEnumerator() As Global.System.Collections.IEnumerator Implements Global.System.Collections.IEnumerable.GetEnumerator
             Return Me.Rows.GetEnumerator
         End Function
@@ -919,9 +892,6 @@ Partial Public Class dstOshiraseJouhouOfServer
             Me.columnMasterKoushinNengappi = New Global.System.Data.DataColumn("MasterKoushinNengappi", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnMasterKoushinNengappi)
         End Sub
-        Public Function NewTanisuuhyouKoushinJouhouRow() As TanisuuhyouKoushinJouhouRow
-            Return CType(Me.NewRow,TanisuuhyouKoushinJouhouRow)
-        End Function
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New TanisuuhyouKoushinJouhouRow(builder)
         End Function

@@ -103,9 +103,6 @@ Partial Public Class dstSaishinJouhouOfServer
                 Return CType(Me.Rows(index),ShoriKekkaJouhouRow)
             End Get
         End Property
-        Public Overloads Sub AddShoriKekkaJouhouRow(ByVal row As ShoriKekkaJouhouRow)
-            Me.Rows.Add(row)
-        End Sub
         Public Overridable Function GetEnumerator() As Global.System.Collections.IEnumerator Implements Global.System.Collections.IEnumerable.GetEnumerator
             Return Me.Rows.GetEnumerator
         End Function
@@ -124,9 +121,6 @@ Partial Public Class dstSaishinJouhouOfServer
             Me.columnKekkaCode = New Global.System.Data.DataColumn("KekkaCode", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnKekkaCode)
         End Sub
-        Public Function NewShoriKekkaJouhouRow() As ShoriKekkaJouhouRow
-            Return CType(Me.NewRow,ShoriKekkaJouhouRow)
-        End Function
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New ShoriKekkaJouhouRow(builder)
         End Function
@@ -184,9 +178,6 @@ Partial Public Class dstSaishinJouhouOfServer
                 Return CType(Me.Rows(index),SeikyuuJouhouShutokuJouhouRow)
             End Get
         End Property
-        Public Overloads Sub AddSeikyuuJouhouShutokuJouhouRow(ByVal row As SeikyuuJouhouShutokuJouhouRow)
-            Me.Rows.Add(row)
-        End Sub
         Public Overridable Function GetEnumerator() As Global.System.Collections.IEnumerator Implements Global.System.Collections.IEnumerable.GetEnumerator
             Return Me.Rows.GetEnumerator
         End Function
@@ -205,9 +196,6 @@ Partial Public Class dstSaishinJouhouOfServer
             Me.columnSeikyuuJouhouShutokuNichiji = New Global.System.Data.DataColumn("SeikyuuJouhouShutokuNichiji", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnSeikyuuJouhouShutokuNichiji)
         End Sub
-        Public Function NewSeikyuuJouhouShutokuJouhouRow() As SeikyuuJouhouShutokuJouhouRow
-            Return CType(Me.NewRow,SeikyuuJouhouShutokuJouhouRow)
-        End Function
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New SeikyuuJouhouShutokuJouhouRow(builder)
         End Function
@@ -313,9 +301,6 @@ Partial Public Class dstSaishinJouhouOfServer
             Me.columnSubStatusMei = New Global.System.Data.DataColumn("SubStatusMei", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnSubStatusMei)
         End Sub
-        Public Function NewSeikyuuJouhouRow() As SeikyuuJouhouRow
-            Return CType(Me.NewRow,SeikyuuJouhouRow)
-        End Function
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New SeikyuuJouhouRow(builder)
         End Function
@@ -425,9 +410,6 @@ Partial Public Class dstSaishinJouhouOfServer
                 Return CType(Me.Rows(index),TsuuchiBunshoJouhouRow)
             End Get
         End Property
-        Public Overloads Sub AddTsuuchiBunshoJouhouRow(ByVal row As TsuuchiBunshoJouhouRow)
-            Me.Rows.Add(row)
-        End Sub
         Public Overridable Function GetEnumerator() As Global.System.Collections.IEnumerator Implements Global.System.Collections.IEnumerable.GetEnumerator
             Return Me.Rows.GetEnumerator
         End Function

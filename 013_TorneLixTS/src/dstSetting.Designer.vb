@@ -85,9 +85,6 @@ Partial Public Class dstSetting
                 Return CType(Me.Rows(index),NetworkInfoRow)
             End Get
         End Property
-        Public Overloads Sub AddNetworkInfoRow(ByVal row As NetworkInfoRow)
-            Me.Rows.Add(row)
-        End Sub
         Public Overridable Function GetEnumerator() As Global.System.Collections.IEnumerator Implements Global.System.Collections.IEnumerable.GetEnumerator
             Return Me.Rows.GetEnumerator
         End Function
@@ -109,9 +106,6 @@ Partial Public Class dstSetting
             Me.columnSessionTime = New Global.System.Data.DataColumn("SessionTime", GetType(Long), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnSessionTime)
         End Sub
-        Public Function NewNetworkInfoRow() As NetworkInfoRow
-            Return CType(Me.NewRow,NetworkInfoRow)
-        End Function
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New NetworkInfoRow(builder)
         End Function
@@ -240,9 +234,6 @@ Partial Public Class dstSetting
             Me.columnPath3.Caption = "パス3"
             Me.columnPath4.Caption = "パス4"
         End Sub
-        Public Function NewPathInfoRow() As PathInfoRow
-            Return CType(Me.NewRow,PathInfoRow)
-        End Function
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New PathInfoRow(builder)
         End Function

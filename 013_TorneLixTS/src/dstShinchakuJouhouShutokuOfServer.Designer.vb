@@ -127,9 +127,6 @@ Partial Public Class dstShinchakuJouhouShutokuOfServer
                 Return CType(Me.Rows(index),ShoriKekkaJouhouRow)
             End Get
         End Property
-        Public Overloads Sub AddShoriKekkaJouhouRow(ByVal row As ShoriKekkaJouhouRow)
-            Me.Rows.Add(row)
-        End Sub
         Public Overridable Function GetEnumerator() As Global.System.Collections.IEnumerator Implements Global.System.Collections.IEnumerable.GetEnumerator
             Return Me.Rows.GetEnumerator
         End Function
@@ -154,9 +151,6 @@ Partial Public Class dstShinchakuJouhouShutokuOfServer
             Me.columnMessageNaiyou = New Global.System.Data.DataColumn("MessageNaiyou", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnMessageNaiyou)
         End Sub
-        Public Function NewShoriKekkaJouhouRow() As ShoriKekkaJouhouRow
-            Return CType(Me.NewRow,ShoriKekkaJouhouRow)
-        End Function
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New ShoriKekkaJouhouRow(builder)
         End Function
@@ -242,9 +236,6 @@ Partial Public Class dstShinchakuJouhouShutokuOfServer
                 Return CType(Me.Rows(index),ShinchakuJouhouShutokuJouhouRow)
             End Get
         End Property
-        Public Overloads Sub AddShinchakuJouhouShutokuJouhouRow(ByVal row As ShinchakuJouhouShutokuJouhouRow)
-            Me.Rows.Add(row)
-        End Sub
         Public Overridable Function GetEnumerator() As Global.System.Collections.IEnumerator Implements Global.System.Collections.IEnumerable.GetEnumerator
             Return Me.Rows.GetEnumerator
         End Function
@@ -269,9 +260,6 @@ Partial Public Class dstShinchakuJouhouShutokuOfServer
             Me.columnSeikyuuKikangaiTsuushinKankaku = New Global.System.Data.DataColumn("SeikyuuKikangaiTsuushinKankaku", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnSeikyuuKikangaiTsuushinKankaku)
         End Sub
-        Public Function NewShinchakuJouhouShutokuJouhouRow() As ShinchakuJouhouShutokuJouhouRow
-            Return CType(Me.NewRow,ShinchakuJouhouShutokuJouhouRow)
-        End Function
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New ShinchakuJouhouShutokuJouhouRow(builder)
         End Function
@@ -357,9 +345,6 @@ Partial Public Class dstShinchakuJouhouShutokuOfServer
                 Return CType(Me.Rows(index),OshiraseKoushinJouhouRow)
             End Get
         End Property
-        Public Overloads Sub AddOshiraseKoushinJouhouRow(ByVal row As OshiraseKoushinJouhouRow)
-            Me.Rows.Add(row)
-        End Sub
         Public Overridable Function GetEnumerator() As Global.System.Collections.IEnumerator Implements Global.System.Collections.IEnumerable.GetEnumerator
             Return Me.Rows.GetEnumerator
         End Function
@@ -384,9 +369,6 @@ Partial Public Class dstShinchakuJouhouShutokuOfServer
             Me.columnShinchakuOshiraseMessage = New Global.System.Data.DataColumn("ShinchakuOshiraseMessage", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnShinchakuOshiraseMessage)
         End Sub
-        Public Function NewOshiraseKoushinJouhouRow() As OshiraseKoushinJouhouRow
-            Return CType(Me.NewRow,OshiraseKoushinJouhouRow)
-        End Function
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New OshiraseKoushinJouhouRow(builder)
         End Function
@@ -460,9 +442,6 @@ Partial Public Class dstShinchakuJouhouShutokuOfServer
                 Return CType(Me.Rows(index),SaishinVersionJouhouRow)
             End Get
         End Property
-        Public Overloads Sub AddSaishinVersionJouhouRow(ByVal row As SaishinVersionJouhouRow)
-            Me.Rows.Add(row)
-        End Sub
         Public Overridable Function GetEnumerator() As Global.System.Collections.IEnumerator Implements Global.System.Collections.IEnumerable.GetEnumerator
             Return Me.Rows.GetEnumerator
         End Function
@@ -481,9 +460,6 @@ Partial Public Class dstShinchakuJouhouShutokuOfServer
             Me.columnSaishinVersionMessage = New Global.System.Data.DataColumn("SaishinVersionMessage", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnSaishinVersionMessage)
         End Sub
-        Public Function NewSaishinVersionJouhouRow() As SaishinVersionJouhouRow
-            Return CType(Me.NewRow,SaishinVersionJouhouRow)
-        End Function
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New SaishinVersionJouhouRow(builder)
         End Function
@@ -535,9 +511,6 @@ Partial Public Class dstShinchakuJouhouShutokuOfServer
                 Return CType(Me.Rows(index),TaniSuuhyouKoushinJouhouRow)
             End Get
         End Property
-        Public Overloads Sub AddTaniSuuhyouKoushinJouhouRow(ByVal row As TaniSuuhyouKoushinJouhouRow)
-            Me.Rows.Add(row)
-        End Sub
         Public Overridable Function GetEnumerator() As Global.System.Collections.IEnumerator Implements Global.System.Collections.IEnumerable.GetEnumerator
             Return Me.Rows.GetEnumerator
         End Function
@@ -559,9 +532,6 @@ Partial Public Class dstShinchakuJouhouShutokuOfServer
             MyBase.Columns.Add("FileSize", GetType(String))
             MyBase.Columns.Add("MasterKoushinNengappi", GetType(String))
         End Sub
-        Public Function NewTaniSuuhyouKoushinJouhouRow() As TaniSuuhyouKoushinJouhouRow
-            Return CType(Me.NewRow,TaniSuuhyouKoushinJouhouRow)
-        End Function
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New TaniSuuhyouKoushinJouhouRow(builder)
         End Function

@@ -61,9 +61,6 @@ Partial Public Class dstTorikomiError
                 Return CType(Me.Rows(index),TorikomiErrorRow)
             End Get
         End Property
-        Public Overloads Sub AddTorikomiErrorRow(ByVal row As TorikomiErrorRow)
-            Me.Rows.Add(row)
-        End Sub
         Public Overridable Function GetEnumerator() As Global.System.Collections.IEnumerator Implements Global.System.Collections.IEnumerable.GetEnumerator
             Return Me.Rows.GetEnumerator
         End Function
@@ -98,9 +95,6 @@ Partial Public Class dstTorikomiError
             MyBase.Columns.Add("YoshikiShubetsuBango", GetType(String))
             MyBase.Columns.Add("ShubetsuSortKey", GetType(String))
         End Sub
-        Public Function NewTorikomiErrorRow() As TorikomiErrorRow
-            Return CType(Me.NewRow,TorikomiErrorRow)
-        End Function
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New TorikomiErrorRow(builder)
         End Function

@@ -1677,9 +1677,6 @@ Partial Public Class dstTransaction
                 Return CType(Me.Rows(index),T02TanisuRow)
             End Get
         End Property
-        Public Overloads Sub AddT02TanisuRow(ByVal row As T02TanisuRow)
-            Me.Rows.Add(row)
-        End Sub
         Public Overridable Function GetEnumerator() As Global.System.Collections.IEnumerator Implements Global.System.Collections.IEnumerable.GetEnumerator
             Return Me.Rows.GetEnumerator
         End Function
@@ -2371,9 +2368,6 @@ Partial Public Class dstTransaction
                 Return CType(Me.Rows(index),T03TanisuRow)
             End Get
         End Property
-        Public Overloads Sub AddT03TanisuRow(ByVal row As T03TanisuRow)
-            Me.Rows.Add(row)
-        End Sub
         Public Overridable Function GetEnumerator() As Global.System.Collections.IEnumerator Implements Global.System.Collections.IEnumerable.GetEnumerator
             Return Me.Rows.GetEnumerator
         End Function
@@ -2395,9 +2389,6 @@ Partial Public Class dstTransaction
             MyBase.Columns.Add("FileSize", GetType(String)).Caption = "ファイルサイズ"
             MyBase.Columns.Add("MasterKoushinNengappi", GetType(String)).Caption = "マスタ更新年月日"
         End Sub
-        Public Function NewT03TanisuRow() As T03TanisuRow
-            Return CType(Me.NewRow,T03TanisuRow)
-        End Function
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New T03TanisuRow(builder)
         End Function
@@ -2476,9 +2467,6 @@ Partial Public Class dstTransaction
             MyBase.Columns.Add(Me.columnNewVersionMessage)
             Me.columnNewVersionMessage.Caption = "新バージョンメッセージ"
         End Sub
-        Public Function NewT03VersionRow() As T03VersionRow
-            Return CType(Me.NewRow,T03VersionRow)
-        End Function
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
             Return New T03VersionRow(builder)
         End Function
