@@ -64,11 +64,6 @@ Public Class ImportTests
         End Sub
     End Class
 
-    Private Shared Function Part(Of T)(owner As Object, name As String) As T
-        Dim p As PropertyInfo = owner.GetType().GetProperty(name, Flags)
-        Return DirectCast(If(p IsNot Nothing, p.GetValue(owner), owner.GetType().GetField(name, Flags).GetValue(owner)), T)
-    End Function
-
     Public Sub New()
         If Directory.Exists(clsConstPath.GCstrDataFolder) Then Directory.Delete(clsConstPath.GCstrDataFolder, True)
         clsTanisuhyoMaster.SetTanisuhyoMasterFilePath(_master)

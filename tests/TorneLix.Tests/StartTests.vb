@@ -16,12 +16,6 @@ Public Class StartTests
     Private Const KeyTS As String = "SOFTWARE\自立支援\取込送信V2"
     Private Const Flags As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance
 
-    ''' <summary>開いたメッセージボックスに answer で答え、指定の画面は閉じて、見たものを記録する。</summary>
-    ''' <summary>画面の Friend な部品（WithEvents のプロパティ）を名前で取り出す。</summary>
-    Private Shared Function Part(Of T)(owner As Object, name As String) As T
-        Return DirectCast(owner.GetType().GetProperty(name, Flags).GetValue(owner), T)
-    End Function
-
     '''<summary>旧版（Version1.0）の事業所ファイル：暗号化されていない M01_番号.xml を、アダプタと同じ名前で書く。</summary>
     Private NotInheritable Class OldM01Writer
         Inherits dstMasterTableAdapters.clsM01TableAdapter

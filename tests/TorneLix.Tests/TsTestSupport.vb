@@ -50,6 +50,13 @@ Friend Module TsTestSupport
         Call New dstMasterTableAdapters.clsM01TableAdapter().Update(dst.M01, True)
     End Sub
 
+    ''' <summary>画面の Friend な部品（WithEvents のプロパティ、なければフィールド）を名前で取り出す。</summary>
+    Function Part(Of T)(owner As Object, name As String) As T
+        Const Flags As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim p As PropertyInfo = owner.GetType().GetProperty(name, Flags)
+        Return DirectCast(If(p IsNot Nothing, p.GetValue(owner), owner.GetType().GetField(name, Flags).GetValue(owner)), T)
+    End Function
+
     ''' <summary>開いたメッセージボックスに OK で答え、指定の画面は閉じて、見たものを記録する。</summary>
     Friend NotInheritable Class Answerer
         Implements IDisposable
