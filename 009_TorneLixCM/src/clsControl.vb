@@ -12,7 +12,7 @@ Public NotInheritable Class clsControl
     Public Shared Sub gsbAjustForm(ByVal frm As Form)
         Dim ratio As Single
         Using g As Graphics = frm.CreateGraphics()
-            ratio = g.DpiX / clsConstForm.GCsngBasisDpi
+            ratio = clsConstForm.GCsngBasisDpi / g.DpiX
         End Using
         If ratio = 1 Then Exit Sub
         psbAdjustFontSize(frm, ratio)
