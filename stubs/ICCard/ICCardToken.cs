@@ -2,10 +2,13 @@
 // The "card" is a software token: a PKCS#12 file holding the card's keys and certificates,
 // protected by the card PIN. The file is $ICCARD_TOKEN, or ~/.iccard/jpki.p12 (JPKI card) and
 // ~/.iccard/mynumber.p12 (My Number card); the PIN is $ICCARD_PIN. No file means no card.
+// Opened with the PIN, the card's signing key is served in the card provider's default key container
+// (Mono's key-pair store), where XML signing (SignXML) reads it.
 using System;
 using System.IO;
 using System.Security.Cryptography;
 using System.Security.Cryptography.X509Certificates;
+using Mono.Security.Cryptography;
 using Mono.Security.X509;
 
 namespace ICCard
@@ -51,13 +54,29 @@ namespace ICCard
             {
                 throw new ICCardException(false, "No IC card: " + file);
             }
+            ICCardToken token;
             try
             {
-                return new ICCardToken(new PKCS12(File.ReadAllBytes(file), Environment.GetEnvironmentVariable("ICCARD_PIN")));
+                token = new ICCardToken(new PKCS12(File.ReadAllBytes(file), Environment.GetEnvironmentVariable("ICCARD_PIN")));
             }
             catch (CryptographicException)
             {
                 throw new ICCardException(true, "PIN mismatch");
+            }
+            token.ServeSigningKey();
+            return token;
+        }
+
+        // 鍵を持つ最初の証明書の鍵を、カードの CSP の既定の鍵コンテナ（署名鍵）として鍵ペアストアに置く
+        private void ServeSigningKey()
+        {
+            X509Certificate2Collection certs = Certificates(true);
+            if (certs.Count > 0)
+            {
+                CspParameters csp = new CspParameters(1, "JPKI Crypto Service Provider");
+                csp.KeyNumber = 2;
+                csp.Flags = CspProviderFlags.UseDefaultKeyContainer;
+                new KeyPairPersistence(csp, Key(certs[0]).ToXmlString(true)).Save();
             }
         }
 

@@ -215,6 +215,11 @@ namespace ESig.Tests
             ESigCert cert = list.GetCert(0);
             Assert.True(cert.IsJPKI);
 
+            ESigXmlInfo info = new ESigXmlInfo();
+            info.SetEnvelopedInfo(Invoice, cert, null,
+                ESigConstants.DIGEST_ALGORITHM.SHA256, ESigConstants.SIGNATURE_ALGORITHM.SHA256withRSA);
+            Assert.Contains("CN=Card Holder", assist.VerifyXML(f.Write("card-enveloped.xml", assist.SignXML(info))).Certificate.Subject);
+
             XmlDocument doc = new XmlDocument();
             doc.LoadXml(Encoding.UTF8.GetString(Invoice));
             ESigReference whole = new ESigReference();
