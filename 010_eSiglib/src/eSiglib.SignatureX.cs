@@ -17,7 +17,6 @@ namespace eSiglib
         private X509Certificate2Collection m_p12;
         private Dictionary<string, RSA> m_p12Keys;
         private ICCardToken m_card;
-        private MCESigCertCond m_cardCond;
 
         public MCESignatureX()
         {
@@ -104,7 +103,7 @@ namespace eSiglib
             return key;
         }
 
-        // Module1.SignatureXInit から: ICカードを条件付きで開く
+        // Module1.SignatureXInit から: ICカードを開く（証明書の条件は検索ごとに getCertList が受け取る）
         internal int initCard(int iStore, MCESigCertCond cond)
         {
             return m_st.Run(() =>
@@ -115,7 +114,6 @@ namespace eSiglib
                 }
                 openCard(iStore);
                 m_place = iStore;
-                m_cardCond = cond;
                 m_initStatus = 1;
                 return 1;
             }, 0);
@@ -174,7 +172,7 @@ namespace eSiglib
                 MCESigCertList list = new MCESigCertList();
                 foreach (X509Certificate2 c in candidates(cond.m_owner))
                 {
-                    if (!cond.matches(c) || (m_cardCond != null && !m_cardCond.matches(c)))
+                    if (!cond.matches(c))
                     {
                         continue;
                     }

@@ -210,6 +210,9 @@ namespace ESig.Tests
             Environment.SetEnvironmentVariable("ICCARD_PIN", "1234");
             ESigCertCond cond = new ESigCertCond();
             cond.CertLocation = ESigCertCond.CERT_LOCATION.JPKI_CARD;
+            cond.CertSubject = "Nobody";
+            Assert.Equal(0, assist.GetCertList(cond).Count);
+            cond.CertSubject = null;
             ESigCertList list = assist.GetCertList(cond);
             Assert.Equal(1, list.Count);
             ESigCert cert = list.GetCert(0);
