@@ -359,7 +359,14 @@ namespace eSiglib
                 }
                 MCESigKey ret = new MCESigKey(algorithm, key);
                 // 鍵長・弱鍵をここで確かめる
-                ret.symmetric().Dispose();
+                try
+                {
+                    ret.symmetric().Dispose();
+                }
+                catch (ArgumentException)
+                {
+                    throw new ESigEngineException(ErrorCode.E_ARGUMENT);
+                }
                 return ret;
             }, null);
         }

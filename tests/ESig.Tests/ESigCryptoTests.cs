@@ -82,6 +82,7 @@ namespace ESig.Tests
             Assert.Equal(desKey, again.GetEncoded());
             Assert.Equal(Data, assist.Decrypt(again, desCipher));
             Assert.Throws<ESigException>(() => assist.Decrypt(random, desCipher));
+            Assert.Throws<ESigException>(() => assist.GenKey(ESigConstants.KEY_ALGORITHM.DES, 40, null));
         }
 
         [Fact]
