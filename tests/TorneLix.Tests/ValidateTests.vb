@@ -35,10 +35,10 @@ Public Class ValidateTests
         Return String.Join(",", f)
     End Function
 
-    ''' <summary>コントロール・データ・エンドレコードを付けて Shift_JIS で書き、取込チェックを通してエラー表を返す</summary>
+    ''' <summary>コントロール・データ・エンドレコードを付けて Shift_JIS で書き（keep のパスならそこに残す）、取込チェックを通してエラー表を返す</summary>
     Friend Shared Function Validate(dataType As String, records As String(), Optional seikyuDate As String = "20240510",
                                     Optional control As String = Nothing, Optional jigyoshoNo As String = JigyoshoNo,
-                                    Optional validator As clsValidateFile = Nothing) As dstError.ErrorsDataTable
+                                    Optional validator As clsValidateFile = Nothing, Optional keep As String = Nothing) As dstError.ErrorsDataTable
         Dim lines As New List(Of String)
         lines.Add(If(control, String.Format("1,1,0,{0},{1},0,{2},0,1,{3}", records.Length, dataType, jigyoshoNo, seikyuDate.Substring(0, 6))))
         For i As Integer = 0 To records.Length - 1
@@ -47,7 +47,7 @@ Public Class ValidateTests
             lines.Add(String.Join(",", f))
         Next
         lines.Add("3," & (records.Length + 2))
-        Dim path As String = IO.Path.GetTempFileName()
+        Dim path As String = If(keep, IO.Path.GetTempFileName())
         File.WriteAllText(path, String.Join(vbCrLf, lines) & vbCrLf, Encoding.GetEncoding("Shift_JIS"))
         Try
             clsProgress.FileWeights(dataType) = New clsProgress.clsValidateWeight(1, False)
@@ -55,7 +55,7 @@ Public Class ValidateTests
             validator.gfnValidateFile(path, dataType, jigyoshoNo, seikyuDate, "13", clsCsv.gfnGetCSVFileData(path))
             Return validator.Errors
         Finally
-            File.Delete(path)
+            If keep Is Nothing Then File.Delete(path)
         End Try
     End Function
 
@@ -133,8 +133,8 @@ Public Class ValidateTests
     Public Sub EachDataTypePassesItsDefinition(dataType As String, kubun As String, ids As String)
         _jigyoshoNo = "13" & kubun & "0000001"
         Try
-            ' 上限額管理（x41/x42）の基本情報は上限額管理事業所番号（9項目目）と総費用額（14項目目）が必須、食事提供基準費用額（12項目目）は 202404 から 0 不可
-            Dim jogen As New Dictionary(Of Integer, String) From {{8, _jigyoshoNo}, {11, "1445"}, {13, "1000"}}
+            ' 上限額管理（x41/x42）の基本情報は市町村番号（7項目目）・上限額管理事業所番号（8項目目）・受給者証番号（9項目目）と総費用額（14項目目）が必須、食事提供基準費用額（12項目目）は 202404 から 0 不可
+            Dim jogen As New Dictionary(Of Integer, String) From {{6, "131016"}, {7, _jigyoshoNo}, {8, "1234567890"}, {11, "1445"}, {13, "1000"}}
             Dim records = ids.Split(","c).Select(Function(id) Rec(BasicColumns(id), id, "01", "202404", "1234567890", If(id(1) = "4"c, jogen, Nothing))).ToArray()
             Dim errors = Validate(dataType, records, jigyoshoNo:=_jigyoshoNo)
             Assert.True(errors.Count = 0, Codes(errors))
@@ -168,5 +168,18 @@ Public Class ValidateTests
         Dim files = {New clsSendData.FileInfo With {.FileType = DataType.J11}}
         Assert.False(validator.gfnYoshikiCheck(files, JigyoshoNo))
         Assert.Contains(Rows(validator.Errors), Function(r) r.ErrorCode = "PP20" AndAlso r.ErrorNaiyo.Contains("上限額管理結果"))
+        ' 上限額管理結果票を添えれば通り、その市町村番号・受給者証番号・上限額管理事業所番号が取込明細（重複チェックキー）に出る
+        Dim csv As String = IO.Path.GetTempFileName()
+        Try
+            Dim j411 = Rec(30, "J411", "01", "202404", values:=New Dictionary(Of Integer, String) From {{6, "131016"}, {7, JigyoshoNo}, {8, "1234567890"}, {11, "1445"}, {13, "1000"}})
+            Assert.True(Validate("J41", {j411}, validator:=validator, keep:=csv).Count = 0)
+            Assert.True(validator.gfnYoshikiCheck({files(0), New clsSendData.FileInfo With {.FileType = DataType.J41}}, JigyoshoNo))
+            Dim info As New clsSendData With {.JigyoshoNo = JigyoshoNo, .SeikyuFileArray = {New clsSendData.FileInfo With {.FileType = DataType.J41, .FilePath = csv}}}
+            Assert.True(New clsSend().gfnSetSendData(info))
+            Dim d = info.DuplicationCheckArray.Single()
+            Assert.Equal({"131016", "1234567890", JigyoshoNo}, {d.ShichosonBango, d.JukyushashoBango, d.JogengakuKanriJigyoshoBango})
+        Finally
+            File.Delete(csv)
+        End Try
     End Sub
 End Class
