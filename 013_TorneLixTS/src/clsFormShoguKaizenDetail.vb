@@ -831,7 +831,7 @@ Public Class clsFormShoguKaizenDetail
         Me.lblMeiNum.Text = (recordCount + 1).ToString
 
         Dim strSysDate As String
-        strSysDate = Now.ToString("yyyyMMdd")
+        strSysDate = If(Now.ToString("yyyyMMdd") > "20120331", "20120331", Now.ToString("yyyyMMdd")) ' 元号欄は平成のため、上限(平成24年3月)を超える今日は上限とする
 
         Me.txtYear.Text = clsDate.ConvertToWarekiYear(strSysDate)
         Me.txtMonth.Text = clsDate.ConvertToWarekiMonth(strSysDate)

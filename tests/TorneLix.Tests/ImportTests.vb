@@ -189,6 +189,8 @@ Public Class ImportTests
                     Assert.Equal(Mode.Ari, service.Mode)
                 ElseIf TypeOf panel Is clsFormShoguKaizenDetail Then
                     detailShown = True
+                    ' 明細は適用開始年月の上限（平成24年3月）で開く
+                    Assert.Equal({"24", "3"}, {Part(Of TextBox)(panel, "txtYear").Text, Part(Of TextBox)(panel, "txtMonth").Text})
                     Part(Of TextBox)(panel, "txtYear").Text = "22"
                     Part(Of TextBox)(panel, "txtMonth").Text = "4"
                     Part(Of ComboBox)(panel, "cmbSyoKaiJyoCarKbn").SelectedIndex = 0
