@@ -136,6 +136,16 @@ Public Class clsFormTorikomiSoshin
             frmErrorPanel.SousinKahi = blnSendable
             ctlPanel = frmErrorPanel
         Else
+            '送信済みの請求情報を取得し、重複チェックで送信済み件数を設定する（取込エラーリストの送信と同じ）
+            SoshinInfo.DuplicationCheckUserId = String.Empty
+            Dim ds As DataSet = New clsDenshiSeikyuRenkei().gfnTenkenJohoShutoku(SoshinInfo.JigyoshoNo, DairininMode, SoshinInfo.SeikyuDate.Substring(0, 6), SoshinInfo.KokuhoRengokaiCode, String.Empty, SoshinInfo.DuplicationCheckUserId)
+            Dim strKekkaCode As String = If(ds IsNot Nothing AndAlso ds.Tables(0).Columns.Contains("KekkaCode"), ds.Tables(0).Rows(0)("KekkaCode").ToString, String.Empty)
+            If ds Is Nothing OrElse strKekkaCode = "0002" Then
+                frmChild.Dispose()
+                Exit Sub
+            ElseIf strKekkaCode <> "0001" Then
+                Call New clsSend().gsbDuplicateCheck(SoshinInfo, ds)
+            End If
             Dim frmKakuninPanel As New clsFormSoshinKakunin
             frmKakuninPanel.DairininMode = DairininMode
             frmKakuninPanel.SoshinInfo = SoshinInfo

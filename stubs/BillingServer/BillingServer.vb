@@ -4,7 +4,8 @@
 ' The data folder holds its state: state.xml (tables User, Asset, Oshirase, Kidoku, Seikyuu,
 ' TsuuchiBunsho, Setting; columns below), files/ (assets, attachments, documents, received billings),
 ' tenken/<jigyoushoNo>_<seikyuuNengetsu>_<seikyusakiCode>/<ToutatsuBangou>_<ToutatsuNichiji>/*.xml
-' (pre-check data) and, as the maintenance switch, a file "maintenance" holding the code to answer with.
+' (pre-check data: each received billing's duplication-check keys, its CheckInfo.XML) and, as the
+' maintenance switch, a file "maintenance" holding the code to answer with.
 ' Requests: form posts (or GETs) with uji.verb=doUketsukeRenkei and shoriMei=<ProcessName>; replies are
 ' XML DataSets (ShoriKekkaJouhou + the tables the callers read) or file bytes. A billing is received as
 ' shoriMei=seikyuuJouhouSoushin with jigyoushoNo, seikyuuNengetsu, seikyusakiCode, fileMei and fileData
@@ -306,6 +307,14 @@ Module Server
         File.WriteAllBytes(FilePath(fileMei), data)
         db.Tables("Seikyuu").Rows.Add(no, nichiji, userId, V(p, "jigyoushoNo"), V(p, "seikyuuNengetsu"), V(p, "seikyusakiCode"), fileMei, "到達", "")
         Save()
+        ' 添付の重複チェックキー情報（CheckInfo.XML）は、この到達の点検情報になる
+        Dim tenken As String = Path.Combine(TenkenFolder(p), no & "_" & nichiji)
+        Using zip As New ZipArchive(New MemoryStream(data))
+            For Each entry As ZipArchiveEntry In zip.Entries.Where(Function(x) x.Name.Equals("CheckInfo.XML", StringComparison.OrdinalIgnoreCase))
+                Directory.CreateDirectory(tenken)
+                entry.ExtractToFile(Path.Combine(tenken, entry.Name))
+            Next
+        End Using
         Send(ctx, "text/html; charset=utf-8", Encoding.UTF8.GetBytes(String.Format(
             "<html><head><title>到達結果</title></head><body><h1>到達結果</h1><table><tr><th>到達番号</th><td id=""totatsuBangou"">{0}</td></tr>" &
             "<tr><th>到達日時</th><td id=""totatsuNichiji"">{1}</td></tr><tr><th>事業所番号</th><td>{2}</td></tr><tr><th>ファイル</th><td>{3}（{4:#,0}Byte）</td></tr></table></body></html>",
@@ -364,14 +373,16 @@ Module Server
         Return SendZip(ctx, "TsuuchiBunsho.zip", files.ToDictionary(Function(x) x, Function(x) FilePath(x)))
     End Function
 
+    ' 送信済みの請求情報が無ければ点検情報も無く、処理結果だけを返す（0001）
     Private Function Tenken(ctx As HttpListenerContext, p As NameValueCollection, reply As DataSet) As Boolean
-        Dim folder As String = Path.Combine(dataDir, "tenken", Path.GetFileName(V(p, "jigyoushoNo") & "_" & V(p, "seikyuuNengetsu") & "_" & V(p, "seikyusakiCode")))
-        If Not Directory.Exists(folder) OrElse Directory.GetFiles(folder, "*", SearchOption.AllDirectories).Length = 0 Then
-            Result(reply, "0002", "S1CMM0016S", "点検情報が存在しません。")
-            Return False
-        End If
+        Dim folder As String = TenkenFolder(p)
+        If Not Directory.Exists(folder) OrElse Directory.GetFiles(folder, "*", SearchOption.AllDirectories).Length = 0 Then Return False
         Return SendZip(ctx, "TenkenJouhou.zip", Directory.GetFiles(folder, "*", SearchOption.AllDirectories).ToDictionary(
             Function(x) x.Substring(folder.Length + 1).Replace("\", "/"), Function(x) x))
+    End Function
+
+    Private Function TenkenFolder(p As NameValueCollection) As String
+        Return Path.Combine(dataDir, "tenken", Path.GetFileName(V(p, "jigyoushoNo") & "_" & V(p, "seikyuuNengetsu") & "_" & V(p, "seikyusakiCode")))
     End Function
 
     ' ---- 共通 ----

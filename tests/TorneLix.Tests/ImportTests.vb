@@ -15,11 +15,13 @@ Public Class ImportTests
     Implements IDisposable
 
     Private Const No As String = "1310000001"
+    Private Const UserId As String = "HJ1310000001"
     Private Const Flags As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance
     Private ReadOnly _master As String = MasterTests.CreateSeededMaster()
     Private ReadOnly _files As New List(Of String)
     Private ReadOnly _main As frmStandAloneForm
     Private ReadOnly _screen As clsFormTorikomiSoshin
+    Private _server As Process
 
     ''' <summary>開いたメッセージボックスには OK で答え、子画面は中の部品を onChild に渡してから閉じる。</summary>
     Private NotInheritable Class Driver
@@ -87,6 +89,8 @@ Public Class ImportTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         _main.Dispose()
+        If _server IsNot Nothing AndAlso Not _server.HasExited Then _server.Kill()
+        CmTestSupport.Restore()
         clsTanisuhyoMaster.ClearAllCache()
         File.Delete(_master)
         For Each f As String In _files : File.Delete(f) : Next
@@ -130,18 +134,36 @@ Public Class ImportTests
         Return d
     End Function
 
+    ''' <summary>確認画面の件数（書類名=件数/送信済み件数）。送信済みの請求情報は請求受付サーバーの代わりから、セッションのログインで取得する。</summary>
     <Fact>
-    Public Sub WellFormedFileReachesTheConfirmationWithItsCounts()
+    Public Sub WellFormedFileReachesTheConfirmationWithItsCountsAndOnceSentWithItsSentCount()
+        Dim data As String = Path.Combine(Environment.GetEnvironmentVariable("TEMP"), "import-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(data)
+        File.WriteAllText(Path.Combine(data, "state.xml"), "<BillingServer><User><UserId>" & UserId & "</UserId><Password>Passw0rd</Password></User></BillingServer>")
+        Dim url As String = "http://127.0.0.1:" & FreePort() & "/Shinsei/main"
+        _server = StartBillingServer(New Uri(url).Port, data)
+        CmTestSupport.UseUrl(url)
+        TorneLix.CM.clsSessionManager.CreateSession(UserId, "Passw0rd")
+        Dim counts = Function(k As clsFormSoshinKakunin) Part(Of DataGridView)(k, "dgvDetails").Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).
+                         Select(Function(r) r.Cells(1).Value & "=" & r.Cells(2).Value & "/" & r.Cells(4).Value).ToArray()
         SelectSeikyushoFile()
         Dim seen = Import().Seen
         Dim kakunin = Assert.IsType(Of clsFormSoshinKakunin)(Assert.Single(seen))
         Assert.Equal("202405" & "01", kakunin.SoshinInfo.SeikyuDate)
         Assert.Equal("13", kakunin.SoshinInfo.KokuhoRengokaiCode)
-        Dim grid As DataGridView = Part(Of DataGridView)(kakunin, "dgvDetails")
-        Dim counts = grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) r.Cells(1).Value & "=" & r.Cells(2).Value).ToArray()
-        Assert.Equal(kakunin.SoshinInfo.DataCountArray.Length, counts.Length)
-        Assert.Equal({"介護給付費等請求書情報=1", "介護給付費等明細書情報=1"}, counts)
+        Assert.Equal(kakunin.SoshinInfo.DataCountArray.Length, counts(kakunin).Length)
+        Assert.Equal({"介護給付費等請求書情報=1/0", "介護給付費等明細書情報=1/0"}, counts(kakunin))
         Assert.Equal(64, kakunin.SoshinInfo.SeikyuFileArray(0).FileHash.Length)
+
+        ' 送信して到達した請求情報を取り込み直すと、確認画面はそれを送信済みと数え、その利用者でログインする
+        RegisterSendingClient()
+        kakunin.SoshinInfo.UserId = UserId
+        kakunin.SoshinInfo.Password = "Passw0rd"
+        Assert.True(New clsSend With {.URL = url}.gfnSendFile(kakunin.SoshinInfo, ApplicationMode.SEIKYU, False))
+        Assert.Equal("10", kakunin.SoshinInfo.SendResultData.ResultCode)
+        Dim again = Assert.IsType(Of clsFormSoshinKakunin)(Assert.Single(Import().Seen))
+        Assert.Equal({"介護給付費等請求書情報=1/1", "介護給付費等明細書情報=1/1"}, counts(again))
+        Assert.Equal(UserId, again.SoshinInfo.DuplicationCheckUserId)
     End Sub
 
     <Fact>

@@ -5,7 +5,6 @@ Imports System.Net
 Imports System.Reflection
 Imports System.Security.Cryptography
 Imports System.Windows.Forms
-Imports Microsoft.Win32
 Imports TorneLix.TS
 Imports Xunit
 
@@ -19,7 +18,6 @@ Public Class SendTests
 
     Private Const JigyoshoNo As String = "1310000001"
     Private Const UserId As String = "HJ1310000001"
-    Private ReadOnly bin As String = Path.GetDirectoryName(GetType(SendTests).Assembly.Location)
     Private ReadOnly work As String = Path.Combine(Environment.GetEnvironmentVariable("TEMP"), "send-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly server As Process
     Private ReadOnly url As String
@@ -34,9 +32,7 @@ Public Class SendTests
         Assert.Equal("127.0.0.1", New Uri(url).Host)
         Dim port As Integer = New Uri(url).Port
         server = StartBillingServer(port, Path.Combine(work, "server"))
-        Using k As RegistryKey = Registry.LocalMachine.CreateSubKey(clsRegistry.GCstrKeyS1CLOfficeClient)
-            k.SetValue(clsRegistry.GCstrValueNameS1CLOfficeClient, Path.Combine(bin, "SendingClient.exe"))
-        End Using
+        RegisterSendingClient()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

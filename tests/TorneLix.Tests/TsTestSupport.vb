@@ -3,6 +3,7 @@ Imports System.Net
 Imports System.Net.Sockets
 Imports System.Reflection
 Imports System.Windows.Forms
+Imports Microsoft.Win32
 Imports TorneLix.TS
 
 ''' <summary>
@@ -28,6 +29,13 @@ Friend Module TsTestSupport
         p.StandardOutput.ReadLine() ' listening
         Return p
     End Function
+
+    ''' <summary>テストの横の SendingClient.exe を、送信ソフトの場所としてレジストリ（clsSend が読む Path）に書く。</summary>
+    Sub RegisterSendingClient()
+        Using k As RegistryKey = Registry.LocalMachine.CreateSubKey(clsRegistry.GCstrKeyS1CLOfficeClient)
+            k.SetValue(clsRegistry.GCstrValueNameS1CLOfficeClient, Path.Combine(Path.GetDirectoryName(GetType(TsTestSupport).Assembly.Location), "SendingClient.exe"))
+        End Using
+    End Sub
 
     ''' <summary>本体の NetworkInfo（clsConstNetwork.URL はプロセスで一度だけここから読む）に 127.0.0.1 の空きポートを書く。</summary>
     Sub WriteNetworkInfo()
