@@ -10,6 +10,9 @@
 ' XML DataSets (ShoriKekkaJouhou + the tables the callers read) or file bytes. A billing is received as
 ' shoriMei=seikyuuJouhouSoushin with jigyoushoNo, seikyuuNengetsu, seikyusakiCode, fileMei and fileData
 ' (Base64); the reply is an arrival-result HTML page whose element id="totatsuBangou" holds the number.
+' New arrivals (shoriMei=shinchakuJouhouShutoku) answer the program's latest version, each user's new notices and,
+' as TaniSuuhyouKoushinJouhou, for each city that shichousonBangou names (number[:version the client holds]) the
+' newest city master asset (ShisanKubun 13, file in files/) that is newer than that version (any, without one).
 Imports System.Collections.Specialized
 Imports System.IO.Compression
 Imports System.Web
@@ -289,6 +292,17 @@ Module Server
         ' 最新バージョン行は毎回返す（新着一覧の先頭行になる）
         Table(reply, "SaishinVersionJouhou", "SaishinVersionMessage").Rows.Add(If(latest Is Nothing, "ご利用のバージョン(Ver" & V(p, "systemVersion") & ")は最新です。",
             "最新バージョン(Ver" & F(latest, "Version") & ")がリリースされています。"))
+        ' 単位数表マスタ更新情報: 要求の市町村（番号[:保持しているバージョン]）ごとに、それより新しい市町村マスタ資産（13）の最新版
+        Dim tanisu As DataTable = Table(reply, "TaniSuuhyouKoushinJouhou", "ShichousonBangou", "ShichousonMei", "KenCode", "Version", "FileSize", "MasterKoushinNengappi")
+        For Each item As String In Items(V(p, "shichousonBangou"))
+            Dim city As String() = item.Split(":"c)
+            Dim best As DataRow = Nothing
+            For Each a As DataRow In db.Tables("Asset").Rows
+                If F(a, "ShisanKubun") = "13" AndAlso F(a, "ShichousonBangou") = city(0) AndAlso File.Exists(FilePath(F(a, "FileMei"))) _
+                    AndAlso Newer(F(a, "Version"), If(best IsNot Nothing, F(best, "Version"), If(city.Length > 1, city(1), ""))) Then best = a
+            Next
+            If best IsNot Nothing Then tanisu.Rows.Add(city(0), F(best, "ShichousonMei"), F(best, "KenCode"), F(best, "Version"), FileSize(F(best, "FileMei")), F(best, "MasterKoushinNengappi"))
+        Next
     End Sub
 
     ' ---- 請求の受付・状況・取下げ・通知文書・点検情報 ----

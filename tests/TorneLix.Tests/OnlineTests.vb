@@ -29,6 +29,7 @@ Public Class OnlineTests
         Directory.CreateDirectory(Path.Combine(data, "files"))
         File.WriteAllText(Path.Combine(data, "files", "tenpu.txt"), "添付ファイルの中身です。" & vbCrLf)
         File.WriteAllBytes(Path.Combine(data, "files", "tsuchi.pdf"), Text.Encoding.ASCII.GetBytes("%PDF-1.4 通知文書"))
+        File.WriteAllText(Path.Combine(data, "files", "131016master"), "131016,千代田区,20250101")
         File.WriteAllText(Path.Combine(data, "state.xml"), <BillingServer>
             <User><UserId><%= UserId %></UserId><Password>Passw0rd</Password></User>
             <Oshirase><OshiraseBangou>0000000001</OshiraseBangou><OshiraseShikibetsuKubun>01</OshiraseShikibetsuKubun>
@@ -43,6 +44,8 @@ Public Class OnlineTests
                 <OshiraseCategoryMei>お知らせ</OshiraseCategoryMei><Title>終了した記事</Title><OshiraseNaiyou>提示期限切れ</OshiraseNaiyou>
                 <TeijiKaishibi>20200101</TeijiKaishibi><TeijiShuuryoubi>20200131</TeijiShuuryoubi><KoushinNichiji>20200101090000</KoushinNichiji>
                 <JitsuKoushinNichiji>20200101090000</JitsuKoushinNichiji></Oshirase>
+            <Asset><ShisanKubun>13</ShisanKubun><ShichousonBangou>131016</ShichousonBangou><ShichousonMei>千代田区</ShichousonMei><KenCode>13</KenCode>
+                <Version>20250101</Version><FileMei>131016master</FileMei><MasterKoushinNengappi>20250101</MasterKoushinNengappi></Asset>
             <Setting><SeikyuuKikannaiTsuushinKankaku>30</SeikyuuKikannaiTsuushinKankaku><SeikyuuKikangaiTsuushinKankaku>1440</SeikyuuKikangaiTsuushinKankaku></Setting>
             <Seikyuu><ToutatsuBangou>20240510000001</ToutatsuBangou><ToutatsuNichiji>20240510100000</ToutatsuNichiji><UserId><%= UserId %></UserId>
                 <JigyoushoBangou><%= No %></JigyoushoBangou><SeikyuuNengetsu>202405</SeikyuuNengetsu><SeikyusakiCode>13</SeikyusakiCode>
@@ -101,7 +104,9 @@ Public Class OnlineTests
     <Fact>
     Public Sub NewArrivalsLandInT03WithTheServersIntervals()
         Assert.NotNull(Search())
-        Dim list As DataTable = renkei.gsbShinchakuJohoShutoku(No, False, SystemKubun.J, "1.0.0", True)
+        ' 市町村マスタが最新（番号:保持しているバージョン）なら単位数表マスタ更新情報は返らない
+        Dim list As DataTable = renkei.gsbShinchakuJohoShutoku(No, False, SystemKubun.J, "1.0.0", True, New List(Of String) From {"131016:20250101"})
+        Assert.Empty(renkei.gfnGetShinchakuTanisuDataTable())
         Assert.Equal({"最新バージョン", "お知らせ"}, list.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("ShinchakuTitle")).Split(CChar(vbCr))(0)).ToArray())
         Assert.Equal("ご利用のバージョン(Ver1.0.0)は最新です。", list.Rows(0)("ShinchakuData"))
         ' 作業依頼は前回のお知らせ取得より後に更新された未読のお知らせ
@@ -112,6 +117,9 @@ Public Class OnlineTests
         Assert.Equal(New Integer() {30, 1440}, New Integer() {dst.T03Info(0).SeikyuKikannaiTsushinKankaku, dst.T03Info(0).SeikyuKikangaiTsushinKankaku})
         Assert.Equal(If(Today.Day <= 10, 30, 1440), renkei.gfnGetShinchakuTsuchinKankaku())
         Assert.Matches("^\d{14}$", renkei.gfnGetShinchakuSaishuShutokuNichiji(False, True))
+        ' 古い版を持つ市町村には新しい市町村マスタが T03Tanisu に入る
+        renkei.gsbShinchakuJohoShutoku(No, False, SystemKubun.J, "1.0.0", True, New List(Of String) From {"131016:20240101"})
+        Assert.Equal({"131016", "千代田区", "13", "20250101", "28", "20250101"}, renkei.gfnGetShinchakuTanisuDataTable().Rows.Cast(Of DataRow).Single().ItemArray)
         ' 自動取得は、サーバーの通信間隔が前回の取得から過ぎるまで通信しない
         Dim auto = Function() renkei.gsbShinchakuJohoShutoku(No, False, SystemKubun.J, "1.0.0", False).Rows(0)("ResultInfo")
         Assert.Equal("MISHORI", auto())
