@@ -759,6 +759,7 @@ Public Class clsFormShoguKaizenDetail
             ' The current code is kept so it can be restored after the list is rebuilt. If it is
             ' no longer offered, it is cleared.
             Dim orgSerShuCd As String = Me.cmbSyoKaiJyoSerShu.Text
+            Dim orgExistsChangeData As Boolean = Me.pblnExistsChangeData
             Me.lblSyoKaiJyoSrvShuNam.Text = ""
             Me.cmbSyoKaiJyoSerShu.Items.Clear()
 
@@ -804,6 +805,8 @@ Public Class clsFormShoguKaizenDetail
             End If
 
             Me.lblSyoKaiJyoSrvShuNam.Text = pfnGetServiceShuruiNameOfServiceShuruiCode(Me.cmbSyoKaiJyoSerShu.Text)
+            ' 同じ値を選び直しただけなら変更とみなさない
+            If Me.cmbSyoKaiJyoSerShu.Text = orgSerShuCd Then Me.pblnExistsChangeData = orgExistsChangeData
 
             Me.cmbSyoKaiJyoSerShu.EndUpdate()
         End If

@@ -213,6 +213,10 @@ Public Class ImportTests
                     detailShown = True
                     ' 明細は適用開始年月の上限（平成24年3月）で開く
                     Assert.Equal({"24", "3"}, {Part(Of TextBox)(panel, "txtYear").Text, Part(Of TextBox)(panel, "txtMonth").Text})
+                    ' 閉じるへ移る時の年月の検証は一覧を作り直すだけで、編集中とはしない
+                    DirectCast(panel, ContainerControl).ActiveControl = Part(Of Button)(panel, "cmdBack")
+                    panel.GetType().GetMethod("txtTekiyouKaishiNengetsu_Validating", Flags).Invoke(panel, {panel, New System.ComponentModel.CancelEventArgs()})
+                    Assert.False(Part(Of Boolean)(panel, "pblnExistsChangeData"))
                     Part(Of TextBox)(panel, "txtYear").Text = "22"
                     Part(Of TextBox)(panel, "txtMonth").Text = "4"
                     Part(Of ComboBox)(panel, "cmbSyoKaiJyoCarKbn").SelectedIndex = 0
