@@ -100,10 +100,12 @@ Public Class frmFormBase
     End Sub
 
     ''' <summary>
-    ''' 更新確認
+    ''' アップデートの確認（単独版：起動時の自動確認と同じく、登録済みの事業所を渡す）
     ''' </summary>
     Protected Overridable Sub mnuCheckUpdate_Click(sender As Object, e As EventArgs)
-        TorneLix.SystemUpdate.UpdateManager.gfnCheckUpdateManual(ApplicationVersion, JigyosyoNoList, CityNoList, CityNameList, TaniMasterVersionList)
+        Dim dst As New dstMaster
+        Call New dstMasterTableAdapters.clsM01KeyViewTableAdapter().Fill(dst.M01KeyView, True)
+        TorneLix.SystemUpdate.UpdateManager.gfnCheckUpdateManual(ApplicationVersion, (From r As dstMaster.M01KeyViewRow In dst.M01KeyView Select r.JigyoshoNo).ToArray(), CityNoList, CityNameList, TaniMasterVersionList)
     End Sub
 
     ''' <summary>

@@ -15,4 +15,11 @@ Public Class frmFormOshirase
     Private Sub ClsFormOshirase_BackButtonClick(ByVal sender As Object, ByVal e As System.EventArgs)
         CloseBaseForm()
     End Sub
+
+    ''' <summary>
+    ''' アップデートの確認（連携モード：ホストが渡した一覧を渡す）
+    ''' </summary>
+    Protected Overrides Sub mnuCheckUpdate_Click(sender As Object, e As EventArgs)
+        TorneLix.SystemUpdate.UpdateManager.gfnCheckUpdateManual(ApplicationVersion, JigyosyoNoList, CityNoList, CityNameList, TaniMasterVersionList)
+    End Sub
 End Class

@@ -47,15 +47,6 @@ Public Class StartTests
         Return dst.M01(0)
     End Function
 
-    Private Shared Sub DeleteOffice(no As String)
-        Dim dst As New dstMaster
-        Dim adapter As New dstMasterTableAdapters.clsM01TableAdapter()
-        If adapter.FillByKey(dst.M01, no, True) = 1 Then
-            dst.M01(0).Delete()
-            adapter.Update(dst.M01, True)
-        End If
-    End Sub
-
     '''<summary>日本語の Windows（ANSI コードページ 932）で動くプログラムなので、カルチャを ja-JP にする。</summary>
     Private ReadOnly _culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
 

@@ -8,7 +8,7 @@ Imports TorneLix.TS
 
 ''' <summary>
 ''' 複数のテストが使う準備：127.0.0.1 の空きポート、請求受付サーバーの代わり（stubs/BillingServer）の起動、
-''' 本体の NetworkInfo、事業所の登録、メッセージボックスに答えるタイマー。
+''' 本体の NetworkInfo、事業所の登録と削除、メッセージボックスに答えるタイマー。
 ''' </summary>
 Friend Module TsTestSupport
 
@@ -56,6 +56,16 @@ Friend Module TsTestSupport
         row.MeishoKanji = name
         dst.M01.AddM01Row(row)
         Call New dstMasterTableAdapters.clsM01TableAdapter().Update(dst.M01, True)
+    End Sub
+
+    ''' <summary>登録した事業所を M01 から消す。</summary>
+    Sub DeleteOffice(no As String)
+        Dim dst As New dstMaster
+        Dim adapter As New dstMasterTableAdapters.clsM01TableAdapter()
+        If adapter.FillByKey(dst.M01, no, True) = 1 Then
+            dst.M01(0).Delete()
+            adapter.Update(dst.M01, True)
+        End If
     End Sub
 
     ''' <summary>画面の Friend な部品（WithEvents のプロパティ、なければフィールド）を名前で取り出す。</summary>

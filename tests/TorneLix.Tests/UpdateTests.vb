@@ -96,10 +96,20 @@ Public Class UpdateTests
     End Sub
 
     <Fact>
-    Public Sub ManualCheckWithNothingNewSaysUpToDate()
+    Public Sub ManualCheckFromTheMenuWithARegisteredOfficeSaysUpToDate()
         StartServer("03", False)
-
-        Assert.False(Check(Function() UpdateManager.gfnCheckUpdateManual("1.0.0", {"1310000001"}, Nothing, Nothing, Nothing)))
+        SeedOffice("1310000008", "pass", "更新確認事業所")
+        Try
+            ' The office-selection window's バージョン(V) → アップデートの確認(U), as the user picks it.
+            Check(Function()
+                      Using frm As New TorneLix.TS.frmJigyoshoSentaku()
+                          Part(Of ToolStripMenuItem)(frm, "mnuCheckUpdate").PerformClick()
+                      End Using
+                      Return True
+                  End Function)
+        Finally
+            DeleteOffice("1310000008")
+        End Try
 
         Assert.Equal("I0070:取込送信システムは最新の状態です。", messages.Single())
         Assert.Empty(Directory.GetFiles(Path.Combine(upd, "RESOURCE"), "*.exe"))
