@@ -21,6 +21,7 @@ Partial Class frmFormBase
         Me.mnuHelp = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuVersion = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuCheckUpdate = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuUpdateSetting = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuTN = New System.Windows.Forms.ToolStripMenuItem()
         Me.StatusStrip1 = New System.Windows.Forms.StatusStrip()
         Me.lblStatusIcon = New System.Windows.Forms.ToolStripStatusLabel()
@@ -41,9 +42,9 @@ Partial Class frmFormBase
         '
         'mnuHelp
         '
-        Me.mnuHelp.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuVersion, Me.mnuCheckUpdate})
+        Me.mnuHelp.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuVersion, Me.mnuCheckUpdate, Me.mnuUpdateSetting})
         Me.mnuHelp.Name = "mnuHelp"
-        Me.mnuHelp.Text = "ヘルプ(&H)"
+        Me.mnuHelp.Text = "バージョン(&V)"
         '
         'mnuVersion
         '
@@ -53,7 +54,12 @@ Partial Class frmFormBase
         'mnuCheckUpdate
         '
         Me.mnuCheckUpdate.Name = "mnuCheckUpdate"
-        Me.mnuCheckUpdate.Text = "更新確認(&U)"
+        Me.mnuCheckUpdate.Text = "アップデートの確認(&U)"
+        '
+        'mnuUpdateSetting
+        '
+        Me.mnuUpdateSetting.Name = "mnuUpdateSetting"
+        Me.mnuUpdateSetting.Text = "自動アップデート設定(&S)"
         '
         'mnuTN
         '
@@ -113,6 +119,7 @@ Partial Class frmFormBase
     Friend WithEvents mnuHelp As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuVersion As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuCheckUpdate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuUpdateSetting As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuTN As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
     Friend WithEvents lblStatusIcon As System.Windows.Forms.ToolStripStatusLabel

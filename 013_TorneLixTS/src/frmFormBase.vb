@@ -1,5 +1,5 @@
 ''' <summary>
-''' 取込送信システムの画面の基底フォームです。メニュー（バージョン情報・更新確認・TN）と
+''' 取込送信システムの画面の基底フォームです。メニュー（バージョン情報・アップデートの確認・自動アップデート設定・TN）と
 ''' ステータスバーを持ちます。
 ''' </summary>
 Public Class frmFormBase
@@ -106,6 +106,13 @@ Public Class frmFormBase
         Dim dst As New dstMaster
         Call New dstMasterTableAdapters.clsM01KeyViewTableAdapter().Fill(dst.M01KeyView, True)
         TorneLix.SystemUpdate.UpdateManager.gfnCheckUpdateManual(ApplicationVersion, (From r As dstMaster.M01KeyViewRow In dst.M01KeyView Select r.JigyoshoNo).ToArray(), CityNoList, CityNameList, TaniMasterVersionList)
+    End Sub
+
+    ''' <summary>
+    ''' 自動アップデート設定
+    ''' </summary>
+    Private Sub mnuUpdateSetting_Click(sender As Object, e As EventArgs) Handles mnuUpdateSetting.Click
+        TorneLix.SystemUpdate.UpdateManager.gfnShowUpdateSetting()
     End Sub
 
     ''' <summary>

@@ -129,7 +129,7 @@ Public Class SeamlessTests
         End Using
     End Sub
 
-    ''' <summary>どの画面も、ログイン中の事業所で開き、メニューに更新確認と（お知らせ以外は）チュートリアル・入力事例を持つ。</summary>
+    ''' <summary>どの画面も、ログイン中の事業所で開き、メニューにアップデートの確認と（お知らせ以外は）チュートリアル・入力事例を持つ。</summary>
     <Fact>
     Public Sub EachWindowOpensWithItsMenu()
         Dim dst As New dstMaster
@@ -157,7 +157,7 @@ Public Class SeamlessTests
                     End If
                     Dim items = f.mnuMain.Items.Cast(Of ToolStripItem).ToList()
                     Assert.NotEqual("電子請求受付システム（送信）", f.Text) ' the designer's caption until Load sets the screen's
-                    Assert.Contains(items.OfType(Of ToolStripMenuItem).Single(Function(i) i.Text = "ヘルプ(&H)").DropDownItems.Cast(Of ToolStripItem), Function(i) i.Text = "更新確認(&U)")
+                    Assert.Contains(items.OfType(Of ToolStripMenuItem).Single(Function(i) i.Text = "バージョン(&V)").DropDownItems.Cast(Of ToolStripItem), Function(i) i.Text = "アップデートの確認(&U)")
                     items.FirstOrDefault(Function(i) i.Text = "チュートリアル(&T)")?.PerformClick()
                     items.FirstOrDefault(Function(i) i.Text = "入力事例(&I)")?.PerformClick()
                     ' The notices window has neither item.
