@@ -122,6 +122,7 @@ Partial Public Class clsTextBoxBase
     <DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>
     Public ReadOnly Property Furigana As String
         Get
+            If Me._clsFurigana Is Nothing Then Return String.Empty
             Return Me._clsFurigana.Furigana
         End Get
     End Property

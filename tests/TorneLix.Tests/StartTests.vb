@@ -272,6 +272,18 @@ Public Class StartTests
             End Using
             Assert.Equal(1, adapter.FillByKey(m02.M02))
             Assert.Equal("テスト代理人", m02.M02(0)(m02.M02.MeishoKanjiColumn))
+
+            ' 登録した代理人を開き、何も入力せずに戻る（Mono は閉じるときにどの欄も検証する）
+            Using frm As New frmDairininToroku()
+                frm.Show()
+                Dim back = Part(Of Button)(Part(Of Object)(Part(Of Object)(frm, "ClsFormDairinin"), "clsMaster"), "cmdBack")
+                back.Focus()
+                Using a As New Answerer()
+                    back.PerformClick()
+                    Assert.Empty(a.Seen)
+                End Using
+                Assert.False(frm.Visible)
+            End Using
         Finally
             If adapter.FillByKey(m02.M02) > 0 Then
                 m02.M02(0).Delete()
