@@ -15,7 +15,7 @@ Public Class clsDataGridViewBase
 
     ''' <summary>
     ''' 行の高さの自動調整（AutoSizeRowsMode）：折り返す列の文字が収まる高さにしてから行を描きます
-    ''' （Mono はバインドした行の高さを折り返しに合わせず、収まらない文字を描きません）。
+    ''' （Mono はバインドした行の高さを折り返しに合わせず、文字の高さに余白と 4 px を足した高さに収まらない文字を描きません）。
     ''' </summary>
     Protected Overrides Sub OnRowPrePaint(e As DataGridViewRowPrePaintEventArgs)
         If Me.AutoSizeRowsMode <> DataGridViewAutoSizeRowsMode.None AndAlso e.RowIndex >= 0 Then
@@ -25,7 +25,7 @@ Public Class clsDataGridViewBase
                 Dim style As DataGridViewCellStyle = cell.InheritedStyle
                 If style.WrapMode = DataGridViewTriState.True AndAlso cell.OwningColumn.Visible Then
                     Dim size As Size = TextRenderer.MeasureText(CStr(cell.FormattedValue), style.Font, New Size(cell.OwningColumn.Width - style.Padding.Horizontal, Integer.MaxValue), TextFormatFlags.WordBreak)
-                    intHeight = Math.Max(intHeight, size.Height + style.Padding.Vertical + 2)
+                    intHeight = Math.Max(intHeight, size.Height + style.Padding.Vertical + If(Type.GetType("Mono.Runtime") Is Nothing, 2, 4))
                 End If
             Next
             If row.Height < intHeight Then row.Height = intHeight

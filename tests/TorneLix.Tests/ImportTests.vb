@@ -109,10 +109,10 @@ Public Class ImportTests
     End Function
 
     ''' <summary>請求書・明細書情報（J11）の取込ファイルを Shift_JIS で書き、取込画面の1つ目のファイル欄に指定する。</summary>
-    Private Sub SelectSeikyushoFile(Optional recordCount As Integer = 3)
+    Private Sub SelectSeikyushoFile(Optional jukyusha As String = "1234567890")
         Dim records As String() = {Rec(20, "J111", "01"), Rec(20, "J111", "02", values:=New Dictionary(Of Integer, String) From {{8, "11"}}),
-                                   Rec(40, "J121", "01", "1234567890")}
-        Dim lines As New List(Of String) From {String.Format("1,1,0,{0},J11,0,{1},0,1,202405", recordCount, No)}
+                                   Rec(40, "J121", "01", jukyusha)}
+        Dim lines As New List(Of String) From {String.Format("1,1,0,{0},J11,0,{1},0,1,202405", records.Length, No)}
         For i As Integer = 0 To records.Length - 1
             lines.Add(records(i).Insert(2, CStr(i + 2)))
         Next
@@ -168,21 +168,30 @@ Public Class ImportTests
 
     <Fact>
     Public Sub BrokenFileReachesTheErrorListWithItsRowsItsDetailAndNoSending()
-        SelectSeikyushoFile(recordCount:=5)
+        SelectSeikyushoFile(jukyusha:="")
         Dim seen = Import(
             Sub(panel)
                 If Not TypeOf panel Is clsFormTorikomiError Then Return
-                ' 行ヘッダのダブルクリックで行を選び、エラー詳細表示を開く
                 Dim grid As DataGridView = Part(Of DataGridView)(panel, "dgvDetailes")
+                ' 一行だけのエラー内容（TS025）も描かれる：Mono は文字の収まらない低い行を空白で描く
+                Using bmp As New System.Drawing.Bitmap(grid.Width, grid.Height)
+                    ' 最初の描画が行の高さを決め（OnRowPrePaint）、次の描画がその高さで描く
+                    For i As Integer = 1 To 2
+                        grid.DrawToBitmap(bmp, New System.Drawing.Rectangle(0, 0, grid.Width, grid.Height))
+                    Next
+                    Dim c As System.Drawing.Rectangle = grid.GetCellDisplayRectangle(7, 0, True)
+                    Assert.True(Enumerable.Range(0, c.Width * c.Height).Any(Function(i) bmp.GetPixel(c.X + i Mod c.Width, c.Y + i \ c.Width).GetBrightness() < 0.3), "エラー内容が描かれていない")
+                End Using
+                ' 行ヘッダのダブルクリックで行を選び、エラー詳細表示を開く
                 Dim r As System.Drawing.Rectangle = grid.GetCellDisplayRectangle(-1, 0, False)
                 GetType(Control).GetMethod("OnMouseDoubleClick", Flags).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 2, r.X + 3, r.Y + 3, 0)})
                 Part(Of Button)(panel, "cmdSyosai").PerformClick()
             End Sub).Seen
         Dim errorList = Assert.IsType(Of clsFormTorikomiError)(seen(0))
-        Assert.Contains(errorList.DataSetError.Errors.Cast(Of dstError.ErrorsRow), Function(r) r.ErrorCode = "TS011")
+        Assert.Contains(errorList.DataSetError.Errors.Cast(Of dstError.ErrorsRow), Function(r) r.ErrorCode = "TS025")
         Assert.False(Part(Of Button)(errorList, "cmdSend").Enabled)
         Dim detail = Assert.IsType(Of clsFormTorikomiErrorDetail)(seen(1))
-        Assert.Equal("TS011", Part(Of dstError)(detail, "DstError").Errors(0).ErrorCode)
+        Assert.Equal("TS025", Part(Of dstError)(detail, "DstError").Errors(0).ErrorCode)
     End Sub
 
     <Fact>
