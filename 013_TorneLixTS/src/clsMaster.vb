@@ -980,7 +980,7 @@ Public Class clsMaster
 
             Return False
 
-        ElseIf Me.ActiveControl Is cmdBackBottom Then
+        ElseIf Me.ActiveControl Is cmdBack Or Me.ActiveControl Is cmdBackBottom Then
             Return False
 
         ElseIf Me.ActiveControl Is cmdDeleteRight Or Me.ActiveControl Is cmdDeleteBottom Then

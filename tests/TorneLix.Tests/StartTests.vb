@@ -264,7 +264,7 @@ Public Class StartTests
                 End Using
                 Assert.Equal(0, adapter.FillByKey(m02.M02))
 
-                Fill(master, "txtMeishoKanji", "テスト代理人")
+                Fill(master, "txtMeishoKanji", "テスト代理人", "txtMeishoKana", "ﾃｽﾄﾀﾞｲﾘﾆﾝ")
                 Using a As New Answerer()
                     register.PerformClick()
                     Assert.Equal(2, a.Seen.Count)
