@@ -179,17 +179,23 @@ Module Server
     End Sub
 
     Private Sub ShisanDownload(p As NameValueCollection, reply As DataSet)
-        Dim best As DataRow = Nothing
-        For Each a As DataRow In db.Tables("Asset").Rows
-            If F(a, "ShisanKubun") = V(p, "shisanKubun") AndAlso (V(p, "shichosonBangou") = "" OrElse F(a, "ShichousonBangou") = V(p, "shichosonBangou")) _
-                AndAlso File.Exists(FilePath(F(a, "FileMei"))) AndAlso (best Is Nothing OrElse Newer(F(a, "Version"), F(best, "Version"))) Then best = a
-        Next
+        Dim best As DataRow = NewestAsset(V(p, "shisanKubun"), V(p, "shichosonBangou"))
         If best Is Nothing Then
             Result(reply, "0002", "S1CMM0016S", "ダウンロードできる資産がありません。")
         Else
             Table(reply, "DownloadFileJouhou", "DownloadURL").Rows.Add(baseUrl & "Shinsei/file?name=" & Uri.EscapeDataString(F(best, "FileMei")))
         End If
     End Sub
+
+    ' 資産区分・市町村（空ならどれでも）の資産のうち、ファイルのある最新版（無ければ Nothing）
+    Private Function NewestAsset(kubun As String, city As String) As DataRow
+        Dim best As DataRow = Nothing
+        For Each a As DataRow In db.Tables("Asset").Rows
+            If F(a, "ShisanKubun") = kubun AndAlso (city = "" OrElse F(a, "ShichousonBangou") = city) _
+                AndAlso File.Exists(FilePath(F(a, "FileMei"))) AndAlso (best Is Nothing OrElse Newer(F(a, "Version"), F(best, "Version"))) Then best = a
+        Next
+        Return best
+    End Function
 
     ' ---- お知らせ・新着情報 ----
 
@@ -296,12 +302,8 @@ Module Server
         Dim tanisu As DataTable = Table(reply, "TaniSuuhyouKoushinJouhou", "ShichousonBangou", "ShichousonMei", "KenCode", "Version", "FileSize", "MasterKoushinNengappi")
         For Each item As String In Items(V(p, "shichousonBangou"))
             Dim city As String() = item.Split(":"c)
-            Dim best As DataRow = Nothing
-            For Each a As DataRow In db.Tables("Asset").Rows
-                If F(a, "ShisanKubun") = "13" AndAlso F(a, "ShichousonBangou") = city(0) AndAlso File.Exists(FilePath(F(a, "FileMei"))) _
-                    AndAlso Newer(F(a, "Version"), If(best IsNot Nothing, F(best, "Version"), If(city.Length > 1, city(1), ""))) Then best = a
-            Next
-            If best IsNot Nothing Then tanisu.Rows.Add(city(0), F(best, "ShichousonMei"), F(best, "KenCode"), F(best, "Version"), FileSize(F(best, "FileMei")), F(best, "MasterKoushinNengappi"))
+            Dim best As DataRow = NewestAsset("13", city(0))
+            If best IsNot Nothing AndAlso Newer(F(best, "Version"), If(city.Length > 1, city(1), "")) Then tanisu.Rows.Add(city(0), F(best, "ShichousonMei"), F(best, "KenCode"), F(best, "Version"), FileSize(F(best, "FileMei")), F(best, "MasterKoushinNengappi"))
         Next
     End Sub
 
