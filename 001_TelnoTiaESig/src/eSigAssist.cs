@@ -2421,7 +2421,10 @@ namespace TelnoTia.ESig
         {
             // The finalizer only adjusts the shared count and drops the cached session references.
             // It does not call terminate on the native sessions.
-            existsCount--;
+            if (m_wrapperInitStatus == true)
+            {
+                existsCount--;
+            }
             m_CApiExecInfo.Clear();
         }
 
