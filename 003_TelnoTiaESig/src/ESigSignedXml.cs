@@ -23,6 +23,8 @@ namespace TelnoTia.ESig
 
 		private static string m_className = "ESigSignedXml";
 
+		private IEnumerator m_keyInfoEnum = null;
+
 		#region コンストラクタ
 
 		/// <summary>
@@ -109,7 +111,11 @@ namespace TelnoTia.ESig
 
 			// Returns at the first RSAKeyValue or DSAKeyValue clause found; a certificate key is
 			// used only when no such clause comes before it.
-			IEnumerator enKeyInfoClause = this.KeyInfo.GetEnumerator();
+			if (m_keyInfoEnum == null)
+			{
+				m_keyInfoEnum = this.KeyInfo.GetEnumerator();
+			}
+			IEnumerator enKeyInfoClause = m_keyInfoEnum;
 			while (enKeyInfoClause.MoveNext()) 
 			{
 				rsaKeyVal = enKeyInfoClause.Current as RSAKeyValue;
@@ -139,6 +145,10 @@ namespace TelnoTia.ESig
 					}
 				}
 
+			}
+			if (key == null)
+			{
+				m_keyInfoEnum = null;
 			}
 			MCESigTrace.trace(m_className, mName, 0, "exit");		// パフォーマンス測定時に設定
 			return key;
