@@ -64,7 +64,14 @@ namespace TelnoTia.ESig
 			// With the resolver set to null, no external DTDs or entities are fetched while the
 			// URI document loads.
 			xmlReader.XmlResolver = null;
-			this.Load(xmlReader);
+			try
+			{
+				this.Load(xmlReader);
+			}
+			finally
+			{
+				xmlReader.Close();
+			}
 		}
 
 		/// <summary>
