@@ -91,6 +91,7 @@ namespace TelnoTia.ESig
             ESigXmlInfoData.SIGNATURE_FORMAT signatureFormat = xmlInfo.SignatureFormat;
             Reference reference = null;
             XmlDocument contentDoc = null;
+            String contentObjectId = null;
 
             //フォーマット別の初期化処理（署名対象の設定）
             if (signatureFormat == ESigXmlInfoData.SIGNATURE_FORMAT.DETACHED)
@@ -124,7 +125,7 @@ namespace TelnoTia.ESig
                 // reader without a check here.
                 if (uri.IsFile == true)
                 {
-                    if (System.IO.File.Exists(xmlInfo.ContentFile) == false)
+                    if (System.IO.File.Exists(uri.LocalPath) == false)
                     {
                         errCode = 1879052293;
                         MCESigTrace.error(m_className, methodName, 5, String.Format("<Error Code = {0}>FileNotFound : {1}", errCode.ToString(), xmlInfo.ContentFile));
@@ -257,6 +258,7 @@ namespace TelnoTia.ESig
                     }
 
                     MCESigTrace.trace(m_className, methodName, 0, String.Format("Enveloping Sign Object ID = {0}", objectId));
+                    contentObjectId = objectId;
                     DataObject dataObject = CreateObject(contentDoc, objectId);
                     signedXml.AddObject(dataObject);
 
@@ -315,6 +317,11 @@ namespace TelnoTia.ESig
                     // For detached signatures contentDoc is null, so CreateIDValue returns the
                     // default name unchanged without checking for duplicates.
                     objectId = CreateIDValue(OBJID_DEFAULT, contentDoc);
+                    // The properties Object must not take the Id already given to the content Object.
+                    for (int addID = 1; objectId != null && objectId == contentObjectId; addID++)
+                    {
+                        objectId = CreateIDValue(OBJID_DEFAULT + addID.ToString(), contentDoc);
+                    }
                     if (objectId == null)
                     {
                         errCode = m_ErrCode;
@@ -1063,7 +1070,7 @@ namespace TelnoTia.ESig
 
             try
             {
-                fs = new FileStream(signatureFile, FileMode.Open);
+                fs = new FileStream(signatureFile, FileMode.Open, FileAccess.Read);
             }
             catch (ArgumentException e)
             {
@@ -1347,11 +1354,11 @@ namespace TelnoTia.ESig
                             {
                                 for (int j = 0; j < signaturePropertyElementCollection.Count; j++)
                                 {
-                                    // Every child of a SignatureProperty is cast to XmlElement;
-                                    // because whitespace is preserved when reading, text nodes
-                                    // among them make the cast throw.
-                                    XmlElement element = (XmlElement)signaturePropertyElementCollection.Item(j);
-                                    signatureProperties.AddElement(element);
+                                    // Only element children of a SignatureProperty are taken;
+                                    // comments and other nodes among them are skipped.
+                                    XmlElement element = signaturePropertyElementCollection.Item(j) as XmlElement;
+                                    if (element != null)
+                                        signatureProperties.AddElement(element);
                                 }
                             }
                         }
