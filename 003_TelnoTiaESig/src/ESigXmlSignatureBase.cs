@@ -234,6 +234,7 @@ namespace TelnoTia.ESig
 
                         if (result == true) {
                             errCode = 0;
+                            result = false;
                             MCESigTrace.trace(trace_classname, classname, 0, "Get Signature Data Information (Certificate).");
                             X509Certificate x509 = null;
                             try {
