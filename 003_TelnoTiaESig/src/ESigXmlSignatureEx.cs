@@ -78,6 +78,11 @@ namespace TelnoTia.ESig
                     return null;
                 }
 
+                m_sigXmlDoc = new XmlDocument();
+
+                // Preserve White Space 
+                m_sigXmlDoc.PreserveWhitespace = true;
+
                 // Root node (Signature) creation
                 XmlElement eleSignature = this.m_sigXmlDoc.CreateElement(ELEMENT_SIGNATURE_NAME);
 
@@ -585,7 +590,13 @@ namespace TelnoTia.ESig
                         {
                             // URI specification absent
                             // (Entire retention)
-                            strmResult = (Stream)new MemoryStream(Encoding.UTF8.GetBytes(contentXMLDoc.OuterXml));
+                            strmResult = TransformXMLData((XmlDsigC14NTransform)new XmlDsigC14NTransform(), (XmlNode)contentXMLDoc, out errCode);
+                            if (strmResult == null)
+                            {
+                                MCESigTrace.error(m_className, strMethodName, 4,
+                                    "<Error Code = " + errCode.ToString() + ">");
+                                return null;
+                            }
                         }
                         else if (content.ContentUri[i].StartsWith("#"))
                         {
@@ -1335,6 +1346,13 @@ namespace TelnoTia.ESig
                 errCode = MCESigException.SIG_E_DIGITAL_SIG_SYNTAX;
                 MCESigTrace.error(m_className, strMethodName, 10,
                     "<Error Code = " + errCode.ToString() + ">" + "XmlException:" + informationException.Message);
+                return null;
+            }
+            catch (Exception informationException)
+            {
+                errCode = MCESigException.SIG_E_DIGITAL_SIG_SYNTAX;
+                MCESigTrace.error(m_className, strMethodName, 10,
+                    "<Error Code = " + errCode.ToString() + ">" + "Exception:" + informationException.Message);
                 return null;
             }
 
