@@ -1315,9 +1315,9 @@ namespace TelnoTia.ESig
                     return null;
                 }
 
-                // The enveloped element is taken as the Object's first child node; if that node is
-                // text or whitespace rather than an element, the cast throws.
-                XmlElement valueElement = (XmlElement)contentElement[0].ChildNodes.Item(0);
+                // The enveloped element is taken as the Object's first child element; a comment or
+                // other node before it is skipped.
+                XmlElement valueElement = contentElement[0].SelectSingleNode("*") as XmlElement;
                 if (valueElement == null)
                 {
                     errCode = 1879052312;
