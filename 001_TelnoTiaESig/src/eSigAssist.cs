@@ -177,11 +177,11 @@ namespace TelnoTia.ESig
                         {
                             try
                             {
-                                // The file is opened with FileMode.Open only. A missing file
+                                // The file is opened for reading only. A missing file
                                 // raises FileNotFoundException, which the catch below maps to its
                                 // own code instead of letting the outer wrapper report a missing
                                 // library.
-                                infile = new FileStream(pkcsFilePath, FileMode.Open);
+                                infile = new FileStream(pkcsFilePath, FileMode.Open, FileAccess.Read);
                                 // The file length is cast to int. The whole file is read into one
                                 // buffer, so its size is limited to what an int and a byte array
                                 // can hold.
