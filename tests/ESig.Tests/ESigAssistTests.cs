@@ -2,6 +2,7 @@ using System;
 using System.IO;
 using System.Security.Cryptography;
 using System.Security.Cryptography.X509Certificates;
+using System.Security.Cryptography.Xml;
 using System.Text;
 using System.Xml;
 using TelnoTia.ESig;
@@ -136,6 +137,30 @@ namespace ESig.Tests
             string signedFile = f.Write("detached.xml", signature);
 
             Assert.Contains("CN=Taro Signer", assist.VerifyXML(signedFile, 1).Certificate.Subject);
+
+            info.SetDetachedInfo(new Uri(content).AbsoluteUri, f.Taro(assist), null);
+            Assert.Contains("CN=Taro Signer", assist.VerifyXML(f.Write("detached-uri.xml", assist.SignXML(info)), 1).Certificate.Subject);
+        }
+
+        [Fact]
+        public void EnvelopingXmlSignsItsPropertiesAndVerifies()
+        {
+            XmlDocument doc = new XmlDocument();
+            doc.LoadXml(Encoding.UTF8.GetString(Invoice));
+            XmlElement signedAt = doc.CreateElement("signedAt");
+            signedAt.InnerText = "2026-12-15";
+            ESigXmlInfo info = new ESigXmlInfo();
+            info.SetEnvelopingInfo(doc.DocumentElement, f.Taro(assist), null,
+                ESigConstants.DIGEST_ALGORITHM.SHA256, ESigConstants.SIGNATURE_ALGORITHM.SHA256withRSA);
+            info.SignatureProperties = new ESigSignatureProperties();
+            info.SignatureProperties.AddElement(signedAt);
+            string signedFile = f.Write("enveloping.xml", assist.SignXML(info));
+
+            ESigXmlInfo verified = assist.VerifyXML(signedFile);
+            Assert.Contains("1234567890", verified.ContentElement.OuterXml);
+
+            File.WriteAllText(signedFile, File.ReadAllText(signedFile).Replace("2026-12-15", "2027-01-01"));
+            Assert.Throws<ESigVerifyException>(() => assist.VerifyXML(signedFile));
         }
 
         [Fact]
@@ -149,6 +174,37 @@ namespace ESig.Tests
 
             ESigVerifyException e = Assert.Throws<ESigVerifyException>(() => assist.VerifyXML(signedFile));
             Assert.True(e.MessageCode == 0x7000100C || e.MessageCode == 0x7000100D);
+        }
+
+        [Fact]
+        public void CommentedEnvelopingSignatureVerifies()
+        {
+            XmlDocument doc = new XmlDocument();
+            doc.LoadXml("<Object xmlns=\"http://www.w3.org/2000/09/xmldsig#\" Id=\"content\"><!-- billing --><invoice><amount>1500</amount></invoice></Object>");
+            DataObject content = new DataObject();
+            content.LoadXml(doc.DocumentElement);
+            doc.LoadXml("<Object xmlns=\"http://www.w3.org/2000/09/xmldsig#\" Id=\"props\"><SignatureProperties><SignatureProperty Target=\"#sig\">"
+                + "<!-- time of signing --><signedAt>2026-12-15</signedAt></SignatureProperty></SignatureProperties></Object>");
+            DataObject props = new DataObject();
+            props.LoadXml(doc.DocumentElement);
+            SignedXml signer = new SignedXml();
+            signer.SigningKey = f.TaroKey;
+            signer.SignedInfo.SignatureMethod = SignedXml.XmlDsigRSASHA256Url;
+            signer.Signature.Id = "sig";
+            foreach (DataObject obj in new DataObject[] { content, props })
+            {
+                signer.AddObject(obj);
+                Reference reference = new Reference("#" + obj.Id);
+                reference.DigestMethod = SignedXml.XmlDsigSHA256Url;
+                signer.AddReference(reference);
+            }
+            signer.KeyInfo.AddClause(new KeyInfoX509Data(new X509Certificate(f.TaroCert)));
+            signer.ComputeSignature();
+            string signedFile = f.Write("commented.xml", Encoding.UTF8.GetBytes(signer.GetXml().OuterXml));
+
+            ESigXmlInfo verified = assist.VerifyXML(signedFile);
+            Assert.Contains("1500", verified.ContentElement.OuterXml);
+            Assert.Contains("CN=Taro Signer", verified.Certificate.Subject);
         }
 
         [Fact]
@@ -172,6 +228,11 @@ namespace ESig.Tests
 
             File.WriteAllText(signedFile, File.ReadAllText(signedFile).Replace("1500", "9500"));
             Assert.Throws<ESigVerifyException>(() => assist.VerifyXMLEx(signedFile, 1));
+
+            doc.LoadXml("<?xml version=\"1.0\"?><invoice><memo/><amount>1500</amount></invoice>");
+            content.SetEnvelopedInfo(doc, new ESigReference[] { whole }, null);
+            signedFile = f.Write("extended-plain.xml", assist.SignXMLEx(new ESigXmlInfoEx(content, f.Taro(assist), null)));
+            Assert.Contains("CN=Taro Signer", assist.VerifyXMLEx(signedFile, 1).Certificate.Subject);
         }
 
         [Fact]
