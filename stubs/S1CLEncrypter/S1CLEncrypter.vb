@@ -1,5 +1,5 @@
 ' 送信ソフト（S1CLOfficeClient）のファイル暗号化ライブラリ S1CLEncrypter の代わり。
-' Stand-in for the sending client's own file encrypter, which the main program (012 clsSend) and the
+' Stand-in for the sending client's own file encrypter, which the main program (clsSend) and the
 ' sending client (stubs/SendingClient) share: AES-256-CBC with a key made for each instance. EncryptKey
 ' writes that key to the key file (Key.dat) that the caller hands to the client, DecryptKey reads it back;
 ' an encrypted file is the random IV followed by the ciphertext.

@@ -1,5 +1,5 @@
 ' 送信ソフト（電子請求受付システムへの申請クライアント S1CLOfficeClient）の代わりに動く小さなコンソールプログラム。
-' Stand-in for the external sending client that 012 clsSend.gfnSendFile starts (its path is the registry
+' Stand-in for the external sending client that clsSend.gfnSendFile starts (its path is the registry
 ' value HKLM SOFTWARE\kokuho\eSeikyuClient\S1CLOfficeClient\Path). Start: SendingClient.exe <OfficeShinseiParam.txt>.
 ' It reads the parameter file, decrypts the files it names with the key file (S1CLEncrypter), asks for the
 ' login in a small window when the login file carries no password, posts the billing (the attachments of TARGET_LIST, zipped into one file) with the login of LoginInfo to the

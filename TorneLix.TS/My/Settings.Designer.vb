@@ -4,7 +4,7 @@ Option Explicit On
 Namespace My
 
     '''<summary>
-    '''My.Settings（設定クラス MySettings は 012 の My/MySettings.Designer.vb）
+    '''My.Settings（設定クラス MySettings は My/MySettings.Designer.vb）
     '''</summary>
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
     Friend Module MySettingsProperty

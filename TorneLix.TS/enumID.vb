@@ -391,7 +391,7 @@ Public Enum JohoShubetsu
     KeikakuChosashoJoho = RiyoKeikakuTou
     KeikakuChosashoJohoGaiyou = JougengakuKanrihyou
     TeikyoIkenshoHakkenIraisho = JissekiKirokuhyou
-    ' 012 の業務チェックが使う名前。明細一覧は明細書、他はどのデータにも該当しない値（未対応の情報種別）
+    ' 業務チェックが使う名前。明細一覧は明細書、他はどのデータにも該当しない値（未対応の情報種別）
     MeisaiList = Meisaisho
     KokuhoJoho = 101
     ShiensienJoho = 102
@@ -639,7 +639,7 @@ Public Enum ServiceShuruiJ
     ''' </summary>
     <clsLabeledEnum("就労選択支援", "就労選択支援")>
     ShurouSentakuShien = 48
-    ' 012 の請求可能年月チェックが使う名前（単位数表の 24 夜間対応型訪問介護、15 複合型サービス）
+    ' 請求可能年月チェックが使う名前（単位数表の 24 夜間対応型訪問介護、15 複合型サービス）
     NokaigoYakanTaioutaiHoumon = 24
     KagoSairu = 15
 

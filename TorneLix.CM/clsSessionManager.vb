@@ -1,7 +1,7 @@
 ''' <summary>
 ''' ユーザIDごとのセッション（パスワードと有効期間）を管理するクラス
 ''' </summary>
-''' <remarks>セッションオブジェクトはclsSessionData（013のファイルをCMでビルド）</remarks>
+''' <remarks>セッションオブジェクトはclsSessionData（TorneLix.TS のファイルをCMでビルド）</remarks>
 Public Class clsSessionManager
 
     Private Shared ReadOnly sessions As New Dictionary(Of String, clsSessionData)
