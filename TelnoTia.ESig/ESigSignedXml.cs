@@ -576,7 +576,7 @@ namespace TelnoTia.ESig
 						MCESigTrace.error(m_className, mName, 6, sEM );
 						throw new ESigSignException( lEM, sEM, 6 );		
 					}
-					pKey = (AsymmetricAlgorithm)dsa;
+					pKey = dsa;
 
 				}
 				else {
@@ -612,7 +612,7 @@ namespace TelnoTia.ESig
 						throw new ESigSignException( lEM, sEM, 7 );		
 					}
 					
-					pKey = (AsymmetricAlgorithm)rsa;
+					pKey = rsa;
 				}
 			}
 			MCESigTrace.trace(m_className, mName, 0, "exit");		// パフォーマンス測定時に設定

@@ -34,7 +34,7 @@ namespace TelnoTia.ESig
 			this.PreserveWhitespace = true;
 			// Reloading from the serialized text gives an independent copy; later changes do not
 			// touch the caller's document.
-			this.LoadXml((string)doc.OuterXml);
+			this.LoadXml(doc.OuterXml);
 		}
 
 

@@ -1273,7 +1273,7 @@ namespace TelnoTia.ESig
                 MCESigTrace.error(m_className, methodName, 15, String.Format("<Error Code = {0}>XmlException:{1}", errCode.ToString(), e.Message));
                 return null;
             }
-            String[] uri = (String[])signatureAnalyzer.GetAttributeValue(ELEMENT_REFERENCE_NAME, NAMESPACE_SIGNATURE, ATTRIBUTE_URI_NAME);
+            String[] uri = signatureAnalyzer.GetAttributeValue(ELEMENT_REFERENCE_NAME, NAMESPACE_SIGNATURE, ATTRIBUTE_URI_NAME);
             // Only the first Reference decides the content kind: empty means enveloped, a fragment
             // means an Object inside the signature, and anything else is taken as a detached URI.
             String signUri = uri[0];

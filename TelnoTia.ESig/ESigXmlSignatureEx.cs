@@ -140,7 +140,7 @@ namespace TelnoTia.ESig
 
                 // Canonicalize process
                 strmResult = TransformXMLData(
-                    (XmlDsigC14NTransform)new XmlDsigC14NTransform(), (XmlNode)m_sigXmlDoc, out errCode);
+                    new XmlDsigC14NTransform(), m_sigXmlDoc, out errCode);
                 if (strmResult == null)
                 {
                     MCESigTrace.error(m_className, strMethodName, 4,
@@ -171,19 +171,19 @@ namespace TelnoTia.ESig
 
                     if (info.Signature.Equals(SIGNATURE_ALGORITHM_SHA1_RSA))
                     {
-                        myHashAlg = (HashAlgorithm)new SHA1Managed();
+                        myHashAlg = new SHA1Managed();
                     }
                     else if (info.Signature.Equals(SIGNATURE_ALGORITHM_SHA256_RSA))
                     {
-                        myHashAlg = (HashAlgorithm)new SHA256Managed();
+                        myHashAlg = new SHA256Managed();
                     }
                     else if (info.Signature.Equals(SIGNATURE_ALGORITHM_SHA384_RSA))
                     {
-                        myHashAlg = (HashAlgorithm)new SHA384Managed();
+                        myHashAlg = new SHA384Managed();
                     }
                     else if (info.Signature.Equals(SIGNATURE_ALGORITHM_SHA512_RSA))
                     {
-                        myHashAlg = (HashAlgorithm)new SHA512Managed();
+                        myHashAlg = new SHA512Managed();
                     }
                     else
                     {
@@ -241,19 +241,19 @@ namespace TelnoTia.ESig
                             // Check the signature algorithm setting 
                             if (info.Signature.Equals(SIGNATURE_ALGORITHM_SHA1_RSA))
                             {
-                                objHashAlg = (object)new SHA1CryptoServiceProvider();
+                                objHashAlg = new SHA1CryptoServiceProvider();
                             }
                             else if (info.Signature.Equals(SIGNATURE_ALGORITHM_SHA256_RSA))
                             {
-                                objHashAlg = (object)HASH_SHA256;
+                                objHashAlg = HASH_SHA256;
                             }
                             else if (info.Signature.Equals(SIGNATURE_ALGORITHM_SHA384_RSA))
                             {
-                                objHashAlg = (object)HASH_SHA384;
+                                objHashAlg = HASH_SHA384;
                             }
                             else if (info.Signature.Equals(SIGNATURE_ALGORITHM_SHA512_RSA))
                             {
-                                objHashAlg = (object)HASH_SHA512;
+                                objHashAlg = HASH_SHA512;
                             }
                             else
                             {
@@ -325,7 +325,7 @@ namespace TelnoTia.ESig
 
                 // Canonicalize process
                 strmResult = TransformXMLData(
-                    (XmlDsigC14NTransform)new XmlDsigC14NTransform(), (XmlNode)m_sigXmlDoc, out errCode);
+                    new XmlDsigC14NTransform(), m_sigXmlDoc, out errCode);
                 if (strmResult == null)
                 {
                     MCESigTrace.error(m_className, strMethodName, 9,
@@ -402,7 +402,7 @@ namespace TelnoTia.ESig
                 // Convert to Byte array
                 byte[] insBuf = System.Text.Encoding.UTF8.GetBytes(m_sigXmlDoc.OuterXml);
 
-                errCode = (long)MCESigException.SIG_SUCCESS;
+                errCode = MCESigException.SIG_SUCCESS;
 
                 MCESigTrace.trace(m_className, strMethodName, 0, "exit");
 
@@ -431,7 +431,7 @@ namespace TelnoTia.ESig
 
             MCESigTrace.trace(m_className, strMethodName, 0, "enter");
 
-            errCode = (long)MCESigException.SIG_SUCCESS;
+            errCode = MCESigException.SIG_SUCCESS;
 
             XmlElement eleReference = null;
             ArrayList alstXml = new ArrayList();
@@ -590,7 +590,7 @@ namespace TelnoTia.ESig
                         {
                             // URI specification absent
                             // (Entire retention)
-                            strmResult = TransformXMLData((XmlDsigC14NTransform)new XmlDsigC14NTransform(), (XmlNode)contentXMLDoc, out errCode);
+                            strmResult = TransformXMLData(new XmlDsigC14NTransform(), contentXMLDoc, out errCode);
                             if (strmResult == null)
                             {
                                 MCESigTrace.error(m_className, strMethodName, 4,
@@ -641,7 +641,7 @@ namespace TelnoTia.ESig
                                 setedSignTargteXml.PreserveWhitespace = true;
 
                                 setedSignTargteXml.LoadXml(signTargetELement.OuterXml);
-                                strmResult = TransformXMLData((XmlDsigC14NTransform)new XmlDsigC14NTransform(), (XmlNode)setedSignTargteXml, out errCode);
+                                strmResult = TransformXMLData(new XmlDsigC14NTransform(), setedSignTargteXml, out errCode);
                                 if (strmResult == null)
                                 {
                                     MCESigTrace.error(m_className, strMethodName, 4,
@@ -720,7 +720,7 @@ namespace TelnoTia.ESig
 
                                         // Signature target data conversion 
                                         strmResult = TransformXMLData(
-                                            (XmlDsigC14NTransform)new XmlDsigC14NTransform(), strmResult, out errCode);
+                                            new XmlDsigC14NTransform(), strmResult, out errCode);
 
                                         if (strmResult == null)
                                         {
@@ -826,19 +826,19 @@ namespace TelnoTia.ESig
 
                     if (digest.Equals(DIGEST_ALGORITHM_SHA1))
                     {
-                        objHashAlg = (HashAlgorithm)new SHA1Managed();
+                        objHashAlg = new SHA1Managed();
                     }
                     else if (digest.Equals(DIGEST_ALGORITHM_SHA256))
                     {
-                        objHashAlg = (HashAlgorithm)new SHA256Managed();
+                        objHashAlg = new SHA256Managed();
                     }
                     else if (digest.Equals(DIGEST_ALGORITHM_SHA384))
                     {
-                        objHashAlg = (HashAlgorithm)new SHA384Managed();
+                        objHashAlg = new SHA384Managed();
                     }
                     else if (digest.Equals(DIGEST_ALGORITHM_SHA512))
                     {
-                        objHashAlg = (HashAlgorithm)new SHA512Managed();
+                        objHashAlg = new SHA512Managed();
                     }
                     else
                     {
@@ -904,7 +904,7 @@ namespace TelnoTia.ESig
 
             MCESigTrace.trace(m_className, strMethodName, 0, "enter");
 
-            errCode = (long)MCESigException.SIG_SUCCESS;
+            errCode = MCESigException.SIG_SUCCESS;
 
             XmlElement eleSignedInfo = null;
 
@@ -996,7 +996,7 @@ namespace TelnoTia.ESig
 
             MCESigTrace.trace(m_className, strMethodName, 0, "enter");
 
-            errCode = (long)MCESigException.SIG_SUCCESS;
+            errCode = MCESigException.SIG_SUCCESS;
 
             XmlElement eleKeyInfo = null;
 
@@ -1012,7 +1012,7 @@ namespace TelnoTia.ESig
                 signerCert.GetPublicKey();
 
                 // Convert to X509Certificate2
-                X509Certificate2 testCert = new X509Certificate2((X509Certificate)signerCert);
+                X509Certificate2 testCert = new X509Certificate2(signerCert);
 
                 // Convert to RSACryptoServiceProvider
                 RSACryptoServiceProvider testRsa = (testCert.PublicKey.Key as RSACryptoServiceProvider);
@@ -1076,7 +1076,7 @@ namespace TelnoTia.ESig
                 eleX509Cert = m_sigXmlDoc.CreateElement(ELEMENT_X509CERTIFICATE_NAME);
 
                 // Base64 conversion
-                byte[] certData = ((X509Certificate)signerCert).GetRawCertData();
+                byte[] certData = signerCert.GetRawCertData();
                 string strBase64 = Convert.ToBase64String(
                     certData, 0, certData.Length);
 
@@ -1114,7 +1114,7 @@ namespace TelnoTia.ESig
 
             MCESigTrace.trace(m_className, strMethodName, 0, "enter");
 
-            errCode = (long)MCESigException.SIG_SUCCESS;
+            errCode = MCESigException.SIG_SUCCESS;
 
             try
             {
@@ -1249,7 +1249,7 @@ namespace TelnoTia.ESig
 
             MCESigTrace.trace(m_className, strMethodName, 0, "enter");
 
-            errCode = (long)MCESigException.SIG_SUCCESS;
+            errCode = MCESigException.SIG_SUCCESS;
 
             if (signatureFile == null)
             {

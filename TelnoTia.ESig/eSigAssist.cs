@@ -527,7 +527,7 @@ namespace TelnoTia.ESig
             }
 
             // Initialize to eSignature( Set the intended information for```````) 
-            if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, (string)null, (byte[])null,
+            if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, null, null,
                 out cInfo, out errCode, out errMsg) == false)
             {
                 MCESigTrace.error(m_className, methodName, 1, "Error occures in Init method.");
@@ -1064,7 +1064,7 @@ namespace TelnoTia.ESig
             MCESigTrace.trace(m_className, methodName, 0, "enter");
 
             // Initialize to eSignature( Set the intended information for```````) 
-            if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, (string)null, (byte[])null,
+            if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, null, null,
                 out cInfo, out errCode, out errMsg) == false)
             {
                 MCESigTrace.error(m_className, methodName, 1, "Error occures in Init method.");
@@ -1273,7 +1273,7 @@ namespace TelnoTia.ESig
             }
 
             // Initialize to eSignature( Set the intended information for```````) 
-            if (Init(ESigCApiExecInfo.ESIG_PKI.SMEE, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, (string)null, (byte[])null,
+            if (Init(ESigCApiExecInfo.ESIG_PKI.SMEE, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, null, null,
                 out cInfo, out errCode, out errMsg) == false)
             {
                 MCESigTrace.error(m_className, methodName, 2, "Error occures in Init method.");
@@ -1432,7 +1432,7 @@ namespace TelnoTia.ESig
                 // Initialize to eSignature( Set the intended information for```````) 
                 // place→ESIG_CERT_PLACE_ICCARD_JPKI（ＩＣカード上のＪＰＫＩ）用。
                 if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, ESigCApiExecInfo.ESIG_CERT_PLACE.ICCARD_JPKI,
-                    (string)null, (byte[])null, out cInfo, out errCode, out errMsg) == false)
+                    null, null, out cInfo, out errCode, out errMsg) == false)
                 {
                     MCESigTrace.error(m_className, methodName, 2, "Error occures in Init method.");
                     throw new ESigException(errCode, errMsg, 2);
@@ -1726,7 +1726,7 @@ namespace TelnoTia.ESig
             }
 
             // Initialize to eSignature( Set the intended information for```````) 
-            if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, (string)null, (byte[])null,
+            if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, null, null,
                 out cInfo, out errCode, out errMsg) == false)
             {
                 MCESigTrace.error(m_className, methodName, 3, "Error occures in Init method.");
@@ -1895,7 +1895,7 @@ namespace TelnoTia.ESig
             clsESigCrypto = new ESigCrypto();
 
             // Initialize to eSignature( Set the intended information for```````) 
-            if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, (string)null, (byte[])null,
+            if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, null, null,
                 out cInfo, out errCode, out errMsg) == false)
             {
                 MCESigTrace.error(m_className, methodName, 1, "Error occures in Init method.");
@@ -2032,7 +2032,7 @@ namespace TelnoTia.ESig
             }
 
             // Initialize to eSignature( Set the intended information for```````) 
-            if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, (string)null, (byte[])null,
+            if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, null, null,
                 out cInfo, out errCode, out errMsg) == false)
             {
                 MCESigTrace.error(m_className, methodName, 2, "Error occures in Init method.");
@@ -2153,7 +2153,7 @@ namespace TelnoTia.ESig
             }
 
             // Initialize to eSignature( Set the intended information for```````) 
-            if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, (string)null, (byte[])null,
+            if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, null, null,
                 out cInfo, out errCode, out errMsg) == false)
             {
                 MCESigTrace.error(m_className, methodName, 2, "Error occures in Init method.");
@@ -2244,7 +2244,7 @@ namespace TelnoTia.ESig
 
 
             // Initialize to eSignature( Set the intended information for```````) 
-            if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, (string)null, (byte[])null,
+            if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, null, null,
                 out cInfo, out errCode, out errMsg) == false)
             {
                 MCESigTrace.error(m_className, methodName, 1, "Error occures in Init method.");
@@ -2345,7 +2345,7 @@ namespace TelnoTia.ESig
             }
 
             // Initialize to eSignature( Set the intended information for```````) 
-            if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, (string)null, (byte[])null,
+            if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, null, null,
                 out cInfo, out errCode, out errMsg) == false)
             {
                 MCESigTrace.error(m_className, methodName, 2, "Error occures in Init method.");
