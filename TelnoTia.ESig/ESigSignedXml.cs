@@ -434,7 +434,7 @@ namespace TelnoTia.ESig
 							return certificates[i];
 						}
 						else {
-							long	 lEM = 1879048193L;
+							long	 lEM = MCESigException.SIG_OTHER;
 							string	 sEM = "An internal error occurred.";
 							MCESigTrace.error(m_className,mName,1,sEM );
 							// Any other key exchange algorithm ends the whole search with an

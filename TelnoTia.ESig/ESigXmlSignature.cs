@@ -108,13 +108,13 @@ namespace TelnoTia.ESig
                 }
                 catch (ArgumentNullException e)
                 {
-                    errCode = 1879048193;
+                    errCode = MCESigException.SIG_OTHER;
                     MCESigTrace.error(m_className, methodName, 3, String.Format("<Error Code = {0}>ArgumentNullException:{1}", errCode.ToString(), e.Message));
                     return null;
                 }
                 catch (UriFormatException e)
                 {
-                    errCode = 1879052293;
+                    errCode = MCESigException.SIG_E_URI_FORMAT_FAIL;
                     MCESigTrace.error(m_className, methodName, 4, String.Format("<Error Code = {0}>UriFormatException:{1}", errCode.ToString(), e.Message));
                     return null;
                 }
@@ -127,7 +127,7 @@ namespace TelnoTia.ESig
                 {
                     if (System.IO.File.Exists(uri.LocalPath) == false)
                     {
-                        errCode = 1879052293;
+                        errCode = MCESigException.SIG_E_URI_FORMAT_FAIL;
                         MCESigTrace.error(m_className, methodName, 5, String.Format("<Error Code = {0}>FileNotFound : {1}", errCode.ToString(), xmlInfo.ContentFile));
                         return null;
                     }
@@ -160,7 +160,7 @@ namespace TelnoTia.ESig
                     // In the detached case the content is parsed into a DOM when possible; if it
                     // is not well-formed XML, contentDoc stays null and CreateReference then
                     // rejects any transform that needs a DOM (canonicalization, XPath, XSLT) with
-                    // 1879052305.
+                    // MCESigException.SIG_E_MULTI_NO_XML.
                     reference = CreateReference(uriStr, xmlInfo.Transforms, contentDoc, xmlInfo.Digest);
                     if (reference == null)
                     {
@@ -350,13 +350,13 @@ namespace TelnoTia.ESig
                     }
                     catch (XmlException e)
                     {
-                        errCode = 1879048193;
+                        errCode = MCESigException.SIG_OTHER;
                         MCESigTrace.error(m_className, methodName, 15, String.Format("<Error Code = {0}>XmlException:{1}", errCode.ToString(), e.Message));
                         return null;
                     }
                     catch (ArgumentException e)
                     {
-                        errCode = 1879048193;
+                        errCode = MCESigException.SIG_OTHER;
                         MCESigTrace.error(m_className, methodName, 16, String.Format("<Error Code = {0}>ArgumentException:{1}", errCode.ToString(), e.Message));
                         return null;
                     }
@@ -383,13 +383,13 @@ namespace TelnoTia.ESig
                     }
                     catch (InvalidOperationException e)
                     {
-                        errCode = 1879048193;
+                        errCode = MCESigException.SIG_OTHER;
                         MCESigTrace.error(m_className, methodName, 18, String.Format("<Error Code = {0}>InvalidOperationException:{1}", errCode.ToString(), e.Message));
                         return null;
                     }
                     catch (ArgumentException e)
                     {
-                        errCode = 1879048193;
+                        errCode = MCESigException.SIG_OTHER;
                         MCESigTrace.error(m_className, methodName, 19, String.Format("<Error Code = {0}>ArgumentException:{1}", errCode.ToString(), e.Message));
                         return null;
                     }
@@ -446,13 +446,13 @@ namespace TelnoTia.ESig
             }
             catch (CryptographicException e)
             {
-                errCode = 1879052292;
+                errCode = MCESigException.SIG_E_XML_UNKNOWN;
                 MCESigTrace.error(m_className, methodName, 22, String.Format("<Error Code = {0}>CryptographicException:{1}", errCode.ToString(), e.Message));
                 return null;
             }
             catch (Exception e)
             {
-                errCode = 1879052292;
+                errCode = MCESigException.SIG_E_XML_UNKNOWN;
                 MCESigTrace.error(m_className, methodName, 22, String.Format("<Error Code = {0}>CryptographicException:{1}", errCode.ToString(), e.Message));
                 return null;
             }
@@ -466,7 +466,7 @@ namespace TelnoTia.ESig
             {
                 if (overwriteXmlSignature(xmlSignature, xmlInfo, signingKey, out errCode) != true)
                 {
-                    errCode = 1879052292;
+                    errCode = MCESigException.SIG_E_XML_UNKNOWN;
                     MCESigTrace.error(m_className, methodName, 23, String.Format("<Error Code = {0}>", errCode.ToString()));
                     return null;
                 }
@@ -531,7 +531,7 @@ namespace TelnoTia.ESig
             }
             else
             {
-                errCode = 1879052333;
+                errCode = MCESigException.SIG_E_SIGNATURE;
                 MCESigTrace.error(m_className, methodName, 1, String.Format("<Error Code = {0}>", m_ErrCode.ToString()));
                 return false;
             }
@@ -562,7 +562,7 @@ namespace TelnoTia.ESig
 
                 MCESigTrace.trace(m_className, methodName, 0, "正規化アルゴリズム : " + cermeth);
                 // Only inclusive Canonical XML without comments is accepted; any other
-                // canonicalization method fails with 1879052320.
+                // canonicalization method fails with MCESigException.SIG_E_NO_TRANSFORM_MS_OR_ORA.
                 if ("http://www.w3.org/TR/2001/REC-xml-c14n-20010315".Equals(cermeth))
                 {
                     var c14nTransform = new XmlDsigC14NTransform();
@@ -582,7 +582,7 @@ namespace TelnoTia.ESig
                 }
                 else
                 {
-                    errCode = 1879052320;
+                    errCode = MCESigException.SIG_E_NO_TRANSFORM_MS_OR_ORA;
                     MCESigTrace.error(m_className, methodName, 3, String.Format("<Error Code = {0}>", m_ErrCode.ToString()));
                     return false;
                 }
@@ -622,7 +622,7 @@ namespace TelnoTia.ESig
             // a format paired with a missing source fails further on.
             if (xmlInfo.ContentFile == null && xmlInfo.ContentData == null && xmlInfo.ContentElement == null)
             {
-                m_ErrCode = 1879052289;
+                m_ErrCode = MCESigException.SIG_E_WRONG_INPUT;
                 MCESigTrace.error(m_className, methodName, 2, String.Format("<Error Code = {0}>", m_ErrCode.ToString()));
                 return false;
             }
@@ -631,7 +631,7 @@ namespace TelnoTia.ESig
             MCESigTrace.trace(m_className, methodName, 0, "Certificate check.");
             if (xmlInfo.Certificate == null)
             {
-                m_ErrCode = 1879052290;
+                m_ErrCode = MCESigException.SIG_E_NO_CERT;
                 MCESigTrace.error(m_className, methodName, 3, String.Format("<Error Code = {0}>", m_ErrCode.ToString()));
                 return false;
             }
@@ -711,7 +711,7 @@ namespace TelnoTia.ESig
             else
             {
                 // 引数で指定されたDigestが正しくない場合
-                m_ErrCode = 1879052332;
+                m_ErrCode = MCESigException.SIG_E_DIGEST;
                 return null;
             }
 
@@ -738,7 +738,7 @@ namespace TelnoTia.ESig
 
                         if (doc == null)
                         {
-                            m_ErrCode = 1879052305;
+                            m_ErrCode = MCESigException.SIG_E_MULTI_NO_XML;
                             return null;
                         }
                         reference.AddTransform(new XmlDsigC14NTransform());
@@ -749,7 +749,7 @@ namespace TelnoTia.ESig
 
                         if (doc == null)
                         {
-                            m_ErrCode = 1879052305;
+                            m_ErrCode = MCESigException.SIG_E_MULTI_NO_XML;
                             return null;
                         }
                         reference.AddTransform(new XmlDsigC14NWithCommentsTransform());
@@ -766,7 +766,7 @@ namespace TelnoTia.ESig
 
                         if (doc == null)
                         {
-                            m_ErrCode = 1879052305;
+                            m_ErrCode = MCESigException.SIG_E_MULTI_NO_XML;
                             return null;
                         }
                         XmlDocument aDoc = new XmlDocument();
@@ -785,7 +785,7 @@ namespace TelnoTia.ESig
 
                         if (doc == null)
                         {
-                            m_ErrCode = 1879052305;
+                            m_ErrCode = MCESigException.SIG_E_MULTI_NO_XML;
                             return null;
                         }
                         XmlDocument aDoc = new XmlDocument();
@@ -1003,7 +1003,7 @@ namespace TelnoTia.ESig
             }
             catch (NullReferenceException e)
             {
-                m_ErrCode = 1879048193;
+                m_ErrCode = MCESigException.SIG_OTHER;
                 MCESigTrace.error(m_className, methodName, 2, String.Format("<Error Code = {0}>NullReferenceException:{1}", m_ErrCode.ToString(), e.Message));
                 return null;
             }
@@ -1055,7 +1055,7 @@ namespace TelnoTia.ESig
             //署名ファイルチェック
             if (signatureFile == null)
             {
-                errCode = 1879052296;
+                errCode = MCESigException.SIG_E_NO_SIGXML_FILE;
                 MCESigTrace.error(m_className, methodName, 1, String.Format("<Error Code = {0}>", errCode.ToString()));
                 return null;
             }
@@ -1074,31 +1074,31 @@ namespace TelnoTia.ESig
             }
             catch (ArgumentException e)
             {
-                errCode = 1879052296;
+                errCode = MCESigException.SIG_E_NO_SIGXML_FILE;
                 MCESigTrace.error(m_className, methodName, 2, String.Format("<Error Code = {0}>ArgumentException:{1}", errCode.ToString(), e.Message));
                 return null;
             }
             catch (SecurityException e)
             {
-                errCode = 1879052297;
+                errCode = MCESigException.SIG_E_NO_ACCESS_SIGXML_FILE;
                 MCESigTrace.error(m_className, methodName, 3, String.Format("<Error Code = {0}>SecurityException:{1}", errCode.ToString(), e.Message));
                 return null;
             }
             catch (FileNotFoundException e)
             {
-                errCode = 1879052298;
+                errCode = MCESigException.SIG_E_SIGXML_FILE_NON_EXIST;
                 MCESigTrace.error(m_className, methodName, 4, String.Format("<Error Code = {0}>FileNotFoundException:{1}", errCode.ToString(), e.Message));
                 return null;
             }
             catch (DirectoryNotFoundException e)
             {
-                errCode = 1879052296;
+                errCode = MCESigException.SIG_E_NO_SIGXML_FILE;
                 MCESigTrace.error(m_className, methodName, 5, String.Format("<Error Code = {0}>DirectoryNotFoundException:{1}", errCode.ToString(), e.Message));
                 return null;
             }
             catch (PathTooLongException e)
             {
-                errCode = 1879052311;
+                errCode = MCESigException.SIG_E_PATH_LONG_SIGXML_FILE;
                 MCESigTrace.error(m_className, methodName, 6, String.Format("<Error Code = {0}>PathTooLongException:{1}", errCode.ToString(), e.Message));
                 return null;
             }
@@ -1169,7 +1169,7 @@ namespace TelnoTia.ESig
             }
             catch (Exception e)
             {
-                errCode = 1879048193;
+                errCode = MCESigException.SIG_OTHER;
                 MCESigTrace.error(m_className, methodName, 11, String.Format("<Error Code = {0}>Exception:{1}", errCode.ToString(), e.Message));
                 return null;
             }
@@ -1204,7 +1204,7 @@ namespace TelnoTia.ESig
                     res = VerifySignatureValue(signedXmlHelper, orderNum, out errCode, out retCert);
                     if (res == false)
                     {
-                        if (errCode == 1879052300)
+                        if (errCode == MCESigException.SIG_E_SIR_VERIFY_SIGNATURE)
                         {
                             MCESigTrace.error(m_className, methodName, 20, String.Format("<Error Code = {0}>", errCode.ToString()));
                             return null;
@@ -1212,7 +1212,7 @@ namespace TelnoTia.ESig
                         }
                         else
                         {
-                            errCode = 1879052301;
+                            errCode = MCESigException.SIG_E_SIR_VERIFY_REFERENCE;
                             MCESigTrace.error(m_className, methodName, 21, String.Format("<Error Code = {0}>", errCode.ToString()));
                             return null;
                         }
@@ -1229,7 +1229,7 @@ namespace TelnoTia.ESig
                 catch (CryptographicException e)
                 {
                     // 例外情報を保持しておく
-                    errCode = 1879052300;
+                    errCode = MCESigException.SIG_E_SIR_VERIFY_SIGNATURE;
                     exceptionMessage = e.Message;
                     res = false;
                 }
@@ -1241,17 +1241,17 @@ namespace TelnoTia.ESig
                 }
             }
             // After every key has failed, a cryptographic exception is reported with its message;
-            // any other failure becomes 1879052301.
+            // any other failure becomes MCESigException.SIG_E_SIR_VERIFY_REFERENCE.
             if (res == false)
             {// false=失敗
-                if (errCode == 1879052300)
+                if (errCode == MCESigException.SIG_E_SIR_VERIFY_SIGNATURE)
                 {
                     MCESigTrace.error(m_className, methodName, 13, String.Format("<Error Code = {0}>CryptographicException:{1}", errCode.ToString(), exceptionMessage));
                     return null;
                 }
                 else
                 {
-                    errCode = 1879052301;
+                    errCode = MCESigException.SIG_E_SIR_VERIFY_REFERENCE;
                     MCESigTrace.error(m_className, methodName, 14, String.Format("<Error Code = {0}>", errCode.ToString()));
                     return null;
                 }
@@ -1269,7 +1269,7 @@ namespace TelnoTia.ESig
             }
             catch (XmlException e)
             {
-                errCode = 1879052299;
+                errCode = MCESigException.SIG_E_DIGITAL_SIG_SYNTAX;
                 MCESigTrace.error(m_className, methodName, 15, String.Format("<Error Code = {0}>XmlException:{1}", errCode.ToString(), e.Message));
                 return null;
             }

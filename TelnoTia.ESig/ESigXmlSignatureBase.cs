@@ -160,7 +160,7 @@ namespace TelnoTia.ESig
                         dataToVerify = new byte[hashedStream.Length];
                         hashedStream.Read(dataToVerify, 0, dataToVerify.Length);
                     } else {
-                        errCode = 1879052320L;
+                        errCode = MCESigException.SIG_E_NO_TRANSFORM_MS_OR_ORA;
                         MCESigTrace.error(trace_classname, classname, 5, "<Error Code = " + errCode + ">");
                         return false;
                     }
@@ -201,7 +201,7 @@ namespace TelnoTia.ESig
                                 hash = new SHA512Managed();
                                 hashAlgorithm = HASH_SHA512;
                             }else {
-                                errCode = 1879052333L;
+                                errCode = MCESigException.SIG_E_SIGNATURE;
                                 string msg = "Signature Algorithm is not correct.";
                                 MCESigTrace.error(trace_classname, classname, 13, "<Error Code = " + errCode.ToString() + ">");
                                 MCESigTrace.error(trace_classname, classname, 13, msg);
@@ -215,14 +215,14 @@ namespace TelnoTia.ESig
                             result = verifier.VerifySignature(hashValue,signatureValue);
 
                             if (result == false) {
-                                errCode = 1879052300L;
+                                errCode = MCESigException.SIG_E_SIR_VERIFY_SIGNATURE;
                                 string msg = "Signature element is not correct.";
                                 MCESigTrace.error(trace_classname, classname, 7, "<Error Code = " + errCode.ToString() + ">");
                                 MCESigTrace.error(trace_classname, classname, 7, msg);
                                 continue;
                             }
                         } catch (CryptographicException exp) {
-                            errCode = 1879052300L;
+                            errCode = MCESigException.SIG_E_SIR_VERIFY_SIGNATURE;
                             String msg = exp.Message;
                             MCESigTrace.error(trace_classname, classname, 8, "<Error Code = " + errCode.ToString() + ">");
                             MCESigTrace.error(trace_classname, classname, 8, msg);
@@ -269,7 +269,7 @@ namespace TelnoTia.ESig
                     return false;
                 }
             } catch(Exception ex) {
-                errCode = 1879048193L;
+                errCode = MCESigException.SIG_OTHER;
                 string msg = ex.Message;
                 MCESigTrace.error(trace_classname, classname, 12, "<Error Code = " + errCode.ToString() + ">");
                 MCESigTrace.error(trace_classname, classname, 12, ex.Message);
@@ -413,7 +413,7 @@ namespace TelnoTia.ESig
                                 try {
                                     tempUri = new Uri(targetURI);
                                 } catch (Exception aex) {
-                                    errCode = 1879052293L;
+                                    errCode = MCESigException.SIG_E_URI_FORMAT_FAIL;
                                     MCESigTrace.error(trace_classname, classname, 0, "<Error Code = " + errCode.ToString() + ">");
                                     MCESigTrace.error(trace_classname, classname, 0, aex.Message);
                                     return false;
@@ -472,13 +472,13 @@ namespace TelnoTia.ESig
                         } else if (digestMethod.Equals(URI_DIGEST_ALGORITHM_SHA512)) {
                             hashAlgo = new SHA512Managed();
                         } else {
-                            errCode = 1879052332L;
+                            errCode = MCESigException.SIG_E_DIGEST;
                             MCESigTrace.error(trace_classname, classname, 0, "<Error Code = " + errCode.ToString() + ">");
                             return false;
                         }
                         byte[] hashValue = hashAlgo.ComputeHash(data,0,data.Length);
                         if (hashValue == null || hashValue.Length == 0) {
-                            errCode = 1879052301L;
+                            errCode = MCESigException.SIG_E_SIR_VERIFY_REFERENCE;
                             MCESigTrace.error(trace_classname, classname, 0, "<Error Code = " + errCode.ToString() + ">");
                             return false;
                         }
@@ -486,7 +486,7 @@ namespace TelnoTia.ESig
                         // カノニカル化した内容のハッシュ値と、ダイジェスト値を比較
                         if (digestValue.Equals(computedDigest)) {
                         } else {
-                            errCode = 1879052301L;
+                            errCode = MCESigException.SIG_E_SIR_VERIFY_REFERENCE;
                             MCESigTrace.error(trace_classname, classname, 0, "<Error Code = " + errCode.ToString() + ">");
                             return false;
                         }
@@ -513,7 +513,7 @@ namespace TelnoTia.ESig
                     contents = (ESigContentData[])contenstList.ToArray(typeof(ESigContentData));
                 }
             } catch (Exception ex) {
-                errCode = 1879048193L;
+                errCode = MCESigException.SIG_OTHER;
                 string msg = ex.Message;
                 MCESigTrace.error(trace_classname, classname, 0, "<Error Code = " + errCode.ToString() + ">");
                 MCESigTrace.error(trace_classname, classname, 0, ex.Message);
@@ -546,7 +546,7 @@ namespace TelnoTia.ESig
                     //データを返した応答要求を取得
                     webRes = webReq.GetResponse();
                     if (webRes == null) {
-                        errCode = 1879052293L;
+                        errCode = MCESigException.SIG_E_URI_FORMAT_FAIL;
                         MCESigTrace.error(trace_classname, classname, 0, "<Error Code = " + errCode.ToString() + ">");
                         return null;
                     }
@@ -560,7 +560,7 @@ namespace TelnoTia.ESig
 
                 }
             } catch (Exception ex) {
-                errCode = 1879052293L;
+                errCode = MCESigException.SIG_E_URI_FORMAT_FAIL;
                 MCESigTrace.error(trace_classname, classname, 0, "<Error Code = " + errCode.ToString() + ">");
                 MCESigTrace.error(trace_classname, classname, 0, ex.Message);
                 return null;
@@ -690,7 +690,7 @@ namespace TelnoTia.ESig
                             stream.Read(retBuf, 0, retBuf.Length);
                             stream.Close();
                         } else {
-                            errCode = 1879052320L;
+                            errCode = MCESigException.SIG_E_NO_TRANSFORM_MS_OR_ORA;
                             MCESigTrace.error(trace_classname, classname, 1, "<Error Code = " + errCode.ToString() + ">");
                             return null;
                         }
@@ -749,7 +749,7 @@ namespace TelnoTia.ESig
                     }
                 }
             } catch (Exception aex) {
-                errCode = 1879048193L;
+                errCode = MCESigException.SIG_OTHER;
                 MCESigTrace.error(trace_classname, classname, 1, "<Error Code = " + errCode.ToString() + ">" +
                         "Exception:" + aex.Message);
                 return null;

@@ -276,7 +276,7 @@ namespace TelnoTia.ESig
                     }
                     else
                     {
-                        errCode = 1879052328L;
+                        errCode = MCESigException.SIG_E_ALGM_ID;
                         MCESigTrace.error(m_className, strMethodName, 6,
                             "<Error Code = " + errCode.ToString() + ">");
                         return null;

@@ -649,7 +649,7 @@ namespace TelnoTia.ESig
                     break;
 
                 default:
-                    long errorCode = 0x7000102C;
+                    long errorCode = MCESigException.SIG_E_DIGEST;
                     string errorMessage = ESigErrorManager.GetMessage(errorCode);
                     MCESigTrace.error(m_className, methodName, 2, errorMessage);
                     throw new ESigException(errorCode , errorMessage, 2);
@@ -676,7 +676,7 @@ namespace TelnoTia.ESig
                     break;
 
                 default:
-                    long errorCode = 0x7000102D;
+                    long errorCode = MCESigException.SIG_E_SIGNATURE;
                     string errorMessage = ESigErrorManager.GetMessage(errorCode);
                     MCESigTrace.error(m_className, methodName, 4, errorMessage);
                     throw new ESigException(errorCode , errorMessage, 4);
@@ -814,7 +814,7 @@ namespace TelnoTia.ESig
                     break;
 
                 default:
-                    long errorCode = 0x7000102C;
+                    long errorCode = MCESigException.SIG_E_DIGEST;
                     string errorMessage = ESigErrorManager.GetMessage(errorCode);
                     MCESigTrace.error(m_className, methodName, 4, errorMessage);
                     throw new ESigException(errorCode , errorMessage, 4);
@@ -839,7 +839,7 @@ namespace TelnoTia.ESig
                     break;
 
                 default:
-                    long errorCode = 0x7000102D;
+                    long errorCode = MCESigException.SIG_E_SIGNATURE;
                     string errorMessage = ESigErrorManager.GetMessage(errorCode);
                     MCESigTrace.error(m_className, methodName, 5, errorMessage);
                     throw new ESigException(errorCode , errorMessage, 5);
@@ -959,7 +959,7 @@ namespace TelnoTia.ESig
                 // These two codes are raised as ESigVerifyException, so callers can tell a failed
                 // signature check apart from an operational error. Every other code is a plain
                 // ESigException.
-                if ( (errCode == 0x7000100C) || (errCode == 0x7000100D) )
+                if ( (errCode == MCESigException.SIG_E_SIR_VERIFY_SIGNATURE) || (errCode == MCESigException.SIG_E_SIR_VERIFY_REFERENCE) )
                 {
                     string errorMessage = ESigErrorManager.GetMessage(errCode);
                     MCESigTrace.error(m_className, methodName, 3, errorMessage);
@@ -1098,7 +1098,7 @@ namespace TelnoTia.ESig
 
             if (errCode != 0)
             {
-                if ((errCode == 0x7000100C) || (errCode == 0x7000100D))
+                if ((errCode == MCESigException.SIG_E_SIR_VERIFY_SIGNATURE) || (errCode == MCESigException.SIG_E_SIR_VERIFY_REFERENCE))
                 {
                     errorMessage = ESigErrorManager.GetMessage(errCode);
                     MCESigTrace.error(m_className, methodName, 3, errorMessage);
@@ -1559,7 +1559,7 @@ namespace TelnoTia.ESig
                         intAlgorithm = 6;
                         break;
                     default:
-                        long errorCode = 0x7000102D;
+                        long errorCode = MCESigException.SIG_E_SIGNATURE;
                         string errorMessage = ESigErrorManager.GetMessage(errorCode);
                         ESigException e = new ESigException(errorCode, errorMessage, 11);
                         MCESigTrace.error(m_className, methodName, 11, errorMessage);
@@ -1758,7 +1758,7 @@ namespace TelnoTia.ESig
 
                 // These three native codes are raised as ESigVerifyException, marking a failed
                 // signature check. All other native errors are plain ESigException.
-                if ((errCode == 0x40020001) || (errCode == 0x40020002) || (errCode == 0x40020006))
+                if ((errCode == eSignature.Exception.ErrorCode.E_PKCS7_SIGNATURE) || (errCode == eSignature.Exception.ErrorCode.E_PKCS7_SIGNER) || (errCode == 0x40020006))
                 {
                     MCESigTrace.error(m_className, methodName, 5, detailMessage);
                     throw new ESigVerifyException(errCode, errMsg, 5);
@@ -2375,7 +2375,7 @@ namespace TelnoTia.ESig
                     mcRet = 5;
                     break;
                 default:
-                    long errorCode = 0x7000102C;
+                    long errorCode = MCESigException.SIG_E_DIGEST;
                     string errorMessage = ESigErrorManager.GetMessage(errorCode);
                     ESigException e = new ESigException(errorCode, errorMessage, 5);
                     MCESigTrace.error(m_className, methodName, 5, errorMessage);
@@ -2850,7 +2850,7 @@ namespace TelnoTia.ESig
             // nothing to ask for a native error.
             if (eSigX == null)
             {
-                errCode = 0x70000001;
+                errCode = MCESigException.SIG_OTHER;
                 errMsg = ESigErrorManager.GetMessage(errCode);
             }
             else
