@@ -227,7 +227,6 @@ namespace TelnoTia.ESig
 					csp.ProviderType = ESigXmlSignatureBase.PROV_RSA_AES;
 					pretKey  = new RSACryptoServiceProvider( csp );
 				} catch( CryptographicException e )	{
-					string asd = e.Message;
 					MCESigTrace.error(m_className,mName,1,"<Error Code = " + (1879052307).ToString() + ">CryptographicException:"+ e.Message );	// パフォーマンス測定時に設定
 					// A CryptographicException yields null rather than a throw, so callers must
 					// check the result.
@@ -242,7 +241,6 @@ namespace TelnoTia.ESig
 				try	{
 					pretKey  = new DSACryptoServiceProvider( csp );
 				} catch( Exception e )	{
-					string asd = e.Message;
 					MCESigTrace.error(m_className,mName,2,"<Error Code = " + (1879052307).ToString() + ">Exception:"+ e.Message );	// パフォーマンス測定時に設定
 					return null;
 				}

@@ -61,8 +61,7 @@ namespace TelnoTia.ESig
 			// Zero gives a single 0x00 byte rather than an empty array, because the loop below
 			// would add no bytes.
 			if( dwInput == 0){
-				byte[] num = new byte[1];
-				return num;
+				return new byte[1];
 			}
 
 			temp = dwInput;

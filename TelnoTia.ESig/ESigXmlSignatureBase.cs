@@ -241,7 +241,6 @@ namespace TelnoTia.ESig
                                 x509 = signedXml.GetCertificateDataByKey(key);
                             } catch (ESigSignException ex) {
                                 errCode = ex.MessageCode;
-                                String msg = ex.Message;
                                 MCESigTrace.error(trace_classname, classname, 9, "<Error Code = " + errCode.ToString() + ">");
                                 continue;
                             }
@@ -270,7 +269,6 @@ namespace TelnoTia.ESig
                 }
             } catch(Exception ex) {
                 errCode = MCESigException.SIG_OTHER;
-                string msg = ex.Message;
                 MCESigTrace.error(trace_classname, classname, 12, "<Error Code = " + errCode.ToString() + ">");
                 MCESigTrace.error(trace_classname, classname, 12, ex.Message);
                 MCESigTrace.error(trace_classname, classname, 12, ex.StackTrace);
@@ -514,7 +512,6 @@ namespace TelnoTia.ESig
                 }
             } catch (Exception ex) {
                 errCode = MCESigException.SIG_OTHER;
-                string msg = ex.Message;
                 MCESigTrace.error(trace_classname, classname, 0, "<Error Code = " + errCode.ToString() + ">");
                 MCESigTrace.error(trace_classname, classname, 0, ex.Message);
                 MCESigTrace.error(trace_classname, classname, 0, ex.StackTrace);
@@ -637,15 +634,11 @@ namespace TelnoTia.ESig
 
             MCESigTrace.trace(trace_classname, classname, 0, "enter");
             byte[] data = null;
-            Stream stream = null;
             try {
                 string xml = node.OuterXml;
 				byte[] bxml = System.Text.Encoding.UTF8.GetBytes(xml);
                 data = TransformXMLData(transformChain, bxml, out errCode);
             } finally {
-                if (stream!=null) {
-                    stream.Close();
-                }
                 MCESigTrace.trace(trace_classname, classname, 0, "enter");
             }
             return data;
@@ -685,7 +678,6 @@ namespace TelnoTia.ESig
                         // C14N
                         else if (transform.GetType() == typeof(XmlDsigC14NTransform)) {
                             stream = TransformXMLData(transform, stream, out errCode);
-                            retBuf = null;
                             retBuf = new byte[stream.Length];
                             stream.Read(retBuf, 0, retBuf.Length);
                             stream.Close();

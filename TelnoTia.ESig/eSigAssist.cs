@@ -534,8 +534,6 @@ namespace TelnoTia.ESig
                 throw new ESigException(errCode, errMsg, 1);
             }
 
-            eSiglib.MCESignatureX eSigX = cInfo.eSigX;
-
             // The enter trace is written only after Init. An Init failure is traced as an error
             // with no matching enter line.
             MCESigTrace.trace(m_className, methodName, 0, "enter");
@@ -1070,8 +1068,6 @@ namespace TelnoTia.ESig
                 MCESigTrace.error(m_className, methodName, 1, "Error occures in Init method.");
                 throw new ESigException(errCode, errMsg, 1);
             }
-
-            eSiglib.MCESignatureX eSigX = cInfo.eSigX;
 
             // ESigXmlInfoData object clear
             cXmlSignInfo = null;
