@@ -30,8 +30,8 @@ namespace TelnoTia.ESig
         private static string m_className = "ESigCert";
         private bool m_JPKIFlg = false;
 
-        internal ESigCert(byte[] date)
-            : base(date)
+        internal ESigCert(byte[] data)
+            : base(data)
         {
             string funcName = "ESigCert";
             MCESigTrace.trace(m_className, funcName, 0, "");

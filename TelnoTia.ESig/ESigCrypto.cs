@@ -16,14 +16,14 @@ namespace TelnoTia.ESig
 
         public MCESigKey GenKey(MCESignatureX mcESigX, int algorithm, int length, byte[] keydata, out long errCode)
         {
-            string setBase = "GenKey";
-            MCESigTrace.trace(m_className, setBase, 0, "enter");
+            string methodName = "GenKey";
+            MCESigTrace.trace(m_className, methodName, 0, "enter");
             // A null session logs an error, sets errCode to 0x70000001 and returns null; the
             // "exit" trace is skipped on this path.
             if (mcESigX == null)
             {
                 errCode = 0x70000001L;
-                MCESigTrace.error(m_className, setBase, 1, "<" + "Error Code = " + errCode.ToString() + "> MCESignatureX parameter is null.");
+                MCESigTrace.error(m_className, methodName, 1, "<" + "Error Code = " + errCode.ToString() + "> MCESignatureX parameter is null.");
                 return null;
             }
 
@@ -43,35 +43,35 @@ namespace TelnoTia.ESig
                 }
             }
             mcESigKey = mcESigX.genKey(algorithm, length, mcESigKeyData);
-            MCESigTrace.trace(m_className, setBase, 0, "exit");
+            MCESigTrace.trace(m_className, methodName, 0, "exit");
             return mcESigKey;
         }
 
         public MCESigKeyPair GenKeyPair(MCESignatureX mcESigX, int algorithm, int length, out long errCode)
         {
-            string setBase = "GenKeyPair";
-            MCESigTrace.trace(m_className, setBase, 0, "enter");
+            string methodName = "GenKeyPair";
+            MCESigTrace.trace(m_className, methodName, 0, "enter");
             if (mcESigX == null)
             {
                 errCode = 0x70000001L;
-                MCESigTrace.error(m_className, setBase, 1, "<" + "Error Code = " + errCode.ToString() + "> MCESignatureX parameter is null.");
+                MCESigTrace.error(m_className, methodName, 1, "<" + "Error Code = " + errCode.ToString() + "> MCESignatureX parameter is null.");
                 return null;
             }
 
             errCode = 0L;
             MCESigKeyPair mcESigKeyPair = mcESigX.genKeyPair(algorithm, length);
-            MCESigTrace.trace(m_className, setBase, 0, "exit");
+            MCESigTrace.trace(m_className, methodName, 0, "exit");
             return mcESigKeyPair;
         }
 
         public MCESigData Encrypt(MCESignatureX mcESigX, MCESigKey mcESigKey, byte[] data, out long errCode) 
         {
-            string setBase = "Encrypt";
-            MCESigTrace.trace(m_className, setBase, 0, "enter");
+            string methodName = "Encrypt";
+            MCESigTrace.trace(m_className, methodName, 0, "enter");
             if (mcESigX == null)
             {
                 errCode = 0x70000001L;
-                MCESigTrace.error(m_className, setBase, 1, "<" + "Error Code = " + errCode.ToString() + "> MCESignatureX parameter is null.");
+                MCESigTrace.error(m_className, methodName, 1, "<" + "Error Code = " + errCode.ToString() + "> MCESignatureX parameter is null.");
                 return null;
             }
 
@@ -84,18 +84,18 @@ namespace TelnoTia.ESig
                 mcESigData.setData(data, data.Length);
             }
             MCESigData mcESigDataRet = mcESigX.encrypt(mcESigKey, mcESigData);
-            MCESigTrace.trace(m_className, setBase, 0, "exit");
+            MCESigTrace.trace(m_className, methodName, 0, "exit");
             return mcESigDataRet;
         }
 
         public MCESigData Decrypt(MCESignatureX mcESigX, MCESigKey mcESigKey, byte[] data, out long errCode)
         {
-            string setBase = "Decrypt";
-            MCESigTrace.trace(m_className, setBase, 0, "enter");
+            string methodName = "Decrypt";
+            MCESigTrace.trace(m_className, methodName, 0, "enter");
             if (mcESigX == null)
             {
                 errCode = 0x70000001L;
-                MCESigTrace.error(m_className, setBase, 1, "<" + "Error Code = " + errCode.ToString() + "> MCESignatureX parameter is null.");
+                MCESigTrace.error(m_className, methodName, 1, "<" + "Error Code = " + errCode.ToString() + "> MCESignatureX parameter is null.");
                 return null;
             }
 
@@ -107,18 +107,18 @@ namespace TelnoTia.ESig
                 mcESigData.setData(data, data.Length);
             }
             MCESigData mcESigDataRet = mcESigX.decrypt(mcESigKey, mcESigData);
-            MCESigTrace.trace(m_className, setBase, 0, "exit");
+            MCESigTrace.trace(m_className, methodName, 0, "exit");
             return mcESigDataRet;
         }
 
         public MCESigData Digest(MCESignatureX mcESigX, int algorithm, byte[] data, out long errCode)
         {
-            string setBase = "Digest";
-            MCESigTrace.trace(m_className, setBase, 0, "enter");
+            string methodName = "Digest";
+            MCESigTrace.trace(m_className, methodName, 0, "enter");
             if (mcESigX == null)
             {
                 errCode = 0x70000001L;
-                MCESigTrace.error(m_className, setBase, 1, "<" + "Error Code = " + errCode.ToString() + "> MCESignatureX parameter is null.");
+                MCESigTrace.error(m_className, methodName, 1, "<" + "Error Code = " + errCode.ToString() + "> MCESignatureX parameter is null.");
                 return null;
             }
 
@@ -130,7 +130,7 @@ namespace TelnoTia.ESig
                 mcESigData.setData(data, data.Length);
             }
             MCESigData mcESigDataRet = mcESigX.digest(algorithm, mcESigData);
-            MCESigTrace.trace(m_className, setBase, 0, "exit");
+            MCESigTrace.trace(m_className, methodName, 0, "exit");
             return mcESigDataRet;
         }
     }

@@ -477,10 +477,10 @@ namespace TelnoTia.ESig
 				certBlob.setData( cert.GetRawCertData(), cert.GetRawCertData().Length );
 
 				MCESigData			publicKey		   = null;
-				IntPtr				ptrBoolean		   = System.IntPtr.Zero;
+				IntPtr				isDsa		   = System.IntPtr.Zero;
 
 				//公開鍵BLOBを取り出す
-				int ret = getKey.publicKeyBlobFromCertificateRawData( certBlob, ref publicKey, ref ptrBoolean );
+				int ret = getKey.publicKeyBlobFromCertificateRawData( certBlob, ref publicKey, ref isDsa );
 				// A zero result means failure. The status value then separates a reported error
 				// from an unexplained failure.
 				if( ret == 0 ) {
@@ -499,8 +499,8 @@ namespace TelnoTia.ESig
 				}
 
 				// 公開鍵BLOBを展開する
-				IntPtr			adwAlgIdE		   = IntPtr.Zero;
-				MCESigData		bsZKE			   = null;
+				IntPtr			exponent		   = IntPtr.Zero;
+				MCESigData		modulus			   = null;
 				MCESigData		bsP				   = null;
 				MCESigData		bsQ				   = null;
 				MCESigData		bsG				   = null;
@@ -513,13 +513,13 @@ namespace TelnoTia.ESig
 				int num = 0;
 				// A flag value of 1 from the blob extraction selects the DSA import and layout;
 				// any other value is treated as RSA.
-				if (ptrBoolean.ToInt32() == 1){
+				if (isDsa.ToInt32() == 1){
 					num = getKey.importPublicKeyBlob( publicKey, ref bsP, ref bsQ, ref bsG, ref bsY, ref bsJ, ref bsSeed, ref ptrAlgorithm );
 				}
 				else{
-					// For RSA, the exponent comes back as an integer in adwAlgIdE and the modulus
-					// comes back in bsZKE.
-					num = getKey.importPublicKeyBlob( publicKey, ref adwAlgIdE, ref bsZKE );
+					// For RSA, the exponent comes back as a pointer-sized integer and the modulus
+					// comes back as a data object.
+					num = getKey.importPublicKeyBlob( publicKey, ref exponent, ref modulus );
 				}
 
 				if( num == 0 ) {
@@ -537,7 +537,7 @@ namespace TelnoTia.ESig
 					}
 				}
 
-				if (ptrBoolean.ToInt32() == 1){
+				if (isDsa.ToInt32() == 1){
 
 					DSACryptoServiceProvider dsa = null;
 					try	{
@@ -595,11 +595,11 @@ namespace TelnoTia.ESig
 					// The exponent arrives as a pointer-sized integer. ToInt32 throws
 					// OverflowException on 64-bit if the value does not fit, and the cast to uint
 					// keeps the bit pattern.
-					uint bsZKEInt = (uint)adwAlgIdE.ToInt32();
-					rsaKeyInfo.Exponent = ConvertIntToByteArray( bsZKEInt );
-					byte[] data1 = new byte[bsZKE.getSize()];
-					bsZKE.getData( data1 );
-					rsaKeyInfo.Modulus = data1;
+					uint exponentValue = (uint)exponent.ToInt32();
+					rsaKeyInfo.Exponent = ConvertIntToByteArray( exponentValue );
+					byte[] modulusBytes = new byte[modulus.getSize()];
+					modulus.getData( modulusBytes );
+					rsaKeyInfo.Modulus = modulusBytes;
 
 					//展開した公開鍵BLOBの読み込み
 					try {

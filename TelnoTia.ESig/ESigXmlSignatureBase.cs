@@ -105,9 +105,9 @@ namespace TelnoTia.ESig
          */
         protected bool VerifySignatureValue(ESigSignedXml signedXml, int orderNum, out long errCode, out ESigCertData cert)
         {
-            string classname = "VerifySignatureValue";
+            string methodName = "VerifySignatureValue";
             
-            MCESigTrace.trace(trace_classname, classname, 0, "enter");
+            MCESigTrace.trace(trace_classname, methodName, 0, "enter");
             errCode = 0;
             bool result = false;
             cert = null;
@@ -118,7 +118,7 @@ namespace TelnoTia.ESig
                 if (canonicalizedXml == null || canonicalizedXml.Length == 0) {
                     // 検証対象のバイト配列が空のため、例外
                     errCode = 1879052331L;
-                    MCESigTrace.error(trace_classname, classname, 1, "<Error Code = " + errCode + ">");
+                    MCESigTrace.error(trace_classname, methodName, 1, "<Error Code = " + errCode + ">");
                     return false;
                 }
 
@@ -128,17 +128,17 @@ namespace TelnoTia.ESig
                 byte[] signatureValue = signedXml.SignatureValue;
                 if (signatureValue == null || signatureValue.Length == 0) {
                     errCode = 1879052331L;
-                    MCESigTrace.error(trace_classname, classname, 2, "<Error Code = " + errCode + ">");
+                    MCESigTrace.error(trace_classname, methodName, 2, "<Error Code = " + errCode + ">");
                     return false;
                 }
                 // 署名値取得
                 string signatureMethod = signedXml.SignatureMethod;
                 if (signatureMethod == null || signatureMethod.Length == 0) {
                     errCode = 1879052331L;
-                    MCESigTrace.error(trace_classname, classname, 3, "<Error Code = " + errCode + ">");
+                    MCESigTrace.error(trace_classname, methodName, 3, "<Error Code = " + errCode + ">");
                     return false;
                 }
-                MCESigTrace.trace(trace_classname, classname, 0, "署名アルゴリズム : " + signatureMethod);
+                MCESigTrace.trace(trace_classname, methodName, 0, "署名アルゴリズム : " + signatureMethod);
                 
                 // XMLの正規化
                 byte[] dataToVerify = null;
@@ -146,13 +146,13 @@ namespace TelnoTia.ESig
                 if (canonicalMethod == null || canonicalMethod.Length == 0) {
                     ms.Read(dataToVerify, 0, dataToVerify.Length);
                 } else {
-                    MCESigTrace.trace(trace_classname, classname, 0, "正規化アルゴリズム : " + canonicalMethod);
+                    MCESigTrace.trace(trace_classname, methodName, 0, "正規化アルゴリズム : " + canonicalMethod);
                     // C14N正規化
                     if (canonicalMethod.Equals(URI_CANONICAL_TRANSFORM)) {
                         Transform canonicalizationObject = signedXml.SignedInfo.CanonicalizationMethodObject;
                         if( canonicalizationObject == null ) {
                             errCode = 1879052331L;
-                            MCESigTrace.error(trace_classname, classname, 4, "<Error Code = " + errCode + ">");
+                            MCESigTrace.error(trace_classname, methodName, 4, "<Error Code = " + errCode + ">");
                             return false;
                         }
                         canonicalizationObject.LoadInput(ms);
@@ -161,7 +161,7 @@ namespace TelnoTia.ESig
                         hashedStream.Read(dataToVerify, 0, dataToVerify.Length);
                     } else {
                         errCode = MCESigException.SIG_E_NO_TRANSFORM_MS_OR_ORA;
-                        MCESigTrace.error(trace_classname, classname, 5, "<Error Code = " + errCode + ">");
+                        MCESigTrace.error(trace_classname, methodName, 5, "<Error Code = " + errCode + ">");
                         return false;
                     }
                 }
@@ -176,9 +176,9 @@ namespace TelnoTia.ESig
                     } catch(ESigSignException exp) {
                         errCode = exp.MessageCode;
                         String msg = exp.Message;
-                        MCESigTrace.error(trace_classname, classname, 6, "<Error Code = " + errCode.ToString() + ">");
-                        MCESigTrace.error(trace_classname, classname, 6, msg);
-                        MCESigTrace.error(trace_classname, classname, 6, exp.StackTrace);
+                        MCESigTrace.error(trace_classname, methodName, 6, "<Error Code = " + errCode.ToString() + ">");
+                        MCESigTrace.error(trace_classname, methodName, 6, msg);
+                        MCESigTrace.error(trace_classname, methodName, 6, exp.StackTrace);
                         return false;
                     }
                     // 各公開鍵で検証処理を実行するためのループ
@@ -203,8 +203,8 @@ namespace TelnoTia.ESig
                             }else {
                                 errCode = MCESigException.SIG_E_SIGNATURE;
                                 string msg = "Signature Algorithm is not correct.";
-                                MCESigTrace.error(trace_classname, classname, 13, "<Error Code = " + errCode.ToString() + ">");
-                                MCESigTrace.error(trace_classname, classname, 13, msg);
+                                MCESigTrace.error(trace_classname, methodName, 13, "<Error Code = " + errCode.ToString() + ">");
+                                MCESigTrace.error(trace_classname, methodName, 13, msg);
                                 continue;
                             }
 
@@ -217,16 +217,16 @@ namespace TelnoTia.ESig
                             if (result == false) {
                                 errCode = MCESigException.SIG_E_SIR_VERIFY_SIGNATURE;
                                 string msg = "Signature element is not correct.";
-                                MCESigTrace.error(trace_classname, classname, 7, "<Error Code = " + errCode.ToString() + ">");
-                                MCESigTrace.error(trace_classname, classname, 7, msg);
+                                MCESigTrace.error(trace_classname, methodName, 7, "<Error Code = " + errCode.ToString() + ">");
+                                MCESigTrace.error(trace_classname, methodName, 7, msg);
                                 continue;
                             }
                         } catch (CryptographicException exp) {
                             errCode = MCESigException.SIG_E_SIR_VERIFY_SIGNATURE;
                             String msg = exp.Message;
-                            MCESigTrace.error(trace_classname, classname, 8, "<Error Code = " + errCode.ToString() + ">");
-                            MCESigTrace.error(trace_classname, classname, 8, msg);
-                            MCESigTrace.error(trace_classname, classname, 8, exp.StackTrace);
+                            MCESigTrace.error(trace_classname, methodName, 8, "<Error Code = " + errCode.ToString() + ">");
+                            MCESigTrace.error(trace_classname, methodName, 8, msg);
+                            MCESigTrace.error(trace_classname, methodName, 8, exp.StackTrace);
                             continue;
                         }
 
@@ -235,20 +235,20 @@ namespace TelnoTia.ESig
                         if (result == true) {
                             errCode = 0;
                             result = false;
-                            MCESigTrace.trace(trace_classname, classname, 0, "Get Signature Data Information (Certificate).");
+                            MCESigTrace.trace(trace_classname, methodName, 0, "Get Signature Data Information (Certificate).");
                             X509Certificate x509 = null;
                             try {
                                 x509 = signedXml.GetCertificateDataByKey(key);
                             } catch (ESigSignException ex) {
                                 errCode = ex.MessageCode;
-                                MCESigTrace.error(trace_classname, classname, 9, "<Error Code = " + errCode.ToString() + ">");
+                                MCESigTrace.error(trace_classname, methodName, 9, "<Error Code = " + errCode.ToString() + ">");
                                 continue;
                             }
                             if (x509 == null) {
                                 errCode = 1879052313L;
                                 string msg = "Certificate data acquisition failed.";
-                                MCESigTrace.error(trace_classname, classname, 10, "<Error Code = " + errCode.ToString() + ">");
-                                MCESigTrace.error(trace_classname, classname, 10, msg);
+                                MCESigTrace.error(trace_classname, methodName, 10, "<Error Code = " + errCode.ToString() + ">");
+                                MCESigTrace.error(trace_classname, methodName, 10, msg);
                                 continue;
                             }
                             MCESigCert cert0 = new MCESigCert();
@@ -264,17 +264,17 @@ namespace TelnoTia.ESig
                     }
                 } else {
                     errCode = 1879052319L;
-                    MCESigTrace.error(trace_classname, classname, 11, "<Error Code = " + errCode.ToString() + ">");
+                    MCESigTrace.error(trace_classname, methodName, 11, "<Error Code = " + errCode.ToString() + ">");
                     return false;
                 }
             } catch(Exception ex) {
                 errCode = MCESigException.SIG_OTHER;
-                MCESigTrace.error(trace_classname, classname, 12, "<Error Code = " + errCode.ToString() + ">");
-                MCESigTrace.error(trace_classname, classname, 12, ex.Message);
-                MCESigTrace.error(trace_classname, classname, 12, ex.StackTrace);
+                MCESigTrace.error(trace_classname, methodName, 12, "<Error Code = " + errCode.ToString() + ">");
+                MCESigTrace.error(trace_classname, methodName, 12, ex.Message);
+                MCESigTrace.error(trace_classname, methodName, 12, ex.StackTrace);
                 return false;
             } finally {
-                MCESigTrace.trace(trace_classname, classname, 0, "exit");
+                MCESigTrace.trace(trace_classname, methodName, 0, "exit");
             }
             return result;
         }
@@ -292,12 +292,12 @@ namespace TelnoTia.ESig
          */
         protected bool VerifyReference(XmlDocument doc, ESigSignedXml signedXml, string currentDir, int orderNum, out long errCode, out ESigContentData[] contents)
         {
-            string classname = "VerifyReference";
+            string methodName = "VerifyReference";
 
-            MCESigTrace.trace(trace_classname, classname, 0, "enter");
+            MCESigTrace.trace(trace_classname, methodName, 0, "enter");
             errCode = 0;
             contents = null;
-            ArrayList contenstList = null;
+            ArrayList contentsList = null;
             ESigContentData envelopedContent = null;
             Hashtable referenceDocs = null;
             try {
@@ -305,10 +305,10 @@ namespace TelnoTia.ESig
                 ArrayList referenceNodes = signedXml.SignedInfo.References;
                 if (referenceNodes == null || referenceNodes.Count == 0) {
                     errCode = 1879052327L;
-                    MCESigTrace.error(trace_classname, classname, 0, "<Error Code = " + errCode.ToString() + ">");
+                    MCESigTrace.error(trace_classname, methodName, 0, "<Error Code = " + errCode.ToString() + ">");
                     return false;
                 }
-                contenstList = new ArrayList();
+                contentsList = new ArrayList();
 
                 // 各Referenceの検証
                 foreach (Reference reference in referenceNodes) {
@@ -319,7 +319,7 @@ namespace TelnoTia.ESig
                     }
                     // URIをデコード
                     uri = HttpUtility.UrlDecode(uri);
-                    MCESigTrace.trace(trace_classname, classname, 0, "検証中URI : " + uri);
+                    MCESigTrace.trace(trace_classname, methodName, 0, "検証中URI : " + uri);
                     byte[] data = null;
 
 
@@ -329,15 +329,15 @@ namespace TelnoTia.ESig
                         XmlNode signatureNode = newDocument.GetElementsByTagName(ELEMENT_SIGNATURE_NAME, NAMESPACE_SIGNATURE).Item(orderNum - 1);
                         if (signatureNode == null) {
                             errCode = 1879052309L;
-                            MCESigTrace.error(trace_classname, classname, 0, "<Error Code = " + errCode.ToString() + ">");
+                            MCESigTrace.error(trace_classname, methodName, 0, "<Error Code = " + errCode.ToString() + ">");
                             return false;
                         }
                         try {
                             signatureNode.ParentNode.RemoveChild(signatureNode);
                         } catch (ArgumentException aex) {
                             errCode = 1879052312L;
-                            MCESigTrace.error(trace_classname, classname, 0, "<Error Code = " + errCode.ToString() + ">");
-                            MCESigTrace.error(trace_classname, classname, 0, aex.Message);
+                            MCESigTrace.error(trace_classname, methodName, 0, "<Error Code = " + errCode.ToString() + ">");
+                            MCESigTrace.error(trace_classname, methodName, 0, aex.Message);
                             return false;
                         }
                         TransformChain transformChain = reference.TransformChain;
@@ -347,7 +347,7 @@ namespace TelnoTia.ESig
                         } else {
                             data = TransformXMLData(transformChain, newDocument, out errCode);
                             if (data == null || data.Length == 0) {
-                                MCESigTrace.error(trace_classname, classname, 0, "<Error Code = " + errCode.ToString() + ">");
+                                MCESigTrace.error(trace_classname, methodName, 0, "<Error Code = " + errCode.ToString() + ">");
                                 return false;
                             }
                         }
@@ -367,7 +367,7 @@ namespace TelnoTia.ESig
                         XmlDocument newDocument = (XmlDocument)doc.Clone();
                         XmlNode node = SearchElement(newDocument, id, out errCode);
                         if (node == null || node.NodeType != System.Xml.XmlNodeType.Element) {
-                            MCESigTrace.error(trace_classname, classname, 0, "<Error Code = " + errCode.ToString() + ">");
+                            MCESigTrace.error(trace_classname, methodName, 0, "<Error Code = " + errCode.ToString() + ">");
                             return false;
                         }
                         TransformChain transformChain = reference.TransformChain;
@@ -381,7 +381,7 @@ namespace TelnoTia.ESig
                         if (transformChain != null && transformChain.Count > 0) {
                             data = TransformXMLData(transformChain, node, out errCode);
                             if (data == null || data.Length == 0) {
-                                MCESigTrace.error(trace_classname, classname, 0, "<Error Code = " + errCode.ToString() + ">");
+                                MCESigTrace.error(trace_classname, methodName, 0, "<Error Code = " + errCode.ToString() + ">");
                                 return false;
                             }
                         }
@@ -412,8 +412,8 @@ namespace TelnoTia.ESig
                                     tempUri = new Uri(targetURI);
                                 } catch (Exception aex) {
                                     errCode = MCESigException.SIG_E_URI_FORMAT_FAIL;
-                                    MCESigTrace.error(trace_classname, classname, 0, "<Error Code = " + errCode.ToString() + ">");
-                                    MCESigTrace.error(trace_classname, classname, 0, aex.Message);
+                                    MCESigTrace.error(trace_classname, methodName, 0, "<Error Code = " + errCode.ToString() + ">");
+                                    MCESigTrace.error(trace_classname, methodName, 0, aex.Message);
                                     return false;
                                 }
                             }
@@ -424,8 +424,8 @@ namespace TelnoTia.ESig
                             rawData = GetFile(tempUri, out errCode);
                         } catch (Exception aex) {
                             errCode = 1879052312L;
-                            MCESigTrace.error(trace_classname, classname, 0, "<Error Code = " + errCode.ToString() + ">");
-                            MCESigTrace.error(trace_classname, classname, 0, aex.Message);
+                            MCESigTrace.error(trace_classname, methodName, 0, "<Error Code = " + errCode.ToString() + ">");
+                            MCESigTrace.error(trace_classname, methodName, 0, aex.Message);
                             return false;
                         }
                         TransformChain transformChain = reference.TransformChain;
@@ -434,14 +434,14 @@ namespace TelnoTia.ESig
                         } else {
                             data = TransformXMLData(transformChain, rawData, out errCode);
                             if (data == null || data.Length == 0) {
-                                MCESigTrace.error(trace_classname, classname, 0, "<Error Code = " + errCode.ToString() + ">");
+                                MCESigTrace.error(trace_classname, methodName, 0, "<Error Code = " + errCode.ToString() + ">");
                                 return false;
                             }
                         }
                         ESigContentData detachedContent = new ESigContentData();
                         detachedContent.ContentUri = new string[] { targetURI };
                         detachedContent.Format = ESigContentData.SIGNATURE_FORMAT.DETACHED;
-                        contenstList.Add(detachedContent);
+                        contentsList.Add(detachedContent);
                     }
 
                     string digestMethod = reference.DigestMethod;
@@ -449,7 +449,7 @@ namespace TelnoTia.ESig
                             digestMethod.Equals(URI_DIGEST_ALGORITHM_SHA256) ||
                             digestMethod.Equals(URI_DIGEST_ALGORITHM_SHA384) ||
                             digestMethod.Equals(URI_DIGEST_ALGORITHM_SHA512)) {
-                        MCESigTrace.trace(trace_classname, classname, 0, "ダイジェストアルゴリズム : " + "http://www.w3.org/2000/09/xmldsig#sha1");
+                        MCESigTrace.trace(trace_classname, methodName, 0, "ダイジェストアルゴリズム : " + "http://www.w3.org/2000/09/xmldsig#sha1");
 
                         // ダイジェスト値文字列を取得
                         byte[] dValue = reference.DigestValue;
@@ -471,13 +471,13 @@ namespace TelnoTia.ESig
                             hashAlgo = new SHA512Managed();
                         } else {
                             errCode = MCESigException.SIG_E_DIGEST;
-                            MCESigTrace.error(trace_classname, classname, 0, "<Error Code = " + errCode.ToString() + ">");
+                            MCESigTrace.error(trace_classname, methodName, 0, "<Error Code = " + errCode.ToString() + ">");
                             return false;
                         }
                         byte[] hashValue = hashAlgo.ComputeHash(data,0,data.Length);
                         if (hashValue == null || hashValue.Length == 0) {
                             errCode = MCESigException.SIG_E_SIR_VERIFY_REFERENCE;
-                            MCESigTrace.error(trace_classname, classname, 0, "<Error Code = " + errCode.ToString() + ">");
+                            MCESigTrace.error(trace_classname, methodName, 0, "<Error Code = " + errCode.ToString() + ">");
                             return false;
                         }
                         String computedDigest = Convert.ToBase64String(hashValue);
@@ -485,12 +485,12 @@ namespace TelnoTia.ESig
                         if (digestValue.Equals(computedDigest)) {
                         } else {
                             errCode = MCESigException.SIG_E_SIR_VERIFY_REFERENCE;
-                            MCESigTrace.error(trace_classname, classname, 0, "<Error Code = " + errCode.ToString() + ">");
+                            MCESigTrace.error(trace_classname, methodName, 0, "<Error Code = " + errCode.ToString() + ">");
                             return false;
                         }
                     } else {
                         errCode = 1879052320L;
-                        MCESigTrace.error(trace_classname, classname, 0, "<Error Code = " + errCode.ToString() + ">");
+                        MCESigTrace.error(trace_classname, methodName, 0, "<Error Code = " + errCode.ToString() + ">");
                         return false;
                     }
                 }
@@ -505,19 +505,19 @@ namespace TelnoTia.ESig
                         }
                         envelopedContent.ContentUri = (string[])uriList.ToArray(typeof(string));
                     }
-                    contenstList.Add(envelopedContent);
+                    contentsList.Add(envelopedContent);
                 }
-                if (contenstList != null || contenstList.Count != 0) {
-                    contents = (ESigContentData[])contenstList.ToArray(typeof(ESigContentData));
+                if (contentsList != null || contentsList.Count != 0) {
+                    contents = (ESigContentData[])contentsList.ToArray(typeof(ESigContentData));
                 }
             } catch (Exception ex) {
                 errCode = MCESigException.SIG_OTHER;
-                MCESigTrace.error(trace_classname, classname, 0, "<Error Code = " + errCode.ToString() + ">");
-                MCESigTrace.error(trace_classname, classname, 0, ex.Message);
-                MCESigTrace.error(trace_classname, classname, 0, ex.StackTrace);
+                MCESigTrace.error(trace_classname, methodName, 0, "<Error Code = " + errCode.ToString() + ">");
+                MCESigTrace.error(trace_classname, methodName, 0, ex.Message);
+                MCESigTrace.error(trace_classname, methodName, 0, ex.StackTrace);
                 return false;
             } finally {
-                MCESigTrace.trace(trace_classname, classname, 0, "exit");
+                MCESigTrace.trace(trace_classname, methodName, 0, "exit");
             }
             return true;
         }
@@ -530,9 +530,9 @@ namespace TelnoTia.ESig
          * @return byte[] 取得したデータのバイト配列
          */
         protected byte[] GetFile(Uri uri, out long errCode) {
-            string classname = "GetFile";
+            string methodName = "GetFile";
 
-            MCESigTrace.trace(trace_classname, classname, 0, "enter");
+            MCESigTrace.trace(trace_classname, methodName, 0, "enter");
             errCode = 0;
             byte[] buf = null;
             try {
@@ -544,7 +544,7 @@ namespace TelnoTia.ESig
                     webRes = webReq.GetResponse();
                     if (webRes == null) {
                         errCode = MCESigException.SIG_E_URI_FORMAT_FAIL;
-                        MCESigTrace.error(trace_classname, classname, 0, "<Error Code = " + errCode.ToString() + ">");
+                        MCESigTrace.error(trace_classname, methodName, 0, "<Error Code = " + errCode.ToString() + ">");
                         return null;
                     }
 
@@ -558,11 +558,11 @@ namespace TelnoTia.ESig
                 }
             } catch (Exception ex) {
                 errCode = MCESigException.SIG_E_URI_FORMAT_FAIL;
-                MCESigTrace.error(trace_classname, classname, 0, "<Error Code = " + errCode.ToString() + ">");
-                MCESigTrace.error(trace_classname, classname, 0, ex.Message);
+                MCESigTrace.error(trace_classname, methodName, 0, "<Error Code = " + errCode.ToString() + ">");
+                MCESigTrace.error(trace_classname, methodName, 0, ex.Message);
                 return null;
             } finally {
-                MCESigTrace.trace(trace_classname, classname, 0, "exit");
+                MCESigTrace.trace(trace_classname, methodName, 0, "exit");
             }
             return buf;
         }
@@ -576,9 +576,9 @@ namespace TelnoTia.ESig
          * @return 変換後のデータストリーム
          */
         protected Stream TransformXMLData(Transform transform, XmlNode node, out long errCode) {
-            string classname = "TransformXMLData";
+            string methodName = "TransformXMLData";
 
-            MCESigTrace.trace(trace_classname, classname, 0, "enter");
+            MCESigTrace.trace(trace_classname, methodName, 0, "enter");
             Stream stream = null;
             try {
                 MemoryStream nodeStream = null;
@@ -593,18 +593,18 @@ namespace TelnoTia.ESig
             } catch (Exception ex) {
                 errCode = 1879052324L;
                 string msg = ex.Message;
-                MCESigTrace.error(trace_classname, classname, 5, "<Error Code = " + errCode.ToString() + "> Exception:" + msg);
+                MCESigTrace.error(trace_classname, methodName, 5, "<Error Code = " + errCode.ToString() + "> Exception:" + msg);
                 return null;
             } finally {
-                MCESigTrace.trace(trace_classname, classname, 0, "exit");
+                MCESigTrace.trace(trace_classname, methodName, 0, "exit");
             }
             return stream;
         }
 
         protected Stream TransformXMLData(Transform transform, Stream stream, out long errCode) {
-            string classname = "TransformXMLData";
+            string methodName = "TransformXMLData";
 
-            MCESigTrace.trace(trace_classname, classname, 0, "enter");
+            MCESigTrace.trace(trace_classname, methodName, 0, "enter");
             Stream retStream = null;
             errCode = 0;
             try {
@@ -613,10 +613,10 @@ namespace TelnoTia.ESig
             } catch (Exception ex) {
                 errCode = 1879052324L;
                 string msg = ex.Message;
-                MCESigTrace.error(trace_classname, classname, 5, "<Error Code = " + errCode.ToString() + "> Exception:" + msg);
+                MCESigTrace.error(trace_classname, methodName, 5, "<Error Code = " + errCode.ToString() + "> Exception:" + msg);
                 return null;
             } finally {
-                MCESigTrace.trace(trace_classname, classname, 0, "exit");
+                MCESigTrace.trace(trace_classname, methodName, 0, "exit");
             }
             return retStream;
         }
@@ -630,16 +630,16 @@ namespace TelnoTia.ESig
          * @return 変換後のデータのバイト配列
          */
         protected byte[] TransformXMLData(TransformChain transformChain, XmlNode node, out long errCode) {
-            string classname = "TransformXMLData";
+            string methodName = "TransformXMLData";
 
-            MCESigTrace.trace(trace_classname, classname, 0, "enter");
+            MCESigTrace.trace(trace_classname, methodName, 0, "enter");
             byte[] data = null;
             try {
                 string xml = node.OuterXml;
 				byte[] bxml = System.Text.Encoding.UTF8.GetBytes(xml);
                 data = TransformXMLData(transformChain, bxml, out errCode);
             } finally {
-                MCESigTrace.trace(trace_classname, classname, 0, "enter");
+                MCESigTrace.trace(trace_classname, methodName, 0, "enter");
             }
             return data;
         }
@@ -653,9 +653,9 @@ namespace TelnoTia.ESig
          * @return 変換後のデータのバイト配列
          */
         protected byte[] TransformXMLData(TransformChain transformChain, byte[] contentData, out long errCode) {
-            string classname = "TransformXMLData";
+            string methodName = "TransformXMLData";
 
-            MCESigTrace.trace(trace_classname, classname, 0, "enter");
+            MCESigTrace.trace(trace_classname, methodName, 0, "enter");
             errCode = 0;
             byte[] retBuf = null;
             try {
@@ -683,7 +683,7 @@ namespace TelnoTia.ESig
                             stream.Close();
                         } else {
                             errCode = MCESigException.SIG_E_NO_TRANSFORM_MS_OR_ORA;
-                            MCESigTrace.error(trace_classname, classname, 1, "<Error Code = " + errCode.ToString() + ">");
+                            MCESigTrace.error(trace_classname, methodName, 1, "<Error Code = " + errCode.ToString() + ">");
                             return null;
                         }
                     }
@@ -699,7 +699,7 @@ namespace TelnoTia.ESig
                     }
                 }
             } finally {
-                MCESigTrace.trace(trace_classname, classname, 0, "enter");
+                MCESigTrace.trace(trace_classname, methodName, 0, "enter");
             }
             return retBuf;
         }
@@ -713,9 +713,9 @@ namespace TelnoTia.ESig
          * @return XMLノード
          */
         protected XmlNode SearchElement(XmlDocument doc, string id, out long errCode) {
-            string classname = "SearchElement";
+            string methodName = "SearchElement";
 
-            MCESigTrace.trace(trace_classname, classname, 0, "enter");
+            MCESigTrace.trace(trace_classname, methodName, 0, "enter");
             errCode = 1879052312L;
             try {
                 XmlNodeList nodeList = doc.GetElementsByTagName("*");
@@ -742,11 +742,11 @@ namespace TelnoTia.ESig
                 }
             } catch (Exception aex) {
                 errCode = MCESigException.SIG_OTHER;
-                MCESigTrace.error(trace_classname, classname, 1, "<Error Code = " + errCode.ToString() + ">" +
+                MCESigTrace.error(trace_classname, methodName, 1, "<Error Code = " + errCode.ToString() + ">" +
                         "Exception:" + aex.Message);
                 return null;
             } finally {
-                MCESigTrace.trace(trace_classname, classname, 0, "exit");
+                MCESigTrace.trace(trace_classname, methodName, 0, "exit");
             }
             return null;
         }

@@ -193,14 +193,14 @@ namespace TelnoTia.ESig
                         return null;
                     }
 
-                    byte[] test = myHashAlg.ComputeHash(inByte, 0, inByte.Length);
+                    byte[] hashValue = myHashAlg.ComputeHash(inByte, 0, inByte.Length);
 
                     MCESigData sidata
                              = null;
 
                     // Signature value Data set
                     MCESigData hash = new MCESigData();
-                    hash.setData(test, test.Length);
+                    hash.setData(hashValue, hashValue.Length);
 
                     // Compute the signature
                     sidata = info.Certificate.ExecInf.computeSignature(2, info.Certificate.MCESigCert, hash);
@@ -461,7 +461,7 @@ namespace TelnoTia.ESig
 
                     XmlElement eletransforms = null;
                     XmlDocument contentXMLDoc = null;
-                    byte[] contentBase64 = null;
+                    byte[] contentBytes = null;
 
                     // Set the attribute of the Reference element
                     if (content.Format.Equals(
@@ -603,20 +603,20 @@ namespace TelnoTia.ESig
                             // When begins in '#'
 
                             // Extract the character string after '#'
-                            string strCutNameSpace = content.ContentUri[i].Substring(1);
+                            string targetId = content.ContentUri[i].Substring(1);
 
                             XmlNode myNode = null;
 
                             // Search specified element
-                            myNode = SearchElement(contentXMLDoc, strCutNameSpace, out errCode);
+                            myNode = SearchElement(contentXMLDoc, targetId, out errCode);
 
-                            XmlElement signTargetELement = null;
+                            XmlElement signTargetElement = null;
 
                             if (myNode != null)
                             {
                                 if (myNode.NodeType.Equals(XmlNodeType.Element))
                                 {
-                                    signTargetELement = (XmlElement)myNode;
+                                    signTargetElement = (XmlElement)myNode;
                                 }
                                 else
                                 {
@@ -633,15 +633,15 @@ namespace TelnoTia.ESig
                             }
 
                             // When re-adding XML
-                            if (!(signTargetELement == null))
+                            if (!(signTargetElement == null))
                             {
-                                XmlDocument setedSignTargteXml = new XmlDocument();
+                                XmlDocument signTargetDoc = new XmlDocument();
 
                                 // Preserve White Space 
-                                setedSignTargteXml.PreserveWhitespace = true;
+                                signTargetDoc.PreserveWhitespace = true;
 
-                                setedSignTargteXml.LoadXml(signTargetELement.OuterXml);
-                                strmResult = TransformXMLData(new XmlDsigC14NTransform(), setedSignTargteXml, out errCode);
+                                signTargetDoc.LoadXml(signTargetElement.OuterXml);
+                                strmResult = TransformXMLData(new XmlDsigC14NTransform(), signTargetDoc, out errCode);
                                 if (strmResult == null)
                                 {
                                     MCESigTrace.error(m_className, strMethodName, 4,
@@ -782,7 +782,7 @@ namespace TelnoTia.ESig
                     using (MemoryStream memContent = new MemoryStream())
                     {
                         strmResult.CopyTo(memContent);
-                        contentBase64 = memContent.ToArray();
+                        contentBytes = memContent.ToArray();
                     }
 
                     // DigestMethod element creation
@@ -850,8 +850,8 @@ namespace TelnoTia.ESig
 
                     // DigestValue creation
                     string strBase64Value =
-                        Convert.ToBase64String(objHashAlg.ComputeHash(contentBase64, 0,
-                                                    contentBase64.Length));
+                        Convert.ToBase64String(objHashAlg.ComputeHash(contentBytes, 0,
+                                                    contentBytes.Length));
 
                     // DigestValue element creation
                     XmlElement eleDigestValue = null;
@@ -1034,7 +1034,7 @@ namespace TelnoTia.ESig
                     modParam, 0, modParam.Length);
 
                 // Base64 conversion
-                string strBasebase64 = Convert.ToBase64String(
+                string strExponentBase64 = Convert.ToBase64String(
                     expParam, 0, expParam.Length);
 
                 // KeyValue element creation
@@ -1059,10 +1059,10 @@ namespace TelnoTia.ESig
                 XmlElement eleExponent = null;
                 eleExponent = m_sigXmlDoc.CreateElement(ELEMENT_EXPONENT_NAME);
 
-                XmlText textExponnet =
-                    m_sigXmlDoc.CreateTextNode(strBasebase64);
+                XmlText textExponent =
+                    m_sigXmlDoc.CreateTextNode(strExponentBase64);
 
-                eleExponent.AppendChild(textExponnet);
+                eleExponent.AppendChild(textExponent);
 
                 // DOM load
                 eleRSAKeyValue.AppendChild(eleExponent);
@@ -1377,11 +1377,11 @@ namespace TelnoTia.ESig
                 }
             }
 
-            string baseDirectry = Path.GetDirectoryName(signatureFile);
+            string baseDirectory = Path.GetDirectoryName(signatureFile);
 
             // Signature target data verification
             ESigContentData[] signContent = null;
-            if (!VerifyReference(signatureDoc, signedXml, baseDirectry,
+            if (!VerifyReference(signatureDoc, signedXml, baseDirectory,
                                         orderNum, out errCode, out signContent))
             {
                 if (errCode == MCESigException.SIG_E_SIR_VERIFY_SIGNATURE)

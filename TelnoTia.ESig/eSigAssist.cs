@@ -97,7 +97,7 @@ namespace TelnoTia.ESig
         /// <returns>証明書リスト</returns>
         private ESigCertList GetCertListExec(ESigCertCond sigCond)
         {
-            string mothodName;
+            string methodName;
             ESigGetCert clsESigGetCert;
             ESigCertCond cCertCond;
             long errCode;
@@ -125,8 +125,8 @@ namespace TelnoTia.ESig
                 throw new ESigException(errorCode, errMsg, 0);
             }
 
-            mothodName = "GetCertList";
-            MCESigTrace.trace(m_className, mothodName, 0, "enter");
+            methodName = "GetCertList";
+            MCESigTrace.trace(m_className, methodName, 0, "enter");
 
             clsESigGetCert = new ESigGetCert();
             cCertCond = sigCond;
@@ -166,7 +166,7 @@ namespace TelnoTia.ESig
                         long errorCode = 0x70003001;
                         string errorMessage = ESigErrorManager.GetMessage(errorCode);
                         detailMsg = "<Error Code = " + errorCode.ToString() + "> The PKCS#12 file name is not specified.";
-                        MCESigTrace.error(m_className, mothodName, 1, detailMsg);
+                        MCESigTrace.error(m_className, methodName, 1, detailMsg);
                         throw new ESigException(errorCode, errorMessage, 1);
                     }
                     else
@@ -195,7 +195,7 @@ namespace TelnoTia.ESig
                                     long errorCode = 0x70003001;
                                     errMsg = ESigErrorManager.GetMessage(errorCode);
                                     detailMsg = "<Error Code = " + errorCode.ToString() + "> The PKCS#12 file name is not specified.";
-                                    MCESigTrace.error(m_className, mothodName, 2, detailMsg);
+                                    MCESigTrace.error(m_className, methodName, 2, detailMsg);
                                     throw new ESigException(errorCode, errMsg, 2);
                                 }
                             }
@@ -203,28 +203,28 @@ namespace TelnoTia.ESig
                             {
                                 long errorCode = 0x70003001;
                                 string errorMessage = ESigErrorManager.GetMessage(errorCode);
-                                MCESigTrace.error(m_className, mothodName, 3, "<Error Code = " + errorCode.ToString() + ">ArgumentException:" + e.Message);
+                                MCESigTrace.error(m_className, methodName, 3, "<Error Code = " + errorCode.ToString() + ">ArgumentException:" + e.Message);
                                 throw new ESigException(errorCode, errorMessage, 3);
                             }
                             catch (System.UnauthorizedAccessException e)
                             {
                                 long errorCode = 0x70003002;
                                 string errorMessage = ESigErrorManager.GetMessage(errorCode);
-                                MCESigTrace.error(m_className, mothodName, 4, "<Error Code = " + errorCode.ToString() + ">SecurityException:" + e.Message);
+                                MCESigTrace.error(m_className, methodName, 4, "<Error Code = " + errorCode.ToString() + ">SecurityException:" + e.Message);
                                 throw new ESigException(errorCode, errorMessage, 4);
                             }
                             catch (System.Security.SecurityException e)
                             {
                                 long errorCode = 0x70003002;
                                 string errorMessage = ESigErrorManager.GetMessage(errorCode);
-                                MCESigTrace.error(m_className, mothodName, 4, "<Error Code = " + errorCode.ToString() + ">SecurityException:" + e.Message);
+                                MCESigTrace.error(m_className, methodName, 4, "<Error Code = " + errorCode.ToString() + ">SecurityException:" + e.Message);
                                 throw new ESigException(errorCode, errorMessage, 4);
                             }
                             catch (System.IO.FileNotFoundException e)
                             {
                                 long errorCode = 0x70003003;
                                 string errorMessage = ESigErrorManager.GetMessage(errorCode);
-                                MCESigTrace.error(m_className, mothodName, 5, "<Error Code = " + errorCode.ToString() + ">FileNotFoundException:" + e.Message);
+                                MCESigTrace.error(m_className, methodName, 5, "<Error Code = " + errorCode.ToString() + ">FileNotFoundException:" + e.Message);
                                 throw new ESigException(errorCode, errorMessage, 5);
                             }
 
@@ -232,7 +232,7 @@ namespace TelnoTia.ESig
                             {
                                 long errorCode = 0x70003004;
                                 string errorMessage = ESigErrorManager.GetMessage(errorCode);
-                                MCESigTrace.error(m_className, mothodName, 6, "<Error Code = " + errorCode.ToString() + ">DirectoryNotFoundException:" + e.Message);
+                                MCESigTrace.error(m_className, methodName, 6, "<Error Code = " + errorCode.ToString() + ">DirectoryNotFoundException:" + e.Message);
                                 throw new ESigException(errorCode, errorMessage, 6);
                             }
 
@@ -240,7 +240,7 @@ namespace TelnoTia.ESig
                             {
                                 long errorCode = 0x70003005;
                                 string errorMessage = ESigErrorManager.GetMessage(errorCode);
-                                MCESigTrace.error(m_className, mothodName, 7, "<Error Code = " + errorCode.ToString() + ">PathTooLongException:" + e.Message);
+                                MCESigTrace.error(m_className, methodName, 7, "<Error Code = " + errorCode.ToString() + ">PathTooLongException:" + e.Message);
                                 throw new ESigException(errorCode, errorMessage, 7);
                             }
 
@@ -248,7 +248,7 @@ namespace TelnoTia.ESig
                             {
                                 long errorCode = 0x70003006;
                                 string errorMessage = ESigErrorManager.GetMessage(errorCode);
-                                MCESigTrace.error(m_className, mothodName, 6, "<Error Code = " + errorCode.ToString() + ">Exception:" + e.Message);
+                                MCESigTrace.error(m_className, methodName, 6, "<Error Code = " + errorCode.ToString() + ">Exception:" + e.Message);
                                 throw new ESigException(errorCode, errorMessage, 6);
                             }
 
@@ -265,7 +265,7 @@ namespace TelnoTia.ESig
                                 long errorCode = 0x70003006;
                                 string errorMessage = ESigErrorManager.GetMessage(errorCode);
                                 string detailMessage = "<Error Code = " + errorCode.ToString() + "> PKCS#12 file access error occured: " + e.Message;
-                                MCESigTrace.error(m_className, mothodName, 8, detailMessage);
+                                MCESigTrace.error(m_className, methodName, 8, detailMessage);
                                 throw new ESigException(errorCode, errorMessage, 8);
                             }
                         }
@@ -282,7 +282,7 @@ namespace TelnoTia.ESig
                                     long errorCode = 0x70003006;
                                     string errorMessage = ESigErrorManager.GetMessage(errorCode);
                                     string detailMessage = "<Error Code = " + errorCode.ToString() + "> PKCS#12 file access error occured: " + e.Message;
-                                    MCESigTrace.error(m_className, mothodName, 8, detailMessage);
+                                    MCESigTrace.error(m_className, methodName, 8, detailMessage);
                                     throw new ESigException(errorCode, errorMessage, 8);
                                 }
                             }
@@ -299,7 +299,7 @@ namespace TelnoTia.ESig
                 if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, place, sigCond,
                     out cInfo, out errCode, out errMsg) == false)
                 {
-                    MCESigTrace.error(m_className, mothodName, 9, "Error occures in Init method.");
+                    MCESigTrace.error(m_className, methodName, 9, "Error occures in Init method.");
                     throw new ESigException(errCode, errMsg, 9);
                 }
             }
@@ -308,7 +308,7 @@ namespace TelnoTia.ESig
                 if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, place, pw, p12data,
                     out cInfo, out errCode, out errMsg) == false)
                 {
-                    MCESigTrace.error(m_className, mothodName, 9, "Error occures in Init method.");
+                    MCESigTrace.error(m_className, methodName, 9, "Error occures in Init method.");
                     throw new ESigException(errCode, errMsg, 9);
                 }
             }
@@ -341,7 +341,7 @@ namespace TelnoTia.ESig
                 long errorCode = 0x0111;
                 string errorMessage = ESigErrorManager.GetMessage(errorCode);
                 string detailMessage = "<Error Code = " + errorCode.ToString() + "> The setOwner method failed.";
-                MCESigTrace.error(m_className, mothodName, 10, detailMessage);
+                MCESigTrace.error(m_className, methodName, 10, detailMessage);
                 // The exception is built before Terminate runs, because Terminate overwrites
                 // errCode and errMsg through its out parameters.
                 ESigException exception = new ESigException(errorCode, errorMessage, 10);
@@ -358,7 +358,7 @@ namespace TelnoTia.ESig
                 long errorCode = 0x0111;
                 string errorMessage = ESigErrorManager.GetMessage(errorCode);
                 string detailMessage = "<Error Code = " + errorCode.ToString() + "> The setIssuer method failed.";
-                MCESigTrace.error(m_className, mothodName, 11, detailMessage);
+                MCESigTrace.error(m_className, methodName, 11, detailMessage);
                 ESigException exception = new ESigException(errorCode, errorMessage, 11);
                 if (place == ESigCApiExecInfo.ESIG_CERT_PLACE.ICCARD_JPKI
                     || place == ESigCApiExecInfo.ESIG_CERT_PLACE.ICCARD_MYNUMBER)
@@ -373,7 +373,7 @@ namespace TelnoTia.ESig
                 long errorCode = 0x0111;
                 string errorMessage = ESigErrorManager.GetMessage(errorCode);
                 string detailMessage = "<Error Code = " + errorCode.ToString() + "> The setSubject method failed.";
-                MCESigTrace.error(m_className, mothodName, 12, detailMessage);
+                MCESigTrace.error(m_className, methodName, 12, detailMessage);
                 ESigException exception = new ESigException(errorCode, errorMessage, 12);
                 if (place == ESigCApiExecInfo.ESIG_CERT_PLACE.ICCARD_JPKI
                     || place == ESigCApiExecInfo.ESIG_CERT_PLACE.ICCARD_MYNUMBER)
@@ -388,7 +388,7 @@ namespace TelnoTia.ESig
                 long errorCode = 0x0111;
                 string errorMessage = ESigErrorManager.GetMessage(errorCode);
                 string detailMessage = "<Error Code = " + errorCode.ToString() + "> The setValidityDate method failed.";
-                MCESigTrace.error(m_className, mothodName, 13, detailMessage);
+                MCESigTrace.error(m_className, methodName, 13, detailMessage);
                 ESigException exception = new ESigException(errorCode, errorMessage, 13);
                 if (place == ESigCApiExecInfo.ESIG_CERT_PLACE.ICCARD_JPKI
                     || place == ESigCApiExecInfo.ESIG_CERT_PLACE.ICCARD_MYNUMBER)
@@ -405,7 +405,7 @@ namespace TelnoTia.ESig
             if(errCode != 0)
             {
                 string errorMessage = ESigErrorManager.GetMessage(errCode);
-                MCESigTrace.error(m_className, mothodName, 14, "Error occures in GetCertList method.");
+                MCESigTrace.error(m_className, methodName, 14, "Error occures in GetCertList method.");
                 ESigException exception = new ESigException(errCode, errorMessage, 14);
 
                 if (place == ESigCApiExecInfo.ESIG_CERT_PLACE.ICCARD_JPKI
@@ -422,7 +422,7 @@ namespace TelnoTia.ESig
             {
                 GetErrorInfo(eSigX, out errCode, out errMsg);
                 byteStr = "<Error Code = " + errCode.ToString() + "> eSigAssist C++ error occured.";
-                MCESigTrace.error(m_className, mothodName, 15, byteStr);
+                MCESigTrace.error(m_className, methodName, 15, byteStr);
                 ESigException exception = new ESigException(errCode, errMsg, 15);
 
                 if (place == ESigCApiExecInfo.ESIG_CERT_PLACE.ICCARD_JPKI
@@ -452,7 +452,7 @@ namespace TelnoTia.ESig
                 cCertList.IsJPKI = true;
             }
 
-            MCESigTrace.trace(m_className, mothodName, 0, "exit");
+            MCESigTrace.trace(m_className, methodName, 0, "exit");
 
             return cCertList;
         }
@@ -1235,7 +1235,7 @@ namespace TelnoTia.ESig
             ESigVerifyCertOption cVerifyCertOption;
             eSiglib.MCESigVerifyOption mVerifyOption;
             ESigCApiExecInfo cInfo;
-            int mcRet, len;
+            int trustAnchorMode, len;
             long errCode;
             string errMsg;
             eSiglib.MCESignatureX eSigX;
@@ -1283,14 +1283,14 @@ namespace TelnoTia.ESig
             // SELF_SIGN maps to trust-anchor mode 0. Every other end-line setting maps to mode 1.
             if (cVerifyCertOption.CertChainEndLine == ESigVerifyCertOption.CERT_CHAIN_ENDLINE.SELF_SIGN)
             {
-              mcRet = 0;
+              trustAnchorMode = 0;
             }
             else
             {
-              mcRet = 1;
+              trustAnchorMode = 1;
             }
 
-            mVerifyOption.setTrustAnchorMode(mcRet);
+            mVerifyOption.setTrustAnchorMode(trustAnchorMode);
 
             // Add the trusted CA store
             len = cVerifyCertOption.TrustAnchorsCount;
@@ -1342,8 +1342,8 @@ namespace TelnoTia.ESig
             if (eSigX.getStatus() != 0)
             {
                 GetErrorInfo(eSigX, out errCode, out errMsg);
-                string byteStr = "<Error Code = " + errCode.ToString() + "> eSigAssist C++ error occured.";
-                MCESigTrace.error(m_className, methodName, 6, byteStr);
+                string detailMsg = "<Error Code = " + errCode.ToString() + "> eSigAssist C++ error occured.";
+                MCESigTrace.error(m_className, methodName, 6, detailMsg);
                 throw new ESigVerifyCertException(errCode, errMsg, 6);
             }
 
@@ -1451,8 +1451,8 @@ namespace TelnoTia.ESig
                 if (eSigX.getStatus() != 0)
                 {
                     GetErrorInfo(eSigX, out errCode, out errMsg);
-                    string byteStr = "<Error Code = " + errCode.ToString() + "> eSigAssist C++ error occured.";
-                    MCESigTrace.error(m_className, methodName, 4, byteStr);
+                    string detailMsg = "<Error Code = " + errCode.ToString() + "> eSigAssist C++ error occured.";
+                    MCESigTrace.error(m_className, methodName, 4, detailMsg);
                     throw new ESigException(errCode, errMsg, 4);
                 }
 
@@ -1874,7 +1874,7 @@ namespace TelnoTia.ESig
             string errMsg;
             eSiglib.MCESignatureX eSigX;
             ESigCApiExecInfo cInfo;
-            int mcRet;
+            int nativeAlgorithm;
             eSiglib.MCESigKey mKeyData;
             ESigKey retKeyData;
 
@@ -1901,31 +1901,31 @@ namespace TelnoTia.ESig
             eSigX = cInfo.eSigX;
 
             // 共通鍵アルゴリズム変換
-            mcRet = 0; 
+            nativeAlgorithm = 0; 
             // Native codes are: RC2 = 1, DES = 2, TripleDES = 3, RSA_Public = 4, RSA_Private = 5.
             // An unlisted algorithm passes 0 and leaves the check to the native side.
             switch (algorithm)
             {
                 case ESigConstants.KEY_ALGORITHM.RC2:
-                    mcRet = 1;
+                    nativeAlgorithm = 1;
                     break;
                 case ESigConstants.KEY_ALGORITHM.DES:
-                    mcRet = 2;
+                    nativeAlgorithm = 2;
                     break;
                 case ESigConstants.KEY_ALGORITHM.TripleDES:
-                    mcRet = 3;
+                    nativeAlgorithm = 3;
                     break;
                 case ESigConstants.KEY_ALGORITHM.RSA_Public:
-                    mcRet = 4;
+                    nativeAlgorithm = 4;
                     break;
                 case ESigConstants.KEY_ALGORITHM.RSA_Private:
-                    mcRet = 5;
+                    nativeAlgorithm = 5;
                     break;
             }
 
             // keydata is passed through unchanged. Its use, and what happens when it is null, are
             // decided by the crypto helper.
-            mKeyData = clsESigCrypto.GenKey(eSigX, mcRet, length, keydata, out errCode);
+            mKeyData = clsESigCrypto.GenKey(eSigX, nativeAlgorithm, length, keydata, out errCode);
             if (errCode != 0)
             {
                 string errorMessage = ESigErrorManager.GetMessage(errCode);
@@ -1936,8 +1936,8 @@ namespace TelnoTia.ESig
             if (eSigX.getStatus() != 0)
             {
                 GetErrorInfo(eSigX, out errCode, out errMsg);
-                string byteStr = "<Error Code = " + errCode.ToString() + "> eSigAssist C++ error occured.";
-                MCESigTrace.error(m_className, methodName, 3, byteStr);
+                string detailMsg = "<Error Code = " + errCode.ToString() + "> eSigAssist C++ error occured.";
+                MCESigTrace.error(m_className, methodName, 3, detailMsg);
                 throw new ESigException(errCode, errMsg, 3);
             }
 
@@ -2050,8 +2050,8 @@ namespace TelnoTia.ESig
             if (eSigX.getStatus() != 0)
             {
                 GetErrorInfo(eSigX, out errCode, out errMsg);
-                string byteStr = "<Error Code = " + errCode.ToString() + "> eSigAssist C++ error occured.";
-                MCESigTrace.error(m_className, methodName, 4, byteStr);
+                string detailMsg = "<Error Code = " + errCode.ToString() + "> eSigAssist C++ error occured.";
+                MCESigTrace.error(m_className, methodName, 4, detailMsg);
                 throw new ESigException(errCode, errMsg, 4);
             }
 
@@ -2169,8 +2169,8 @@ namespace TelnoTia.ESig
             if (eSigX.getStatus() != 0)
             {
                 GetErrorInfo(eSigX, out errCode, out errMsg);
-                string byteStr = "<Error Code = " + errCode.ToString() + "> eSigAssist C++ error occured.";
-                MCESigTrace.error(m_className, methodName, 4, byteStr);
+                string detailMsg = "<Error Code = " + errCode.ToString() + "> eSigAssist C++ error occured.";
+                MCESigTrace.error(m_className, methodName, 4, detailMsg);
                 throw new ESigException(errCode, errMsg, 4);
             }
 
@@ -2262,8 +2262,8 @@ namespace TelnoTia.ESig
             if (eSigX.getStatus() != 0)
             {
                 GetErrorInfo(eSigX, out errCode, out errMsg);
-                string byteStr = "<Error Code = " + errCode.ToString() + "> eSigAssist C++ error occured.";
-                MCESigTrace.error(m_className, methodName, 3, byteStr);
+                string detailMsg = "<Error Code = " + errCode.ToString() + "> eSigAssist C++ error occured.";
+                MCESigTrace.error(m_className, methodName, 3, detailMsg);
                 throw new ESigException(errCode, errMsg, 3);
             }
 
@@ -2312,7 +2312,7 @@ namespace TelnoTia.ESig
             ESigCrypto clsESigCrypto;
             eSiglib.MCESignatureX eSigX;
             ESigCApiExecInfo cInfo;
-            int mcRet;
+            int nativeAlgorithm;
             eSiglib.MCESigData mDigestData;
             int len;
             byte[] retByte;
@@ -2350,25 +2350,25 @@ namespace TelnoTia.ESig
 
             eSigX = cInfo.eSigX;
 
-            mcRet = 0;
+            nativeAlgorithm = 0;
 
             // ハッシュアルゴリズム変換
             switch (algorithm)
             {
                 case ESigConstants.DIGEST_ALGORITHM.MD5:
-                    mcRet = 1;
+                    nativeAlgorithm = 1;
                     break;
                 case ESigConstants.DIGEST_ALGORITHM.SHA1:
-                    mcRet = 2;
+                    nativeAlgorithm = 2;
                     break;
                 case ESigConstants.DIGEST_ALGORITHM.SHA256:
-                    mcRet = 3;
+                    nativeAlgorithm = 3;
                     break;
                 case ESigConstants.DIGEST_ALGORITHM.SHA384:
-                    mcRet = 4;
+                    nativeAlgorithm = 4;
                     break;
                 case ESigConstants.DIGEST_ALGORITHM.SHA512:
-                    mcRet = 5;
+                    nativeAlgorithm = 5;
                     break;
                 default:
                     long errorCode = MCESigException.SIG_E_DIGEST;
@@ -2378,7 +2378,7 @@ namespace TelnoTia.ESig
                     throw e;
             }
 
-            mDigestData = clsESigCrypto.Digest(eSigX, mcRet, data, out errCode);
+            mDigestData = clsESigCrypto.Digest(eSigX, nativeAlgorithm, data, out errCode);
             if (errCode != 0)
             {
                 string errorMessage = ESigErrorManager.GetMessage(errCode);
@@ -2389,8 +2389,8 @@ namespace TelnoTia.ESig
             if (eSigX.getStatus() != 0) 
             {
                 GetErrorInfo(eSigX, out errCode, out errMsg);
-                string byteStr = "<Error Code = " + errCode.ToString() + "> eSigAssist C++ error occured.";
-                MCESigTrace.error(m_className, methodName, 4, byteStr);
+                string detailMsg = "<Error Code = " + errCode.ToString() + "> eSigAssist C++ error occured.";
+                MCESigTrace.error(m_className, methodName, 4, detailMsg);
                 throw new ESigException(errCode, errMsg, 4);
             }
 
@@ -2815,8 +2815,8 @@ namespace TelnoTia.ESig
                     // After a failed terminate the session stays in the list. A later lookup can
                     // still return it.
                     GetErrorInfo(execInfo.eSigX, out errCode, out errMsg);
-                    string byteStr = "<Error Code = " + errCode.ToString() + "> eSigAssist C++ error occured.";
-                    MCESigTrace.error(m_className, methodName, 1, byteStr);
+                    string detailMsg = "<Error Code = " + errCode.ToString() + "> eSigAssist C++ error occured.";
+                    MCESigTrace.error(m_className, methodName, 1, detailMsg);
                     return false;
                 }
 
