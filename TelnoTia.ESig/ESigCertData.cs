@@ -185,10 +185,10 @@ namespace TelnoTia.ESig
 		// #メソッド #
 
 		/// <summary>
-		/// 署名検証で使用するアルゴリズム (RSA もしくは DSA) に応じてASymmetricAlgorithmインスタンスを生成します。
+		/// 署名検証で使用するアルゴリズム (RSA もしくは DSA) に応じてAsymmetricAlgorithmインスタンスを生成します。
 		/// </summary>
 		/// <returns>
-		/// ASymmetricAlgorithmインスタンス。
+		/// AsymmetricAlgorithmインスタンス。
 		/// </returns>
 		/// <remarks>
 		/// アルゴリズム (RSA もしくは DSA) は、X509DataのKeyValueから取得します。

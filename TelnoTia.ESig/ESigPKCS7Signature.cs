@@ -30,7 +30,7 @@ namespace TelnoTia.ESig {
 	    	errCode = 0;
             
 		    // Without a signing engine there is nothing to delegate to, so the call fails fast
-		    // with the invalid-parameter code and no exit trace is written.
+		    // with the internal-error code and no exit trace is written.
 		    if (mcESigX == null) {
 				errCode = 0x70000001L;
         		MCESigTrace.error(m_className, methodName, 0, "MCESignatureX parameter is null");

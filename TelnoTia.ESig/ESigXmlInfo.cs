@@ -13,7 +13,7 @@ using System.Security.Permissions;
 namespace TelnoTia.ESig
 {
 	/// <summary>
-	/// Summary description for ESigInfoXml.
+	/// Summary description for ESigXmlInfo.
 	/// </summary>
 	/// 
 	[FileIOPermissionAttribute(SecurityAction.Demand)]

@@ -536,7 +536,7 @@ namespace TelnoTia.ESig
             errCode = 0;
             byte[] buf = null;
             try {
-                //ファイルやＷｅｂの指定を取得:URL無しの場合はMicrosoft.Net.FileWebRequst
+                //ファイルやＷｅｂの指定を取得:URL無しの場合はSystem.Net.FileWebRequest
                 WebRequest webReq = WebRequest.Create(uri);
                 WebResponse webRes=null;
                 if (webReq != null) {

@@ -291,7 +291,8 @@ namespace TelnoTia.ESig
                     break;
             }
 
-            // Initialize to eSignature( Set the intended information for```````) 
+            // Find or create the native session for this place: a card place goes by the
+            // certificate condition, any other place by the password and the PKCS#12 data.
             if (place == ESigCApiExecInfo.ESIG_CERT_PLACE.ICCARD_JPKI
                 || place == ESigCApiExecInfo.ESIG_CERT_PLACE.ICCARD_MYNUMBER)
             {
@@ -526,7 +527,7 @@ namespace TelnoTia.ESig
                 throw new ESigException(errorCode, errorMessage, 0);
             }
 
-            // Initialize to eSignature( Set the intended information for```````) 
+            // Find or create the native session for the certificate store.
             if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, null, null,
                 out cInfo, out errCode, out errMsg) == false)
             {
@@ -1061,7 +1062,7 @@ namespace TelnoTia.ESig
             methodName = "VerifyXML";
             MCESigTrace.trace(m_className, methodName, 0, "enter");
 
-            // Initialize to eSignature( Set the intended information for```````) 
+            // Find or create the native session for the certificate store.
             if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, null, null,
                 out cInfo, out errCode, out errMsg) == false)
             {
@@ -1268,7 +1269,7 @@ namespace TelnoTia.ESig
                 cVerifyCertOption = new ESigVerifyCertOption();
             }
 
-            // Initialize to eSignature( Set the intended information for```````) 
+            // Find or create the native SMEE session for the certificate store.
             if (Init(ESigCApiExecInfo.ESIG_PKI.SMEE, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, null, null,
                 out cInfo, out errCode, out errMsg) == false)
             {
@@ -1425,7 +1426,7 @@ namespace TelnoTia.ESig
                 // 取得条件設定
                 eSiglib.MCESigCertCond mCertCond = new eSiglib.MCESigCertCond();
 
-                // Initialize to eSignature( Set the intended information for```````) 
+                // Find or create the native session for the JPKI card.
                 // place→ESIG_CERT_PLACE_ICCARD_JPKI（ＩＣカード上のＪＰＫＩ）用。
                 if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, ESigCApiExecInfo.ESIG_CERT_PLACE.ICCARD_JPKI,
                     null, null, out cInfo, out errCode, out errMsg) == false)
@@ -1721,7 +1722,7 @@ namespace TelnoTia.ESig
                 throw e;
             }
 
-            // Initialize to eSignature( Set the intended information for```````) 
+            // Find or create the native session for the certificate store.
             if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, null, null,
                 out cInfo, out errCode, out errMsg) == false)
             {
@@ -1890,7 +1891,7 @@ namespace TelnoTia.ESig
 
             clsESigCrypto = new ESigCrypto();
 
-            // Initialize to eSignature( Set the intended information for```````) 
+            // Find or create the native session for the certificate store.
             if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, null, null,
                 out cInfo, out errCode, out errMsg) == false)
             {
@@ -2027,7 +2028,7 @@ namespace TelnoTia.ESig
                 throw new ESigException(errorCode, errorMessage, 1);
             }
 
-            // Initialize to eSignature( Set the intended information for```````) 
+            // Find or create the native session for the certificate store.
             if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, null, null,
                 out cInfo, out errCode, out errMsg) == false)
             {
@@ -2148,7 +2149,7 @@ namespace TelnoTia.ESig
                 throw new ESigException(errorCode, errorMessage, 1);
             }
 
-            // Initialize to eSignature( Set the intended information for```````) 
+            // Find or create the native session for the certificate store.
             if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, null, null,
                 out cInfo, out errCode, out errMsg) == false)
             {
@@ -2239,7 +2240,7 @@ namespace TelnoTia.ESig
             clsESigCrypto = new ESigCrypto();
 
 
-            // Initialize to eSignature( Set the intended information for```````) 
+            // Find or create the native session for the certificate store.
             if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, null, null,
                 out cInfo, out errCode, out errMsg) == false)
             {
@@ -2340,7 +2341,7 @@ namespace TelnoTia.ESig
                 throw new ESigException(errorCode, errorMessage, 1);
             }
 
-            // Initialize to eSignature( Set the intended information for```````) 
+            // Find or create the native session for the certificate store.
             if (Init(ESigCApiExecInfo.ESIG_PKI.MSCRYPTO, ESigCApiExecInfo.ESIG_CERT_PLACE.STORE, null, null,
                 out cInfo, out errCode, out errMsg) == false)
             {
