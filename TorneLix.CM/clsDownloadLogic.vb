@@ -225,14 +225,14 @@ Public Class clsDownloadLogic
             End If
         End If
         Dim dic As New Dictionary(Of DownloadFormItems, String)
-        dic.Add(DownloadFormItems.percent, (CLng((br + pZumiFileSize) * 100) \ pZumiFileSizeTotal).ToString())
+        dic.Add(DownloadFormItems.percent, ((br + pZumiFileSize) * 100 \ pZumiFileSizeTotal).ToString())
         dic.Add(DownloadFormItems.fileName, pNowShisanDownloadInfo.DispFileName)
         dic.Add(DownloadFormItems.fileNum, clsMessage.gfnGroupingDigit(pZumiFileNum))
         dic.Add(DownloadFormItems.fileNumTotal, clsMessage.gfnGroupingDigit(pZumiFileNumTotal))
-        dic.Add(DownloadFormItems.jushinchu, clsMessage.gfnGroupingDigit(CLng(br \ 1024)))
-        dic.Add(DownloadFormItems.jushinchuTotal, clsMessage.gfnGroupingDigit(CLng((pNowShisanDownloadInfo.FileSize + 1023) \ 1024)))  '↑の表記と合わすため1024で割っておく
-        dic.Add(DownloadFormItems.jushinzumi, clsMessage.gfnGroupingDigit(CLng((pZumiFileSize + 1023) \ 1024)))  '↑の表記と合わすため1024で割っておく
-        dic.Add(DownloadFormItems.jushinzumiTotal, clsMessage.gfnGroupingDigit(CLng((pZumiFileSizeTotal + 1023) \ 1024)))  '↑の表記と合わすため1024で割っておく
+        dic.Add(DownloadFormItems.jushinchu, clsMessage.gfnGroupingDigit(br \ 1024))
+        dic.Add(DownloadFormItems.jushinchuTotal, clsMessage.gfnGroupingDigit((pNowShisanDownloadInfo.FileSize + 1023) \ 1024))  '↑の表記と合わすため1024で割っておく
+        dic.Add(DownloadFormItems.jushinzumi, clsMessage.gfnGroupingDigit((pZumiFileSize + 1023) \ 1024))  '↑の表記と合わすため1024で割っておく
+        dic.Add(DownloadFormItems.jushinzumiTotal, clsMessage.gfnGroupingDigit((pZumiFileSizeTotal + 1023) \ 1024))  '↑の表記と合わすため1024で割っておく
         dic.Add(DownloadFormItems.transferRate, rate)
         Try
             pfrm.Invoke(New frmDownload.gsbChangeDownloadStatusDelegate(AddressOf pfrm.gsbChangeDownloadStatus), dic)
@@ -318,14 +318,14 @@ Public Class clsDownloadLogic
     ''' <remarks></remarks>
     Private Sub psbUpdateDownloadedState()
         Dim dic As New Dictionary(Of DownloadFormItems, String)
-        dic.Add(DownloadFormItems.percent, (CLng((pNowShisanDownloadInfo.FileSize + pZumiFileSize) * 100) \ pZumiFileSizeTotal).ToString())
+        dic.Add(DownloadFormItems.percent, ((pNowShisanDownloadInfo.FileSize + pZumiFileSize) * 100 \ pZumiFileSizeTotal).ToString())
         dic.Add(DownloadFormItems.fileName, pNowShisanDownloadInfo.DispFileName)
         dic.Add(DownloadFormItems.fileNum, clsMessage.gfnGroupingDigit(pZumiFileNum))
         dic.Add(DownloadFormItems.fileNumTotal, clsMessage.gfnGroupingDigit(pZumiFileNumTotal))
-        dic.Add(DownloadFormItems.jushinchu, clsMessage.gfnGroupingDigit(CLng((pNowShisanDownloadInfo.FileSize + 1023) \ 1024)))  '↑の表記と合わすため1024で割っておく
-        dic.Add(DownloadFormItems.jushinchuTotal, clsMessage.gfnGroupingDigit(CLng((pNowShisanDownloadInfo.FileSize + 1023) \ 1024)))  '↑の表記と合わすため1024で割っておく
-        dic.Add(DownloadFormItems.jushinzumi, clsMessage.gfnGroupingDigit(CLng((pZumiFileSize + 1023) \ 1024)))  '↑の表記と合わすため1024で割っておく
-        dic.Add(DownloadFormItems.jushinzumiTotal, clsMessage.gfnGroupingDigit(CLng((pZumiFileSizeTotal + 1023) \ 1024)))  '↑の表記と合わすため1024で割っておく
+        dic.Add(DownloadFormItems.jushinchu, clsMessage.gfnGroupingDigit((pNowShisanDownloadInfo.FileSize + 1023) \ 1024))  '↑の表記と合わすため1024で割っておく
+        dic.Add(DownloadFormItems.jushinchuTotal, clsMessage.gfnGroupingDigit((pNowShisanDownloadInfo.FileSize + 1023) \ 1024))  '↑の表記と合わすため1024で割っておく
+        dic.Add(DownloadFormItems.jushinzumi, clsMessage.gfnGroupingDigit((pZumiFileSize + 1023) \ 1024))  '↑の表記と合わすため1024で割っておく
+        dic.Add(DownloadFormItems.jushinzumiTotal, clsMessage.gfnGroupingDigit((pZumiFileSizeTotal + 1023) \ 1024))  '↑の表記と合わすため1024で割っておく
         dic.Add(DownloadFormItems.transferRate, "-")
         Try
             pfrm.Invoke(New frmDownload.gsbChangeDownloadStatusDelegate(AddressOf pfrm.gsbChangeDownloadStatus), dic)
@@ -463,16 +463,16 @@ Public Class clsDownloadLogic
     ''' <remarks></remarks>
     Private Sub psbUpdateSavedState()
         Dim dic As New Dictionary(Of DownloadFormItems, String)
-        dic.Add(DownloadFormItems.percent, (CLng((pZumiFileSize) * 100) \ pZumiFileSizeTotal).ToString())
+        dic.Add(DownloadFormItems.percent, (pZumiFileSize * 100 \ pZumiFileSizeTotal).ToString())
         If pNextShisanDownloadInfo.ShisanKubun IsNot Nothing Then
             dic.Add(DownloadFormItems.fileName, pNextShisanDownloadInfo.DispFileName)
             dic.Add(DownloadFormItems.jushinchu, "0")
-            dic.Add(DownloadFormItems.jushinchuTotal, clsMessage.gfnGroupingDigit(CLng((pNextShisanDownloadInfo.FileSize + 1023) \ 1024)))  '↑の表記と合わすため1024で割っておく
+            dic.Add(DownloadFormItems.jushinchuTotal, clsMessage.gfnGroupingDigit((pNextShisanDownloadInfo.FileSize + 1023) \ 1024))  '↑の表記と合わすため1024で割っておく
         End If
         dic.Add(DownloadFormItems.fileNum, clsMessage.gfnGroupingDigit(pZumiFileNum))
         dic.Add(DownloadFormItems.fileNumTotal, clsMessage.gfnGroupingDigit(pZumiFileNumTotal))
-        dic.Add(DownloadFormItems.jushinzumi, clsMessage.gfnGroupingDigit(CLng((pZumiFileSize + 1023) \ 1024)))  '↑の表記と合わすため1024で割っておく
-        dic.Add(DownloadFormItems.jushinzumiTotal, clsMessage.gfnGroupingDigit(CLng((pZumiFileSizeTotal + 1023) \ 1024)))  '↑の表記と合わすため1024で割っておく
+        dic.Add(DownloadFormItems.jushinzumi, clsMessage.gfnGroupingDigit((pZumiFileSize + 1023) \ 1024))  '↑の表記と合わすため1024で割っておく
+        dic.Add(DownloadFormItems.jushinzumiTotal, clsMessage.gfnGroupingDigit((pZumiFileSizeTotal + 1023) \ 1024))  '↑の表記と合わすため1024で割っておく
         Try
             pfrm.Invoke(New frmDownload.gsbChangeDownloadStatusDelegate(AddressOf pfrm.gsbChangeDownloadStatus), dic)
         Catch ex As Exception

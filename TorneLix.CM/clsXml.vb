@@ -261,7 +261,7 @@ Public NotInheritable Class clsXml
             '新しいバイト配列の方が小さい時は、ループさせながら排他的論理和をとる
             Dim j As Integer = 0
             For i As Integer = 0 To bytes.Length - 1
-                newBytes(j) = CType(newBytes(j) Xor bytes(i), Byte)
+                newBytes(j) = newBytes(j) Xor bytes(i)
                 j += 1
                 If j >= newBytes.Length Then
                     j = 0

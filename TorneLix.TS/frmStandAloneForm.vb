@@ -683,14 +683,14 @@ Partial Public Class frmStandAloneForm
                 Dim webEx As System.Net.WebException = e.Exception
                 ' The maintenance and proxy cases are recognised only by this exact message text,
                 ' line breaks included. Other wording falls to the generic branches.
-                If webEx.Status = Net.WebExceptionStatus.ReceiveFailure AndAlso DirectCast(webEx, Exception).Message.Contains("ご迷惑をお掛けしています。" & vbCrLf & "現在大変込み合っているか、メンテナンス中です。" & vbCrLf & "しばらく経ってから、アクセスしてください。") Then
-                    clsMessageBox.gfnShowErrorMessageOfNetworkMaintenance(DirectCast(webEx, Exception).Message)
+                If webEx.Status = Net.WebExceptionStatus.ReceiveFailure AndAlso webEx.Message.Contains("ご迷惑をお掛けしています。" & vbCrLf & "現在大変込み合っているか、メンテナンス中です。" & vbCrLf & "しばらく経ってから、アクセスしてください。") Then
+                    clsMessageBox.gfnShowErrorMessageOfNetworkMaintenance(webEx.Message)
                 ElseIf webEx.Status = Net.WebExceptionStatus.ReceiveFailure Then
                     '通信時にエラーが発生 / 再度、電子請求受付システムにアクセス
                     clsMessageBox.gfnShowErrorMessageOfNetwork("S1CLM0016E", _
                                                                "通信時にエラーが発生しました。" & vbCrLf & _
                                                                "再度、電子請求受付システムにアクセスしてください。")
-                ElseIf webEx.Status = Net.WebExceptionStatus.SendFailure AndAlso DirectCast(webEx, Exception).Message.Contains("プロキシ設定を取得できませんでした。" & vbCrLf & "プロキシが正しく設定されているか確認してください。") Then
+                ElseIf webEx.Status = Net.WebExceptionStatus.SendFailure AndAlso webEx.Message.Contains("プロキシ設定を取得できませんでした。" & vbCrLf & "プロキシが正しく設定されているか確認してください。") Then
                     '前のエラーメッセージで、プロキシ設定が取得できないときは、ここが通る
                     clsMessageBox.gfnShowErrorMessageOfNetwork("S1CLM0022E", "プロキシ設定を取得できませんでした。" & vbCrLf & "プロキシが正しく設定されているか確認してください。")
                 Else

@@ -34,11 +34,11 @@ Namespace dstSettingTableAdapters
                 Try
                     ' Names are converted to the file's constant names only for TSDATA. MVDATA and
                     ' TNDATA files are read using the program's own names.
-                    If clsConstPath.GCblnIsSupportSoftware = False Then Me.ConvertNameForXmlFile(DirectCast(dataTable,DataTable))
-                    clsXml.gfnReadXmlEnc(clsConstPath.GCstrNetworkInfoFile, DirectCast(dataTable,DataTable))
+                    If clsConstPath.GCblnIsSupportSoftware = False Then Me.ConvertNameForXmlFile(dataTable)
+                    clsXml.gfnReadXmlEnc(clsConstPath.GCstrNetworkInfoFile, dataTable)
                 Finally
                     ' The Finally block restores the program's names even when the read throws.
-                    If clsConstPath.GCblnIsSupportSoftware = False Then Me.RestoreNameForProgram(DirectCast(dataTable,DataTable))
+                    If clsConstPath.GCblnIsSupportSoftware = False Then Me.RestoreNameForProgram(dataTable)
                 End Try
             End If
             ' The count also includes rows kept from earlier when ClearBeforeFill is False.
