@@ -214,7 +214,7 @@ Public NotInheritable Class clsFile
             End If
 
             '移動元ファイルが読み取り可能か調べる
-            Dim content As String = System.IO.File.ReadAllText(astrSrcFilePath)
+            System.IO.File.ReadAllText(astrSrcFilePath)
 
             ' The full text read above only proves the source can be opened, and it loads the
             ' whole file into memory.

@@ -46,9 +46,7 @@ Partial Public Class clsIoShisan
     ''' </summary>
     ''' <remarks></remarks>
     Public Sub DeleteByShisanKubun(tmpShisanPath As String)
-        Dim files As IList(Of String) = Nothing
-
-        files = clsFile.gfnGetFiles(folderPath, tmpShisanPath, dataName, True)
+        Dim files As IList(Of String) = clsFile.gfnGetFiles(folderPath, tmpShisanPath, dataName, True)
 
         ' Only the first match is deleted; when nothing matches, nothing happens.
         If files.Count > 0 Then

@@ -25,11 +25,10 @@ Public NotInheritable Class clsMessageBox
     Public Shared Function gfnShowErrorMessage(ByVal eCode As ErrorMessage, _
                                                     ByVal ParamArray astrValueArray() As String) As DialogResult
         'MessageBoxを実行する
-        Dim r As DialogResult = MessageBox.Show(String.Format(clsLabeledEnumAttribute.GetLabel(eCode).Replace(CRLF, vbCrLf), astrValueArray), _
+        Return MessageBox.Show(String.Format(clsLabeledEnumAttribute.GetLabel(eCode).Replace(CRLF, vbCrLf), astrValueArray), _
                                                         "注意", _
                                                         System.Windows.Forms.MessageBoxButtons.OK, _
                                                         System.Windows.Forms.MessageBoxIcon.Error)
-        Return r
     End Function
 
     ''' <summary>エラーメッセージを表示します。</summary>
@@ -37,11 +36,10 @@ Public NotInheritable Class clsMessageBox
     ''' <remarks></remarks>
     Public Shared Function gfnShowErrorMessage(ByVal astrMessage As String) As DialogResult
         'MessageBoxを実行する
-        Dim r As DialogResult = MessageBox.Show(astrMessage, _
+        Return MessageBox.Show(astrMessage, _
                                                        "注意", _
                                                        System.Windows.Forms.MessageBoxButtons.OK, _
                                                        System.Windows.Forms.MessageBoxIcon.Error)
-        Return r
     End Function
 
     ''' <summary>
@@ -49,14 +47,13 @@ Public NotInheritable Class clsMessageBox
     ''' dialog shows the URL, the code and the message.
     ''' </summary>
     Public Shared Function gfnShowErrorMessageOfNetwork(astrMessageId As String, astrMessage As String) As DialogResult
-        Dim r As DialogResult = MessageBox.Show(String.Format(
+        Return MessageBox.Show(String.Format(
             "URL　{0}" & vbNewLine & vbNewLine &
             "コード:{1}" & vbNewLine & vbNewLine &
             "{2}", clsConstNetwork.URL, astrMessageId, astrMessage), _
                                                        "電子請求受付システム", _
                                                        System.Windows.Forms.MessageBoxButtons.OK, _
                                                        System.Windows.Forms.MessageBoxIcon.Error)
-        Return r
     End Function
 
     ''' <summary>
@@ -76,7 +73,7 @@ Public NotInheritable Class clsMessageBox
             astrMessageId = "ISF-IWS"
         End If
 
-        Dim r As DialogResult = MessageBox.Show(String.Format(
+        Return MessageBox.Show(String.Format(
             "URL　{0}" & vbNewLine & vbNewLine &
             "コード:{1}" & vbNewLine & vbNewLine &
             "ご迷惑をお掛けしています。" & vbNewLine &
@@ -85,6 +82,5 @@ Public NotInheritable Class clsMessageBox
                                                        "電子請求受付システム", _
                                                        System.Windows.Forms.MessageBoxButtons.OK, _
                                                        System.Windows.Forms.MessageBoxIcon.Error)
-        Return r
     End Function
 End Class

@@ -60,9 +60,6 @@ Public Class frmCommunicate
         clsControl.gsbAjustForm(Me)
 
         Dim plusWitdh As Integer = lblCommunicateMsg.Size.Width - sizeBeforeAjust.Width
-        Dim plusHeight As Integer = lblCommunicateMsg.Size.Height - sizeBeforeAjust.Height
-
-        Dim sizeAfterAjust As Size = Me.lblCommunicateMsg.Size
 
         ' A form font larger than the label font adds 100 pixels of extra width.
         If Me.Font.Size > Me.lblCommunicateMsg.Font.Size Then

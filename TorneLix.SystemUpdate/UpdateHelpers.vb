@@ -510,8 +510,6 @@ Module UpdateHelpers
 
         End If
 
-        objInstallInfoDt = New DataTable
-
         objInstallInfoDt = UpdateManager.InstallInfo.Clone
 
         For i As Integer = 0 To UpdateManager.InstallInfo.Rows.Count - 1
@@ -1186,11 +1184,7 @@ Module UpdateHelpers
             Return True
         End If
 
-        Dim strKey As String
-
         For i As Integer = 0 To UpdateManager.InstallInfo.Rows.Count - 1
-
-            strKey = String.Empty
 
             '
             ' 自動アップデート以外の資産について、更新対象と一致するかを確認する
@@ -1330,7 +1324,6 @@ Module UpdateHelpers
             Else
 
                 Dim strResult As String = String.Empty
-                Dim strResultS As String = String.Empty
                 Dim strResultT As String = String.Empty
                 Dim strJigyoName As String = String.Empty
                 Dim strTaniMstName As String = String.Empty
@@ -1606,7 +1599,6 @@ Module UpdateHelpers
             ' ダウンロードした資産ファイルをアップデートリソースとしてインストール情報へ追加
             For Each cls As clsTSRENKEI.clsUpdateResource In aclsTSRENKEI.GetUpdateResourceInfo
 
-                Dim strInstallPath As String = String.Empty
                 '
                 ' 自動アップデートツールはファイル名のみ保持する
                 If cls.ResourceKbn.Equals(AssetsKbn00) OrElse cls.ResourceKbn.Equals(AssetsKbn000) Then
@@ -2214,8 +2206,7 @@ Module UpdateHelpers
     '***************************************************************************
     Friend Function pfnGetLineBreakString(ByVal astrArray() As String) As String
 
-        Dim strReturn As String = "・" & String.Join(vbNewLine & "・", astrArray)
-        Return strReturn
+        Return "・" & String.Join(vbNewLine & "・", astrArray)
 
     End Function
 

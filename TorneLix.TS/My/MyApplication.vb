@@ -90,10 +90,9 @@ Partial Class MyApplication
                 MessageBox.Show("(システムエラー)" & vbCrLf & "特定できないエラーです。" & vbCrLf & "電子請求ヘルプデスクにご連絡ください。", "システムエラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
                 '未処理例外個所を求め、ファイルに書き込む
-                Dim strStackTrace As String = Nothing
+                Dim strStackTrace As String = e.Exception.StackTrace
                 ' Only the outer exception and up to two inner levels are traced, and deeper inner
                 ' exceptions are left out.
-                strStackTrace = e.Exception.StackTrace
                 If e.Exception.InnerException IsNot Nothing Then
 
                     strStackTrace = strStackTrace & e.Exception.InnerException.StackTrace
