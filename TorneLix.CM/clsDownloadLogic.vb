@@ -155,7 +155,7 @@ Public Class clsDownloadLogic
     ''' <remarks></remarks>
     Private Sub psbCreateWebClient()
         Dim clsExtendedWebClient As New clsExtendWebClient
-        clsExtendedWebClient.pintTimeOut = 500000
+        clsExtendedWebClient.pintTimeOut = clsConstNetwork.GCintTimeOutValue
         clsExtendedWebClient.Proxy = clsNetworkManager.GetProxySetting()
         AddHandler clsExtendedWebClient.DownloadProgressChanged, AddressOf downloadClient_DownloadProgressChanged
         AddHandler clsExtendedWebClient.DownloadDataCompleted, AddressOf downloadClient_DownloadDataCompleted

@@ -88,7 +88,7 @@ Public Class frmCommunicate
         Try
 
             ' This runs on the worker thread, so the form is only reached through Invoke below.
-            Dim result As clsNetworkManager.Response = clsNetworkManager.gfnDenshiSeikyuRenkei(callerProcessName, renkeiData, "", 500000, True, False, AsyncMode.NotDisplay, True)
+            Dim result As clsNetworkManager.Response = clsNetworkManager.gfnDenshiSeikyuRenkei(callerProcessName, renkeiData, "", clsConstNetwork.GCintTimeOutValue, True, False, AsyncMode.NotDisplay, True)
 
             Try
                 ' The result is stored on the UI thread. If the form is already gone, Invoke

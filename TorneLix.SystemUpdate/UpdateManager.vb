@@ -292,10 +292,10 @@ Public Class UpdateManager
     Friend Shared Property UpdateKbn As Integer
         Get
             If UpdateSetting Is Nothing Then
-                Return -1
+                Return PCintAutoUpdateKbn_None
             End If
             ' -1 stands for "not set" and makes the automatic check open the settings window.
-            Return CInt(ReplaceNull(UpdateSetting("UpdateKbn"), -1))
+            Return CInt(ReplaceNull(UpdateSetting("UpdateKbn"), PCintAutoUpdateKbn_None))
         End Get
         Set(value As Integer)
             If UpdateSetting IsNot Nothing Then
@@ -608,7 +608,7 @@ Public Class UpdateManager
 
         ' -1 means UpdateSetting.xml holds no choice yet. The user is shown I0010 and then the
         ' settings window before any confirmation is attempted.
-        If UpdateKbn = -1 Then
+        If UpdateKbn = PCintAutoUpdateKbn_None Then
             Call frmMessage.gfnShowWindow("I0010", Nothing, False, False)
             Call frmUpdateSetting.gfnShowWindow()
         End If

@@ -18,12 +18,12 @@ Friend Class frmUpdateSetting
         ' the user must choose before Confirm will save. For -1, Close is disabled, so leaving the
         ' dialog requires a choice.
         Select Case UpdateManager.UpdateKbn
-            Case -1 '自動更新区分が-1（共有フォルダにアップデートファイル仮消し中ファイル作成：自動起動OFF中）
+            Case PCintAutoUpdateKbn_None '自動更新区分が-1（共有フォルダにアップデートファイル仮消し中ファイル作成：自動起動OFF中）
                 cmdClose.Enabled = False
                 lblMessage.Visible = True
-            Case 1 '自動更新区分が1（自動）
+            Case PCintAutoUpdateKbn_Auto '自動更新区分が1（自動）
                 rdoAuto.Checked = True
-            Case 2 '自動更新区分が2（手動）
+            Case PCintAutoUpdateKbn_Manual '自動更新区分が2（手動）
                 rdoManual.Checked = True
         End Select
 
@@ -63,16 +63,16 @@ Friend Class frmUpdateSetting
     Private Sub cmdEnter_Click(sender As Object, e As EventArgs) Handles cmdEnter.Click
         ' The value stays -1 only when neither radio button is checked. The check below rejects
         ' it, so -1 is never written from this form.
-        Dim lintUpdateKbn As Integer = -1
+        Dim lintUpdateKbn As Integer = PCintAutoUpdateKbn_None
 
         '入力チェック
         If rdoAuto.Checked Then
-            lintUpdateKbn = 1 '自動更新区分：自動
+            lintUpdateKbn = PCintAutoUpdateKbn_Auto '自動更新区分：自動
         ElseIf rdoManual.Checked Then
-            lintUpdateKbn = 2 '自動更新区分：手動
+            lintUpdateKbn = PCintAutoUpdateKbn_Manual '自動更新区分：手動
         End If
 
-        If lintUpdateKbn = -1 Then
+        If lintUpdateKbn = PCintAutoUpdateKbn_None Then
             MsgBox("自動でアップデートを確認する、または手動でアップデートを確認するのいずれかを選択してください。", MsgBoxStyle.Critical, "注意")
             Exit Sub
         End If
