@@ -20,8 +20,6 @@ Friend Class clsTSRENKEI
         End Get
     End Property
 
-    '***** 148_自動アップデート改修
-
     ''' <summary>
     ''' アップデート区分
     ''' </summary>
@@ -230,8 +228,6 @@ Friend Class clsTSRENKEI
         End Get
     End Property
 
-    '***** 148_自動アップデート改修
-
     Public Sub New(ByRef adsUpdateConfirmInfo As DataSet)
         ' Only the reference is kept. Later changes to the dataset show up in the table-reading
         ' properties, but not in the resource collection, which is filled once below.
@@ -243,8 +239,6 @@ Friend Class clsTSRENKEI
     End Sub
 
     Private pdsUpdateConfirmInfo As DataSet = Nothing
-
-    '***** 148_自動アップデート改修
 
     '更新対象資源を格納するコレクション
     Private pcolUpdateResource As Collection

@@ -41,7 +41,7 @@ Public Class clsConstFile
     Public Const GCstrShinchakuJohoKanriJohoDataName As String = "新着情報画面管理情報"
     Public Const GCstrShinchakuTanisuDataName As String = "新着単位数表マスタ情報"
     Public Const GCstrTsuchiShoruiIchiranDataName As String = "通知書類一覧情報"  '本来のファイル名に変更 R1/7/31
-    Public Const GCstrLoginKanriJohoDataName As String = "ログイン管理情報" 'URNo.95 2024/5/15
+    Public Const GCstrLoginKanriJohoDataName As String = "ログイン管理情報"
     Public Const GCstrConvertLogJohoDataName As String = "コンバートログ情報"
 
     'レコード区分
@@ -207,10 +207,8 @@ Public Class clsConstFile
     Public Const GCintElementNoRiyoNisuKanrihyoGensokuNisuSowa As Integer = 34
 
     '決定項目要素番号
-    'No.1068
 
     Public Const GCintElementNoKetteiServiceCode As Integer = 8
-    'No.1068
 
     '決定項目要素番号_Start
     Public Const GCintElementNoKeiyakuKaishiDate As Integer = 10

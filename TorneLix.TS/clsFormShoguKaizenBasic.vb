@@ -240,10 +240,8 @@ Public Class clsFormShoguKaizenBasic
             Dim strToday As String = If(Now.ToString("yyyyMMdd") > "20120331", "20120331", Now.ToString("yyyyMMdd")) ' 元号欄は平成のため、上限(平成24年3月)を超える今日は上限とする
 
             ' 和暦年月設定
-            ''GAPS②の42-------------------2019/09/基準年月日範囲の拡張  CHANGE BEGIN
             txtYear.Text = clsDate.ConvertToWarekiYear(strToday)
             txtMonth.Text = clsDate.ConvertToWarekiMonth(strToday)
-            ''GAPS②の42-------------------2019/09/基準年月日範囲の拡張  CHANGE END
         End If
 
         Me.psbLimitKijunNengetsu()
@@ -269,11 +267,9 @@ Public Class clsFormShoguKaizenBasic
         End If
 
         frmDetail.pnlHome.Controls.Add(clsShoguKaizenDetail)
-        ''GAPS②の24.25.26------------------------------------------------2019/06.07.21------　CHANGE CORE BEGIN
         Dim intHeight = clsShoguKaizenDetail.Height + 100
         frmDetail.MaximumSize = New System.Drawing.Size(Me.ParentForm.MaximumSize.Width, intHeight)
         frmDetail.Height = intHeight
-        ''GAPS②の24.25.26------------------------------------------------2019/06.07.21------　CHANGE CORE END
         frmDetail.Owner = Me.ParentForm
 
         frmDetail.ShowDialog()

@@ -152,7 +152,6 @@ Partial Public Class clsValidateGyomuCheck
                         isMiyakoteiService = True
                         Exit For
                     Else
-                        'V5.0.0修正 No.2
                         '最新履歴１件のみを使用する
                         Dim target As String = shogukaizen_toku_add_rate.First
                         Dim rate As Decimal = 0D

@@ -76,7 +76,7 @@ Partial Public Class clsValidateGyomuCheck
                 If TanisuhyoMasterJ.Count > 0 Then
 
                     If TanisuhyoMasterJ.All(Function(seikyu)
-                                                Return String.Equals(seikyu.kasan_taisho, "1") 'ISSUE#1382
+                                                Return String.Equals(seikyu.kasan_taisho, "1")
                                             End Function) Then
 
                         If Not heiyou.ContainsKey(sc) Then
@@ -90,7 +90,6 @@ Partial Public Class clsValidateGyomuCheck
 
                 End If
 
-                '★審査条件追加★ISSUE#1382
                 If New String() {"22", "41", "42", "43", "44", "45", "46"}.Contains(sc) Then
 
                     If TanisuhyoMasterJ.Count > 0 Then
@@ -103,7 +102,6 @@ Partial Public Class clsValidateGyomuCheck
 
                 End If
 
-                '★審査条件追加★ISSUE#1382
                 Dim servicekind32 As List(Of String) =
                         TanisuhyoMasterJ.Select(Function(seikyu) seikyu.shikyu_kettei_srv_cd).Distinct().ToList()
 
@@ -148,7 +146,6 @@ Partial Public Class clsValidateGyomuCheck
                 End If
 
                 If TanisuhyoMasterJ.Count > 0 Then
-                    '★審査条件追加★ISSUE#1382
 
                     If TanisuhyoMasterJ.All(
                         Function(seikyu)
@@ -190,7 +187,7 @@ Partial Public Class clsValidateGyomuCheck
                 If TanisuhyoMasterK.Count > 0 Then
 
                     If TanisuhyoMasterK.All(Function(seikyu)
-                                                Return String.Equals(seikyu.kasan_taisho, "1") 'ISSUE#1382
+                                                Return String.Equals(seikyu.kasan_taisho, "1")
                                             End Function) Then
 
                         If Not heiyou.ContainsKey(sc) Then
@@ -201,7 +198,6 @@ Partial Public Class clsValidateGyomuCheck
                     End If
                 End If
 
-                '★審査条件追加★ISSUE#1382
                 If TanisuhyoMasterK.Count > 0 Then
 
                     If TanisuhyoMasterK.All(Function(seikyu)
@@ -236,7 +232,6 @@ Partial Public Class clsValidateGyomuCheck
         Dim Total As Integer = 0
 
         If clsTSUtil.GetWorkMode(record.ChangeInfoId) = WorkMode.J Then
-            '★審査条件追加★ISSUE#1382
             For Each key As String In heiyouJ221.Keys
                 ' Only kinds with at least one add-target "2" day are checked; a kind billed
                 ' only under add-target "1" is never compared with the month. Example: 20 days
@@ -259,7 +254,6 @@ Partial Public Class clsValidateGyomuCheck
                 End If
             Next
 
-            '★審査条件追加★ISSUE#1382
             If serviceC32.ContainsKey("32") AndAlso serviceC32("32") = False Then
                 ' Group total is kinds 22 and 41 to 46 under add-target "1" plus kind 32
                 ' records with add-target "2" and weekend support add "2". It runs only when a
