@@ -13,13 +13,13 @@ Public Class clsExtendWebClient
         End Get
     End Property
 
-    Private _pHttpWebRquest As Net.HttpWebRequest
-    Private Property pHttpWebRquest() As Net.HttpWebRequest
+    Private _pHttpWebRequest As Net.HttpWebRequest
+    Private Property pHttpWebRequest() As Net.HttpWebRequest
         Get
-            Return _pHttpWebRquest
+            Return _pHttpWebRequest
         End Get
         Set(ByVal Value As Net.HttpWebRequest)
-            _pHttpWebRquest = Value
+            _pHttpWebRequest = Value
         End Set
     End Property
 
@@ -121,7 +121,7 @@ Public Class clsExtendWebClient
             ' Set before Abort so the completion that follows can be told apart from a user
             ' cancel.
             pclsExtendWebClient.pblnIsTimeout = True
-            pclsExtendWebClient.pHttpWebRquest.Abort()
+            pclsExtendWebClient.pHttpWebRequest.Abort()
         End If
     End Sub
     ''' <summary>
@@ -133,8 +133,8 @@ Public Class clsExtendWebClient
     Protected Overrides Function GetWebRequest(ByVal address As System.Uri) As System.Net.WebRequest
         ' Kept so doTimeout can abort it; the cast throws for an address that does not yield an
         ' HttpWebRequest.
-        Me.pHttpWebRquest = CType(MyBase.GetWebRequest(address), Net.HttpWebRequest)
-        Return pHttpWebRquest
+        Me.pHttpWebRequest = CType(MyBase.GetWebRequest(address), Net.HttpWebRequest)
+        Return pHttpWebRequest
     End Function
 
 End Class

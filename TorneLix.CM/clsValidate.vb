@@ -38,17 +38,17 @@ Public Class clsValidate
     ''' <remarks></remarks>
     Public Shared Function gfnGetByteCount(ByVal asValue As String) As Integer
 
-        Dim lngByteCount As Integer = 0
+        Dim intByteCount As Integer = 0
 
         If Not gfnChkEmpty(asValue, False) Then
-            lngByteCount = 0
+            intByteCount = 0
         Else
             ' Counts Shift_JIS bytes: 1 for half-width characters and 2 for full-width ones.
             ' Example: "aあ" gives 3. A string of only spaces gives 0.
-            lngByteCount = System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(asValue)
+            intByteCount = System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(asValue)
         End If
 
-        Return lngByteCount
+        Return intByteCount
 
     End Function
 

@@ -74,7 +74,7 @@ Public Class frmCommunicate
     ''-------------------------------------------------------------------------
     '''<summary>ダウンロード処理</summary>
     ''-------------------------------------------------------------------------
-    Private Sub frmDownload_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+    Private Sub frmCommunicate_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         ' Measured from the first show, so the close wait stops once more than 500 ms have passed
         ' since then.
         stopwatchForDl.Start()
@@ -167,7 +167,7 @@ Public Class frmCommunicate
     '''<summary>キャンセルボタン押下処理</summary>
     ''-------------------------------------------------------------------------
     Private Sub cmdCancel_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
-        Call psbConfirmDownloadCancel()
+        Call psbConfirmCommunicateCancel()
     End Sub
 
     ''' <summary>
@@ -175,12 +175,12 @@ Public Class frmCommunicate
     ''' </summary>
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    Private Sub frmDownload_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmCommunicate_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         ' フォームクローズする場合
         If isCommunicating Then
             ' A declined question keeps the form open, unless the work finished while the question
             ' was shown.
-            e.Cancel = Not psbConfirmDownloadCancel()
+            e.Cancel = Not psbConfirmCommunicateCancel()
             If e.Cancel AndAlso isCommunicating Then
                 Exit Sub
             End If
@@ -216,7 +216,7 @@ Public Class frmCommunicate
     ''' </summary>
     ''' <remarks></remarks>
     ''-------------------------------------------------------------------------
-    Private Function psbConfirmDownloadCancel() As Boolean
+    Private Function psbConfirmCommunicateCancel() As Boolean
         Dim cntxt As String = clsMessage.gfnGetQuestionMessage(QuestionMessage.Q1003, New String() {clsConstRepMsg.GCstrReplaceQ1003_1})
         ' Button2 is the default, so pressing Enter does not confirm the cancel.
         cancelFrm = New frmQuestionDialog(cntxt, Windows.Forms.MessageBoxDefaultButton.Button2, False)

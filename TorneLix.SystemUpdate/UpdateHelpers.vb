@@ -477,7 +477,7 @@ Module UpdateHelpers
     End Function
 
     '***************************************************************************
-    '*　関数名　：pfnStartUpdateConfrirmRun()
+    '*　関数名　：pfnStartUpdateConfirmRun()
     '*　機能　　：起動時アップデート指定確認処理
     '*　備考　　：
     '*　→起動時アップデート指定 = 'False'の場合
@@ -488,7 +488,7 @@ Module UpdateHelpers
     '*　　市町村毎のマスタバージョン）が一致するリソースを対象とする
     '*　　対象がある場合、条件分岐メソッドの戻り値としてTrueを返す
     '***************************************************************************
-    Friend Function pfnStartUpdateConfrirmRun(ByVal astrSystemVersion As String, _
+    Friend Function pfnStartUpdateConfirmRun(ByVal astrSystemVersion As String, _
                                               Optional ByRef astrCityCd() As String = Nothing, _
                                               Optional ByRef astrCityName() As String = Nothing, _
                                               Optional ByRef astrMasterVersion() As String = Nothing, _
@@ -497,7 +497,7 @@ Module UpdateHelpers
                                               Optional ByRef astrRelationSystemPath() As String = Nothing, _
                                               Optional ByRef ablnCheckSystemProcess As Boolean = False) As Boolean
 
-        pfnStartUpdateConfrirmRun = True
+        pfnStartUpdateConfirmRun = True
 
         ' ダウンロードしてきたリソースと引数のバージョンが一致するリソースがあった場合処理続行
         Dim blnStartUpdate As Boolean = True
@@ -1265,7 +1265,7 @@ Module UpdateHelpers
             ' 対象ファイルは
             ' 稼働ファイル、オプション機能ファイル、インストーラー、マニュアル(01,02,03,04,05)
             ' 単位マスタ標準(11,12)、地域生活事業用マスタ(13)
-            If .UpdateResourceExistInstraller() AndAlso Not .UpdateResourceExistTaniMstHyoJun() AndAlso Not .UpdateResourceExisTaniMst() Then
+            If .UpdateResourceExistInstaller() AndAlso Not .UpdateResourceExistTaniMstHyoJun() AndAlso Not .UpdateResourceExistTaniMst() Then
                 ' システムのみの場合
                 If Not astrUpdateResourceDisp Is Nothing Then
                     For Each cls As clsTSRENKEI.clsUpdateResource In .GetUpdateResourceInfo
@@ -1279,7 +1279,7 @@ Module UpdateHelpers
                     Next
                 End If
 
-            ElseIf Not .UpdateResourceExistInstraller() AndAlso .UpdateResourceExistTaniMstHyoJun() AndAlso Not .UpdateResourceExisTaniMst() Then
+            ElseIf Not .UpdateResourceExistInstaller() AndAlso .UpdateResourceExistTaniMstHyoJun() AndAlso Not .UpdateResourceExistTaniMst() Then
                 If Not astrUpdateResourceDisp Is Nothing Then
                     For Each cls As clsTSRENKEI.clsUpdateResource In .GetUpdateResourceInfo
                         Select Case cls.ResourceKbn
@@ -1290,7 +1290,7 @@ Module UpdateHelpers
                     Next
                 End If
 
-            ElseIf Not .UpdateResourceExistInstraller() AndAlso Not .UpdateResourceExistTaniMstHyoJun() AndAlso .UpdateResourceExisTaniMst() Then
+            ElseIf Not .UpdateResourceExistInstaller() AndAlso Not .UpdateResourceExistTaniMstHyoJun() AndAlso .UpdateResourceExistTaniMst() Then
                 ' 地域生活のみの場合
 
                 astrUpdateResourceDisp = "以下の市町村の地域生活支援単位数表マスタの最新バージョンがリリースされております。" & vbNewLine
@@ -1330,7 +1330,7 @@ Module UpdateHelpers
                 Dim strJigyoVer As String = String.Empty
 
                 ' 地域生活以外
-                If Not .UpdateResourceExisTaniMst() Then
+                If Not .UpdateResourceExistTaniMst() Then
                     If Not astrUpdateResourceDisp Is Nothing Then
 
                         For Each cls As clsTSRENKEI.clsUpdateResource In .GetUpdateResourceInfo
@@ -1703,11 +1703,11 @@ Module UpdateHelpers
     End Function
 
     '***************************************************************************
-    '*　メソッド名　：Function pfnUpdataRunProcess()
+    '*　メソッド名　：Function pfnUpdateRunProcess()
     '*　機能　    　：ダウンロードした自動アップデートツールの実行を行う（管理者権限）
     '*　備考　　　　：
     '***************************************************************************
-    Friend Function pfnUpdataRunProcess(ByVal astrInstallInfoPass As String, _
+    Friend Function pfnUpdateRunProcess(ByVal astrInstallInfoPass As String, _
                                         ByVal astrAutoUpdateKbn As String, _
                                         ByVal astrAppExecuteDirectory As String, _
                                         ByVal astrResourcePass As String, _

@@ -283,7 +283,7 @@ Public Class UpdateManager
 
     ''' <summary>
     ''' アップデート区分
-    '''      (-1:未設定 0:自動アップデート 1:手動アップデート)
+    '''      (-1:未設定 1:自動アップデート 2:手動アップデート)
     ''' </summary>
     Friend Shared Property UpdateKbn As Integer
         Get
@@ -610,7 +610,7 @@ Public Class UpdateManager
         '-------------------------------------------------------------------------------------
         ' アップデート開始前確認
         '-------------------------------------------------------------------------------------
-        If pfnStartUpdateConfrirmRun(astrSystemVersion, astrCityCd, astrCityName, astrMasterVersion, astrUpdSystemName, astrRelationSystemName, astrRelationSystemPath, ablnSystemMsgHideSet) = False Then
+        If pfnStartUpdateConfirmRun(astrSystemVersion, astrCityCd, astrCityName, astrMasterVersion, astrUpdSystemName, astrRelationSystemName, astrRelationSystemPath, ablnSystemMsgHideSet) = False Then
             If ablnSystemMsgHideSet = False Then
                 Return False
             End If
@@ -672,7 +672,7 @@ Public Class UpdateManager
             '-------------------------------------------------------------------------------------
             ' アップデート処理実行(SCVCK011呼び出し)
             '-------------------------------------------------------------------------------------
-            If pfnUpdataRunProcess(ResourcePath & "InstallInfo.xml", UpdateCheckKbn, Application.ExecutablePath, ResourcePath, UpdPath & "Install.log") = True Then
+            If pfnUpdateRunProcess(ResourcePath & "InstallInfo.xml", UpdateCheckKbn, Application.ExecutablePath, ResourcePath, UpdPath & "Install.log") = True Then
                 Return True
             End If
             '-------------------------------------------------------------------------------------
@@ -1067,9 +1067,9 @@ Public Class UpdateManager
         ' standard master resource OrElse (TaniMst resource = False)". The OS and install-path
         ' checks run in every case except one: TaniMst alone is present, with no installer or
         ' standard master resource.
-        If objUpdate.UpdateResourceExistInstraller _
+        If objUpdate.UpdateResourceExistInstaller _
         OrElse objUpdate.UpdateResourceExistTaniMstHyoJun _
-        OrElse objUpdate.UpdateResourceExisTaniMst = False Then
+        OrElse objUpdate.UpdateResourceExistTaniMst = False Then
 
             '-------------------------------------------------------------------------------------
             ' サーバーOS判定
@@ -1097,9 +1097,9 @@ Public Class UpdateManager
         ' Same grouping as the earlier test. With an installer or standard master update, or with
         ' no TaniMst resource, the update is only marked as pending. With TaniMst alone, the
         ' install runs at once, below.
-        If objUpdate.UpdateResourceExistInstraller _
+        If objUpdate.UpdateResourceExistInstaller _
         OrElse objUpdate.UpdateResourceExistTaniMstHyoJun _
-        OrElse objUpdate.UpdateResourceExisTaniMst = False Then
+        OrElse objUpdate.UpdateResourceExistTaniMst = False Then
             Call frmMessage.gfnShowWindow("I0050", Nothing, False, False)
 
             StartingUpdate = "True"

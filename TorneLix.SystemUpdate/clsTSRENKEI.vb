@@ -119,14 +119,14 @@ Friend Class clsTSRENKEI
     ''' <value></value>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Friend ReadOnly Property UpdateResourceExistInstraller() As Boolean
+    Friend ReadOnly Property UpdateResourceExistInstaller() As Boolean
         Get
             Dim wblnResult As Boolean = False
             Dim wclsResource As clsUpdateResource = Nothing
 
             If GetUpdateResourceInfo Is Nothing _
             OrElse GetUpdateResourceInfo.Count = 0 Then
-                UpdateResourceExistInstraller = wblnResult
+                UpdateResourceExistInstaller = wblnResult
                 Exit Property
             End If
 
@@ -140,7 +140,7 @@ Friend Class clsTSRENKEI
                 End Select
             Next
             '返戻値の設定
-            UpdateResourceExistInstraller = wblnResult
+            UpdateResourceExistInstaller = wblnResult
 
             wclsResource = Nothing
         End Get
@@ -185,14 +185,14 @@ Friend Class clsTSRENKEI
     ''' <value></value>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Friend ReadOnly Property UpdateResourceExisTaniMst() As Boolean
+    Friend ReadOnly Property UpdateResourceExistTaniMst() As Boolean
         Get
             Dim wblnResult As Boolean = False
             Dim wclsResource As clsUpdateResource = Nothing
 
             If GetUpdateResourceInfo Is Nothing _
             OrElse GetUpdateResourceInfo.Count = 0 Then
-                UpdateResourceExisTaniMst = wblnResult
+                UpdateResourceExistTaniMst = wblnResult
                 Exit Property
             End If
 
@@ -205,7 +205,7 @@ Friend Class clsTSRENKEI
                 End Select
             Next
             '返戻値の設定
-            UpdateResourceExisTaniMst = wblnResult
+            UpdateResourceExistTaniMst = wblnResult
 
             wclsResource = Nothing
         End Get
