@@ -404,7 +404,7 @@ Public Class clsSendData
         ' written in place. The caller's array is the same instance and sees the names too.
         For i As Integer = Me.psrtDataCountArray.GetLowerBound(0) To Me.psrtDataCountArray.GetUpperBound(0)
 
-            Select Case CType(Me.psrtDataCountArray(i).ShikibetsuBango, ShikibetsuBango)
+            Select Case Me.psrtDataCountArray(i).ShikibetsuBango
                 Case ShikibetsuBango.J131
                     '2014/04より前の提供年月は介護給付費等明細書情報とする
                     If Me.psrtDataCountArray(i).TeikyoDate < "201404" Then
@@ -424,7 +424,7 @@ Public Class clsSendData
             End Select
             ' Reached by every entry not finished by Continue For above. The name comes from
             ' the label attached to the ShikibetsuBango value.
-            Me.psrtDataCountArray(i).SyoruiName = clsLabeledEnumAttribute.GetLabel(CType(Me.psrtDataCountArray(i).ShikibetsuBango, ShikibetsuBango))
+            Me.psrtDataCountArray(i).SyoruiName = clsLabeledEnumAttribute.GetLabel(Me.psrtDataCountArray(i).ShikibetsuBango)
         Next
     End Sub
     ''' <summary>

@@ -85,7 +85,7 @@ Partial Public Class clsButtonBase
     Public Sub DisplayTsushinIcon()
         ' A new bitmap is built from the resource on every call.
         Dim icon As New Bitmap((clsTSUtil.GetResourceByResourceName("icon_tsushin_hassei.gif")))
-        Me.Image = CType(icon, Image)
+        Me.Image = icon
         ' Left alignment keeps the icon beside the caption instead of over it.
         Me.ImageAlign = ContentAlignment.MiddleLeft
     End Sub

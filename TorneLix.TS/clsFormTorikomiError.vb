@@ -260,7 +260,7 @@ Partial Public Class clsFormTorikomiError
             frmChild.pnlHome.Controls.Add(frmSubMenuPanel)
 
             'ウィンドウサイズの決定
-            CType(frmChild, System.Windows.Forms.Form).MaximumSize = New System.Drawing.Size(CType(frmChild, System.Windows.Forms.Form).MaximumSize.Width, pintSubKakuninWindowHeight + frmChild.OverFormHeight)
+            frmChild.MaximumSize = New System.Drawing.Size(frmChild.MaximumSize.Width, pintSubKakuninWindowHeight + frmChild.OverFormHeight)
             ' Height and maximum height use the same total, pintSubKakuninWindowHeight plus the
             ' frame overhead.
             frmChild.Height = pintSubKakuninWindowHeight + frmChild.OverFormHeight

@@ -1282,8 +1282,8 @@ Public Class clsMaster
         End If
 
         If Not clsValidate.gfnChkEmpty(aobjRequiredControl.Text, False) Then
-            psbSetErrMessage(aobjRequiredControl, aintChekType, ErrorMessage.E0031, CStr(aobjRequiredControl.CaptionText))
-            clsMessageBox.gfnShowErrorMessage(ErrorMessage.E0031, CStr(aobjRequiredControl.CaptionText))
+            psbSetErrMessage(aobjRequiredControl, aintChekType, ErrorMessage.E0031, aobjRequiredControl.CaptionText)
+            clsMessageBox.gfnShowErrorMessage(ErrorMessage.E0031, aobjRequiredControl.CaptionText)
             Return False
         End If
 
@@ -1309,8 +1309,8 @@ Public Class clsMaster
 
         '全角チェック
         If Not clsValidate.gfnChkHalf(aobjRequiredControl.Text) Then
-            psbSetErrMessage(aobjRequiredControl, aintChekType, ErrorMessage.E0025, CStr(aobjRequiredControl.CaptionText))
-            clsMessageBox.gfnShowErrorMessage(ErrorMessage.E0025, CStr(aobjRequiredControl.CaptionText))
+            psbSetErrMessage(aobjRequiredControl, aintChekType, ErrorMessage.E0025, aobjRequiredControl.CaptionText)
+            clsMessageBox.gfnShowErrorMessage(ErrorMessage.E0025, aobjRequiredControl.CaptionText)
             Return False
 
             '使用できない文字チェック
@@ -1355,8 +1355,8 @@ Public Class clsMaster
             Return False
 
         ElseIf Not clsValidate.gfnChkFull(aobjRequiredControl.Text) Then
-            psbSetErrMessage(aobjRequiredControl, aintChekType, ErrorMessage.E0026, CStr(aobjRequiredControl.CaptionText))
-            clsMessageBox.gfnShowErrorMessage(ErrorMessage.E0026, CStr(aobjRequiredControl.CaptionText))
+            psbSetErrMessage(aobjRequiredControl, aintChekType, ErrorMessage.E0026, aobjRequiredControl.CaptionText)
+            clsMessageBox.gfnShowErrorMessage(ErrorMessage.E0026, aobjRequiredControl.CaptionText)
             Return False
 
         End If
@@ -1410,8 +1410,8 @@ Public Class clsMaster
 
         '半角チェック
         If Not clsValidate.gfnChkHalf(aobjRequiredControl.Text) Then
-            psbSetErrMessage(aobjRequiredControl, aintChekType, ErrorMessage.E0027, CStr(aobjRequiredControl.CaptionText))
-            clsMessageBox.gfnShowErrorMessage(ErrorMessage.E0027, CStr(aobjRequiredControl.CaptionText))
+            psbSetErrMessage(aobjRequiredControl, aintChekType, ErrorMessage.E0027, aobjRequiredControl.CaptionText)
+            clsMessageBox.gfnShowErrorMessage(ErrorMessage.E0027, aobjRequiredControl.CaptionText)
             Return False
         Else
             '禁止文字チェック
@@ -1458,8 +1458,8 @@ Public Class clsMaster
 
         '半角チェック
         If Not clsValidate.gfnChkHalf(aobjRequiredControl.Text) Then
-            psbSetErrMessage(aobjRequiredControl, aintChekType, ErrorMessage.E0027, CStr(aobjRequiredControl.CaptionText))
-            clsMessageBox.gfnShowErrorMessage(ErrorMessage.E0027, CStr(aobjRequiredControl.CaptionText))
+            psbSetErrMessage(aobjRequiredControl, aintChekType, ErrorMessage.E0027, aobjRequiredControl.CaptionText)
+            clsMessageBox.gfnShowErrorMessage(ErrorMessage.E0027, aobjRequiredControl.CaptionText)
             ' The box is cleared on failure, so the Validating handler saves the empty text as the
             ' last failed value.
             Me.txtPassword.Text = String.Empty

@@ -57,7 +57,7 @@ Public Class clsServiceShurui
                 Case ServiceMode.J
                     ' J票の処遇軽減事業種別の場合
 
-                    lblServiceShurui.Text = CStr(clsLabeledEnumAttribute.GetLabel(_ServiceShuruiJ))
+                    lblServiceShurui.Text = clsLabeledEnumAttribute.GetLabel(_ServiceShuruiJ)
 
             End Select
         End Set
@@ -77,7 +77,7 @@ Public Class clsServiceShurui
                 Case ServiceMode.K
                     ' K票の処遇軽減事業種別の場合
 
-                    lblServiceShurui.Text = CStr(clsLabeledEnumAttribute.GetLabel(_ServiceShuruiK))
+                    lblServiceShurui.Text = clsLabeledEnumAttribute.GetLabel(_ServiceShuruiK)
 
             End Select
         End Set

@@ -89,7 +89,7 @@ Public Class clsValidateGyomuCheckEF72
                 ' line is not reported.
                 If Decimal.TryParse(rate, rateNum) Then
                     '単位数　> （単位数の合計 * (% / 100 - 1)）
-                    If tani > CInt(Math.Round(sum * (CDec(rateNum / 100) - 1), MidpointRounding.AwayFromZero)) Then
+                    If tani > CInt(Math.Round(sum * (rateNum / 100 - 1), MidpointRounding.AwayFromZero)) Then
                         Continue For
                     Else
                         ok = False

@@ -453,7 +453,7 @@ Public NotInheritable Class clsXml
             '新しい配列の長さで割ったあまりの位置に、XORでコピー
             Dim pos As Integer = 0
             For i As Integer = 0 To bytes.Length - 1
-                newBytes(pos) = CType(newBytes(pos) Xor bytes(i), Byte)
+                newBytes(pos) = newBytes(pos) Xor bytes(i)
                 pos += 1
                 If newBytes.Length <= pos Then
                     pos = 0

@@ -169,7 +169,7 @@ Public Class frmTorikomiProgress
 
         For Each fileType As DataType In initializeData.Keys
 
-            clsProgress.FileWeights.Add(fileType.ToString(), New clsProgress.clsValidateWeight(CDbl(initializeData(fileType) / baseTotalSize), False))
+            clsProgress.FileWeights.Add(fileType.ToString(), New clsProgress.clsValidateWeight(initializeData(fileType) / baseTotalSize, False))
 
         Next
 
