@@ -780,7 +780,6 @@ Public Class clsDenshiSeikyuRenkei
                     insertRow.Saishin = "-"
                 Else
                     '一覧データ上にデータがあるが、ローカルに一切データ未登録の場合の挿入
-                    Dim changeDateOld As String = String.Empty
                     Dim kenName As String = String.Empty
                     Try
                         ' The first two digits of the municipality number are read as the
@@ -2176,7 +2175,6 @@ Public Class clsDenshiSeikyuRenkei
             'Datasetが取得出来ないのはファイルで返却されたとき
 
             Dim userInstallFolderName As String = Environment.GetEnvironmentVariable("TEMP")
-            Dim renkeiFolderName As String = String.Empty
             ' The TEMP folder must exist; otherwise E0018 is raised as clsDataAccessException
             ' before anything is written.
             If Not clsFile.gfnFolderExists(userInstallFolderName, "情報") Then

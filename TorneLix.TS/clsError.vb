@@ -274,8 +274,6 @@ Public NotInheritable Class clsError
     ''' <returns>整形後ログ文字列</returns>
     Private Shared Function pfnGetSystemInfo() As String
         '初期化
-        '実行フォルダパス
-        Dim strPath As String = String.Empty
         'オペレーティングシステムバージョン
         Dim strOperationSystemVersion As String = String.Empty
         '.NETFrameworkバージョン
@@ -311,8 +309,6 @@ Public NotInheritable Class clsError
                                 , ByVal aApplicationMode As ApplicationMode _
                                 , ByVal aDairininMode As Boolean?) As String
 
-        'アセンブリバージョン
-        Dim apVer As Object = Nothing
         'アプリケーションバージョン
         Dim strApplicationVersion As String = String.Empty
         '実行フォルダパス
@@ -350,7 +346,6 @@ Public NotInheritable Class clsError
 
         '■■■アプリケーションのバージョン情報をセット■■■
         Try
-            apVer = (System.Reflection.Assembly.GetExecutingAssembly().GetName().Version)    '.NET Framework(アセンブリ)の型バージョン
             'アプリケーションバージョン
             strApplicationVersion = String.Format(GCstrErrorLogFormat, "アプリケーションバージョン", astrApplicationVersion)
         Catch ex As Exception

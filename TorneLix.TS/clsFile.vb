@@ -182,8 +182,6 @@ Public NotInheritable Class clsFile
       rijndael.IV = ResizeBytesArray(rgbKey, rijndael.IV.Length)
       '読み込むファイル
       Using aFs As New System.IO.FileStream(astrFilePath, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-        '読み込む
-        Dim byteReadData(CInt(aFs.Length - 1)) As Byte
         'RijndaelManagedオブジェクトからICryptoTransformオブジェクトを作成
         Using DeStream As New System.Security.Cryptography.CryptoStream(aFs, rijndael.CreateDecryptor(), System.Security.Cryptography.CryptoStreamMode.Read)
           '復号した全バイトを書き出す（暗号文の長さはパディング分だけ長い）

@@ -452,7 +452,6 @@ Public Class clsFormSoshinRirekiNew
 
     Private Sub psbUpdateSoshinRirekiByTotatsuNo(totatsuNo As String, kihonStatusMei As String, subStatusMei As String)
         Dim statusColumnName As String = Me.dstTransaction.T01.SoshinKekkaColumn.ColumnName
-        Dim koshinNichijiColumnName As String = Me.dstTransaction.T01.KoshinNichijiColumn.ColumnName
 
         Dim totatsuNoColumnName As String = Me.dstTransaction.T01.TotatsuNoColumn.ColumnName
         ' The filter covers all of T01, not only the rows in the current view. Every row with this
@@ -709,7 +708,6 @@ Public Class clsFormSoshinRirekiNew
         seikyuSaki = pfnGetSelectSeikyusaki()
 
         'データの取得
-        Dim dst As New dstTransaction
         Dim rows0() As dstTransaction.T01InfoRow
         ' Fill reloads the whole T01Info table, and the office, month and destination are matched
         ' in memory.

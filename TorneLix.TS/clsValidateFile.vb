@@ -117,7 +117,6 @@ Public Class clsValidateFile
     Dim strDataTypeJisseki As String = String.Empty
 
     Dim strDataTypeKihon As String = String.Empty
-    Dim strDataTypeMeisai As String = String.Empty
 
     Me.Errors.Clear()
 
@@ -140,7 +139,6 @@ Public Class clsValidateFile
       ElseIf fileInfo.FileType.ToString.Equals(DataType.J41.ToString()) _
         OrElse fileInfo.FileType.ToString.Equals(DataType.K41.ToString()) Then
         isIdoMeisai = True
-        strDataTypeMeisai = fileInfo.FileType.ToString
       End If
     Next
     'データ種別J61,K61が存在かつJ11,J21,K11,K21が不存在
@@ -537,7 +535,6 @@ Public Class clsValidateFile
                                     ByVal allRecord()() As String, ByVal astrDataType As String, ByVal astrJigyoshoNo As String,
                                     ByVal astrDate As String, ByVal astrTodofuken As String)
 
-    Dim dataRecordName As String = dataTypeName & " データレコード"
     Dim rowNum As Integer = 0
     Dim recordNum As Integer = 0
 

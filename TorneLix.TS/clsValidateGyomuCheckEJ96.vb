@@ -64,11 +64,10 @@ Public Class clsValidateGyomuCheckEJ96
             OrElse Changekubun.Equals("J131") _
             OrElse Changekubun.Equals("J221") Then
 
-            ' Only J121 keeps the previous record's fields 24 and 25. For J131 and J221 they are
-            ' replaced by an empty string before the condition below.
+            ' Only J121 keeps the previous record's field 24. For J131 and J221 it is replaced by an
+            ' empty string before the condition below.
             If Not Changekubun.Equals("J121") Then
                 KitakuHatsuTime = String.Empty
-                KoryoHatsuTime = String.Empty
             End If
 
             If aclsValidateGyomuCheck.gfnIsNullOrZero(SadenMatsubanTime) = True AndAlso _

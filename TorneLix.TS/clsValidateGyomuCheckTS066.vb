@@ -40,7 +40,6 @@ Public Class clsValidateGyomuCheckTS066
         End If
 
         Dim IsNormal = True
-        Dim HasErrorRecord = False
 
         For Each Contract In Contracts
 

@@ -125,9 +125,6 @@ Public Class frmTorikomiProgress
         End If
 
         Dim intDiffWidth As Integer = (Me.lblTorikomiProgressMessage.Size.Width - beforeSize.Width)
-        Dim intDiffHeight As Integer = (Me.lblTorikomiProgressMessage.Size.Height - beforeSize.Height)
-
-        Dim checkStringsize As Size = Me.lblTorikomiProgressMessage.Size
 
         If (Me.Font.Size > Me.lblTorikomiProgressMessage.Font.Size) Then
             intDiffWidth = intDiffWidth + 100
