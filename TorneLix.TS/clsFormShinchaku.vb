@@ -18,7 +18,7 @@ Public Class clsFormShinchaku : Inherits clsUserControlBase : Implements impForm
 #Region "メンバー変数・プロパティ"
 
     ''' <summary>
-    ''' NHO-2357 電子請求連携クラス
+    ''' 電子請求連携クラス
     ''' </summary>
     ''' <remarks></remarks>
     Dim denshiSeikyuRenkei As New clsDenshiSeikyuRenkei
@@ -69,7 +69,6 @@ Public Class clsFormShinchaku : Inherits clsUserControlBase : Implements impForm
     ''' <summary>
     ''' 新着情報取得画面初期処理
     ''' </summary>
-    ''' <remarks>NHO-2357</remarks>
     Public Sub gsbInit() Implements impFormControl.gsbInit
 
         '新着情報の自動取得、最終取得日時、請求情報を表示
@@ -87,7 +86,6 @@ Public Class clsFormShinchaku : Inherits clsUserControlBase : Implements impForm
     ''' </summary>
     ''' <param name="kyoseiTsuchin">強制通信フラグ</param>
     ''' <returns>取得成功・失敗フラグ</returns>
-    ''' <remarks>NHO-2357</remarks>
     Private Function pfnShinchakuJohoSetting(ByVal kyoseiTsuchin As Boolean) As Boolean
 
         '新着情報の自動取得設定を表示
@@ -193,7 +191,6 @@ Public Class clsFormShinchaku : Inherits clsUserControlBase : Implements impForm
 
         End If
 
-        'NHO-1282
         Dim colName As String = DstTransaction.T01.SoshinNichijiColumn.ColumnName
         Dim maxt01Row As dstTransaction.T01Row = clsTSUtil.GetMaxRowData(Of dstTransaction.T01Row)(DstTransaction.T01, colName)
         Dim nichiji As String = maxt01Row.SoshinNichiji
@@ -254,7 +251,6 @@ Public Class clsFormShinchaku : Inherits clsUserControlBase : Implements impForm
     ''' <summary>
     ''' 現在の状況を表示する
     ''' </summary>
-    ''' <remarks>NHO-2357</remarks>
     Private Sub psbDisplayTsushinKankaku()
 
         If chkJidoTsushinSettei.Checked = False Then
@@ -326,7 +322,6 @@ Public Class clsFormShinchaku : Inherits clsUserControlBase : Implements impForm
     ''' <summary>
     ''' 新着情報の行の高さ調整
     ''' </summary>
-    ''' <remarks>NHO-2357</remarks>
     Private Sub psbShinchakuJohoRowHeightSetting()
         '表示内容に応じて行の高さが変わる様に設定
         dgvShinchaku.AutoResizeRows(DataGridViewAutoSizeRowsMode.AllCells)
@@ -349,7 +344,6 @@ Public Class clsFormShinchaku : Inherits clsUserControlBase : Implements impForm
     ''' </summary>
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    ''' <remarks>NHO-2357</remarks>
     Private Sub cmdShinchakuJohoShutoku_Click(sender As Object,
                                               e As EventArgs) _
                 Handles cmdShinchakuJohoShutoku.Click
@@ -368,7 +362,6 @@ Public Class clsFormShinchaku : Inherits clsUserControlBase : Implements impForm
     ''' </summary>
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    ''' <remarks>NHO-2357</remarks>
     Private Sub chkJidoTsushinSettei_CheckedChanged(sender As Object,
                                                     e As EventArgs) _
             Handles chkJidoTsushinSettei.CheckedChanged
