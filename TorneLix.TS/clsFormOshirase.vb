@@ -318,8 +318,8 @@ Public Class clsFormOshirase
             ' psbKijiSetting.
             Case kiji.yukokikannai.ToString()
                 '有効期間内のとき、提示終了日が今日以降のものを表示
-                Dim enokiFromday As String = DateTime.Today.ToString("yyyyMMdd")
-                sqlWhere = Me.dstTransaction.T02Oshirase.TeijiShuuryoubiColumn.ColumnName & " >= '" & enokiFromday & "'"
+                Dim today As String = DateTime.Today.ToString("yyyyMMdd")
+                sqlWhere = Me.dstTransaction.T02Oshirase.TeijiShuuryoubiColumn.ColumnName & " >= '" & today & "'"
             Case kiji.shinchaku.ToString()
                 '新着の記事のとき、新着情報フラグが1（新着）もしくは2（新規）のものを表示
                 sqlWhere = Me.dstTransaction.T02Oshirase.ShinchakuJouhouFlagColumn.ColumnName & " = '1' OR " & Me.dstTransaction.T02Oshirase.ShinchakuJouhouFlagColumn.ColumnName & " = '2'"

@@ -917,28 +917,28 @@ Public Class clsFormSoshinRirekiNew
             Next
         End If
 
-        Dim dfd As clsDenshiSeikyuRenkei.FileData
-        dfd = denshiSeikyuRenkei.gfnTsuchiBunshoShutoku(Me.LoginJigyoshoNo, Me.DairininMode, clsDate.ParseWareki(Me.cmbSeikyuNengetsu.Text).ToString("yyyyMM"),
+        Dim fileData As clsDenshiSeikyuRenkei.FileData
+        fileData = denshiSeikyuRenkei.gfnTsuchiBunshoShutoku(Me.LoginJigyoshoNo, Me.DairininMode, clsDate.ParseWareki(Me.cmbSeikyuNengetsu.Text).ToString("yyyyMM"),
                                                         todofukenCode, tsuuchiBunshoBangouList, userId)
         ' When no file comes back, the method exits without refreshing.
-        If dfd Is Nothing OrElse dfd.Data Is Nothing Then Exit Sub
+        If fileData Is Nothing OrElse fileData.Data Is Nothing Then Exit Sub
 
         Dim filePath As String = String.Empty
         Me.SaveFileDialog.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
-        Me.SaveFileDialog.FileName = dfd.Name
+        Me.SaveFileDialog.FileName = fileData.Name
         ' Whether or not the file is saved, a silent refresh follows, with the server-returned
         ' user id as fallback.
         If Me.SaveFileDialog.ShowDialog() = DialogResult.OK Then
             filePath = Me.SaveFileDialog.FileName
         Else
-            SaishinJohoKoshin(False, dfd.UserId)
+            SaishinJohoKoshin(False, fileData.UserId)
             Return
         End If
 
         '通知書類をファイル出力する
-        clsFile.gsbCreateFile(filePath, dfd.Data, "通知書類")
+        clsFile.gsbCreateFile(filePath, fileData.Data, "通知書類")
 
-        SaishinJohoKoshin(False, dfd.UserId)
+        SaishinJohoKoshin(False, fileData.UserId)
     End Sub
 
     Private Sub dgvTsuchiBunsho_Leave(sender As Object, e As EventArgs) Handles dgvTsuchiBunsho.Leave

@@ -39,19 +39,19 @@ Public Class clsReadValidateSettingFile
         ''Resourceファイルの読込み
         Dim executingAsm As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly()
         Dim resourceNames As String() = executingAsm.GetManifestResourceNames()
-        Dim resullttname As String = String.Empty
+        Dim matchedResourceName As String = String.Empty
 
         ' Matching is by substring and the loop never exits early, so when several resource names
         ' contain fileName, the last one listed wins.
         For Each resourceName As String In resourceNames
             If resourceName.Contains(fileName) Then
-                resullttname = resourceName
+                matchedResourceName = resourceName
             End If
         Next
 
         ' When no resource matches, data is left unchanged with no error.
-        If Not String.IsNullOrEmpty(resullttname) Then
-            Using setteingFileStream As Stream = executingAsm.GetManifestResourceStream(resullttname)
+        If Not String.IsNullOrEmpty(matchedResourceName) Then
+            Using setteingFileStream As Stream = executingAsm.GetManifestResourceStream(matchedResourceName)
                 data.ReadXml(setteingFileStream)
             End Using
         End If

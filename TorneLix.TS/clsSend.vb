@@ -2202,20 +2202,20 @@ Public Class clsSend
     ''' <param name="strParameterXmlPath">パラメータXMLファイルのパス</param>
     ''' <remarks>終了コードを返却する</remarks>
     Private Function pfnStartSendProgram(ByVal astrTempPath As String, ByVal aobjS1CLEnc As S1CLEncrypter, ByVal strParameterXmlPath As String) As Boolean
-        Dim HandyProcessBoot As System.Diagnostics.Process
+        Dim sendClientProcess As System.Diagnostics.Process
         Dim intExitCode As Integer
 
         Try
 
-            HandyProcessBoot = New System.Diagnostics.Process()
+            sendClientProcess = New System.Diagnostics.Process()
             ' The client path comes from the registry value named here.
-            HandyProcessBoot.StartInfo.FileName = clsRegistry.gfnGetValue("SOFTWARE\kokuho\eSeikyuClient\S1CLOfficeClient", "Path") '【2015.08.11】
+            sendClientProcess.StartInfo.FileName = clsRegistry.gfnGetValue("SOFTWARE\kokuho\eSeikyuClient\S1CLOfficeClient", "Path") '【2015.08.11】
             ' Quoted so that a TEMP path containing spaces arrives as a single argument.
-            HandyProcessBoot.StartInfo.Arguments = """" & strParameterXmlPath & """"
-            HandyProcessBoot.Start()
+            sendClientProcess.StartInfo.Arguments = """" & strParameterXmlPath & """"
+            sendClientProcess.Start()
             ' There is no timeout; the call blocks for as long as the client runs.
-            HandyProcessBoot.WaitForExit()
-            intExitCode = HandyProcessBoot.ExitCode
+            sendClientProcess.WaitForExit()
+            intExitCode = sendClientProcess.ExitCode
             ' Unix keeps only the low 8 bits of an exit status: there the sending client exits with its code's upper byte (&H10 for &H1000).
             If Environment.OSVersion.Platform = PlatformID.Unix Then intExitCode <<= 8
 

@@ -182,7 +182,7 @@ Partial Public Class clsValidateGyomuCheck
 
         Dim rtnVal As Boolean = True
         For Each fields As String() In records
-            Dim sFukushiyougubin As String = fields(indexKangoCode)
+            Dim serviceCode As String = fields(indexKangoCode)
             Dim hasError As Boolean = False
 
             ' Kinds other than 基本情報 and 食事 leave hasError False, so their rows never fail.
@@ -190,14 +190,14 @@ Partial Public Class clsValidateGyomuCheck
             If shubetsu = JohoShubetsu.基本情報 Then
 
                 If clsTSUtil.GetWorkMode(record.ChangeInfoId) = WorkMode.J Then
-                    Dim seikyuJRecords = clsTanisuhyoMaster.GetSeikyuRecordsGroupJ(sFukushiyougubin, maxTargetYm)
+                    Dim seikyuJRecords = clsTanisuhyoMaster.GetSeikyuRecordsGroupJ(serviceCode, maxTargetYm)
 
                     ' All is True on an empty set, so the Count guard stops a code with no master
                     ' records from being flagged. An error needs every matching record to have the
                     ' flag "1".
                     hasError = (seikyuJRecords.Count > 0 AndAlso seikyuJRecords.All(Function(r) r.ryokinhasseiKbn = "1"))
                 Else
-                    Dim seikyuKRecords = clsTanisuhyoMaster.GetSeikyuRecordsGroupK(sFukushiyougubin, maxTargetYm)
+                    Dim seikyuKRecords = clsTanisuhyoMaster.GetSeikyuRecordsGroupK(serviceCode, maxTargetYm)
 
                     ' For K basic information the flag column switches at 201910: RyokinhasseiKbn1
                     ' before it, RyokinhasseiKbn0 from then on.
@@ -211,11 +211,11 @@ Partial Public Class clsValidateGyomuCheck
             ElseIf shubetsu = JohoShubetsu.食事 Then
 
                 If clsTSUtil.GetWorkMode(record.ChangeInfoId) = WorkMode.J Then
-                    Dim seikyuJRecords = clsTanisuhyoMaster.GetSeikyuRecordsGroupJ(sFukushiyougubin, maxTargetYm)
+                    Dim seikyuJRecords = clsTanisuhyoMaster.GetSeikyuRecordsGroupJ(serviceCode, maxTargetYm)
 
                     hasError = (seikyuJRecords.Count > 0 AndAlso seikyuJRecords.All(Function(r) r.ryokinhasseiKbn = "1"))
                 Else
-                    Dim seikyuKRecords = clsTanisuhyoMaster.GetSeikyuRecordsGroupK(sFukushiyougubin, maxTargetYm)
+                    Dim seikyuKRecords = clsTanisuhyoMaster.GetSeikyuRecordsGroupK(serviceCode, maxTargetYm)
 
                     ' 食事 under K always uses RyokinhasseiKbn0, with no switch by month.
                     hasError = (seikyuKRecords.Count > 0 AndAlso seikyuKRecords.All(Function(r) r.RyokinhasseiKbn0 = "1"))

@@ -149,14 +149,14 @@ Partial Public Class clsValidateGyomuCheck
             End Select
 
             For Each seirecord In SeikyushoNengetsuMeisaiOver
-                Dim officeNumber As String = seirecord(4)
+                Dim teikyoYm As String = seirecord(4)
                 Dim SeiTaniTanka As Integer = pfnCtoInt(seirecord(15))
 
                 Dim shuruiCodes As List(Of Integer)
                 If clsTSUtil.GetWorkMode(record.ChangeInfoId) = WorkMode.J Then
                     '請求書作成時点で有効な単位単価を取得
                     shuruiCodes =
-                    clsTanisuhyoMaster.GetEffectiveTankaRecordsJByServiceShuruiCode(targetServiceShuruiCode, officeNumber).
+                    clsTanisuhyoMaster.GetEffectiveTankaRecordsJByServiceShuruiCode(targetServiceShuruiCode, teikyoYm).
                         Where(AddressOf tankaFilter).
                         Select(
                             Function(tanka)
@@ -168,7 +168,7 @@ Partial Public Class clsValidateGyomuCheck
                 Else
                     '請求書作成時点で有効な単位単価を取得
                     shuruiCodes =
-                    clsTanisuhyoMaster.GetEffectiveTankaRecordsKByServiceShuruiCode(targetServiceShuruiCode, officeNumber).
+                    clsTanisuhyoMaster.GetEffectiveTankaRecordsKByServiceShuruiCode(targetServiceShuruiCode, teikyoYm).
                         Where(AddressOf tanka_hpshisetsuFilter).
                         Select(
                             Function(tanka)
@@ -215,11 +215,11 @@ Partial Public Class clsValidateGyomuCheck
         Dim SeikyushoSaishinShoriNengetsu = From fields In record.ReferenceRecordDataList Where String.Equals(fields(3), "03")
 
         ' This value is used as a year-month string in the comparisons below.
-        Dim officeNumber As String = SeikyushoSaishinShoriNengetsuOver(0)(4)
+        Dim teikyoYm As String = SeikyushoSaishinShoriNengetsuOver(0)(4)
 
         ' This is a string comparison, so it orders correctly only for fixed-width six-digit
         ' values. For example, 201805 compares at or above 201804.
-        Dim IsTaniTandaHaibun04Higime = String.Compare(officeNumber, "201804") >= 0
+        Dim IsTaniTandaHaibun04Higime = String.Compare(teikyoYm, "201804") >= 0
 
         Dim blnReturn = True
         Dim ServiceShuruiCodes As New List(Of String)
@@ -247,22 +247,22 @@ Partial Public Class clsValidateGyomuCheck
                     '単位数集計データに該当レコードが存在する
                     Select Case record.ChangeInfoId
                         Case ShikibetsuBango.J311.ToString
-                            IsAnyValidShukeiSaishuu = clsTanisuhyoMaster.GetEffectiveSeikyuRecordsJByServiceCode(ServiceShuruiCode, officeNumber).
+                            IsAnyValidShukeiSaishuu = clsTanisuhyoMaster.GetEffectiveSeikyuRecordsJByServiceCode(ServiceShuruiCode, teikyoYm).
                             Where(Function(field) Not String.Equals(field.jigyosha_gensan, "2")).Any()
                         Case ShikibetsuBango.J312.ToString, ShikibetsuBango.J321.ToString
                             If IsTaniTandaHaibun04Higime Then
-                                IsAnyValidShukeiSaishuu = clsTanisuhyoMaster.GetEffectiveSeikyuRecordsJByServiceCode(ServiceShuruiCode, officeNumber).
+                                IsAnyValidShukeiSaishuu = clsTanisuhyoMaster.GetEffectiveSeikyuRecordsJByServiceCode(ServiceShuruiCode, teikyoYm).
                                                             Where(Function(field) String.Equals(field.kasan_taisho, "1")).Any()
                             Else
-                                IsAnyValidShukeiSaishuu = clsTanisuhyoMaster.GetEffectiveSeikyuRecordsJByServiceCode(ServiceShuruiCode, officeNumber).
+                                IsAnyValidShukeiSaishuu = clsTanisuhyoMaster.GetEffectiveSeikyuRecordsJByServiceCode(ServiceShuruiCode, teikyoYm).
                                                             Where(Function(field) Not String.Equals(field.srv_kbn, "04")).Any()
                             End If
                         Case ShikibetsuBango.K311.ToString, ShikibetsuBango.K321.ToString
                             If IsTaniTandaHaibun04Higime Then
-                                IsAnyValidShukeiSaishuu = clsTanisuhyoMaster.GetEffectiveSeikyuRecordsKByServiceCode(ServiceShuruiCode, officeNumber).
+                                IsAnyValidShukeiSaishuu = clsTanisuhyoMaster.GetEffectiveSeikyuRecordsKByServiceCode(ServiceShuruiCode, teikyoYm).
                                                             Where(Function(field) String.Equals(field.kasan_taisho, "1")).Any()
                             Else
-                                IsAnyValidShukeiSaishuu = clsTanisuhyoMaster.GetEffectiveSeikyuRecordsKByServiceCode(ServiceShuruiCode, officeNumber).
+                                IsAnyValidShukeiSaishuu = clsTanisuhyoMaster.GetEffectiveSeikyuRecordsKByServiceCode(ServiceShuruiCode, teikyoYm).
                                                             Where(Function(field) Not String.Equals(field.srv_kbn, "04")).Any()
                             End If
                     End Select
@@ -276,7 +276,7 @@ Partial Public Class clsValidateGyomuCheck
                     ' The error variant depends on the year-month: values before 201810 get
                     ' EE35_01, and values from 201810 onward get EE35_02. Both point at field
                     ' 11.
-                    If String.Compare(officeNumber, "201810") < 0 Then
+                    If String.Compare(teikyoYm, "201810") < 0 Then
                         psbAddErrorInfoSimple(ErrorConfigList.EE35_01, MeisaiRecord, 11)
                     Else
                         psbAddErrorInfoSimple(ErrorConfigList.EE35_02, MeisaiRecord, 11)

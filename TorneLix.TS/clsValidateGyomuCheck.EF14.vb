@@ -28,91 +28,91 @@ Partial Public Class clsValidateGyomuCheck
         If pfnIsExecuteValidate(record, "EF14", listRecordId, Nothing, Nothing) = False Then Return True
 
         ' ***** 検証処理 *****
-        Dim DrawingRecords = From fields In record.ReferenceRecordDataList Where String.Equals(fields(3), "03")
+        Dim meisaiRecords = From fields In record.ReferenceRecordDataList Where String.Equals(fields(3), "03")
         Dim Result As Boolean = True
 
-        Dim count As Boolean = False
+        Dim isTokuAddOnly As Boolean = False
         ' Keyed by the first two characters of column 8 (service type); holds the full code and
         ' column 1 of the first record whose entries all carry the special add-on.
-        Dim NewList = New Dictionary(Of String, Tuple(Of String, Integer))
-        For Each item In DrawingRecords
+        Dim tokuAddRecordByKind = New Dictionary(Of String, Tuple(Of String, Integer))
+        For Each item In meisaiRecords
 
-            Dim WeirdData = item(8)
+            Dim serviceCode = item(8)
             ' Substring(0, 2) throws if column 8 is shorter than two characters.
-            Dim Weird = WeirdData.Substring(0, 2)
-            Dim CareServices = item(4)
+            Dim serviceShuruiCode = serviceCode.Substring(0, 2)
+            Dim teikyoYm = item(4)
             If clsTSUtil.GetWorkMode(record.ChangeInfoId) = WorkMode.J Then
-                Dim Weirdqa = clsTanisuhyoMaster.GetSeikyuRecordsGroupJ(WeirdData, CareServices)
+                Dim seikyuRows = clsTanisuhyoMaster.GetSeikyuRecordsGroupJ(serviceCode, teikyoYm)
 
                 ' All() is True on an empty list, so a code with no unit-table entries must be
                 ' forced to False here.
-                If Weirdqa.Count > 0 Then
-                    count = Weirdqa.All(Function(seikyu) String.Equals(seikyu.shogukaizen_toku_add, "2"))
+                If seikyuRows.Count > 0 Then
+                    isTokuAddOnly = seikyuRows.All(Function(seikyu) String.Equals(seikyu.shogukaizen_toku_add, "2"))
                 Else
-                    count = False
+                    isTokuAddOnly = False
                 End If
 
             Else
-                Dim Weirdas As List(Of dstTanisuhyoMaster.tani_cnt_hpshisetsu_seikyuRow) = clsTanisuhyoMaster.GetSeikyuRecordsGroupK(WeirdData, CareServices)
-                If Weirdas.Count > 0 Then
-                    count = Weirdas.All(Function(seikyu) String.Equals(seikyu.shogukaizen_toku_add, "2"))
+                Dim seikyuRows As List(Of dstTanisuhyoMaster.tani_cnt_hpshisetsu_seikyuRow) = clsTanisuhyoMaster.GetSeikyuRecordsGroupK(serviceCode, teikyoYm)
+                If seikyuRows.Count > 0 Then
+                    isTokuAddOnly = seikyuRows.All(Function(seikyu) String.Equals(seikyu.shogukaizen_toku_add, "2"))
                 Else
-                    count = False
+                    isTokuAddOnly = False
                 End If
 
             End If
-            If count = True Then
+            If isTokuAddOnly = True Then
                 ' Only the first matching record per type is kept; later ones never appear in the
                 ' error text.
-                If Not NewList.ContainsKey(Weird) Then
-                    NewList(Weird) = New Tuple(Of String, Integer)(WeirdData, CInt(item(1)))
+                If Not tokuAddRecordByKind.ContainsKey(serviceShuruiCode) Then
+                    tokuAddRecordByKind(serviceShuruiCode) = New Tuple(Of String, Integer)(serviceCode, CInt(item(1)))
                 End If
             End If
         Next
 
         ' With no special add-on record, nothing can conflict.
-        If NewList.Count = 0 Then
+        If tokuAddRecordByKind.Count = 0 Then
             Return True
         End If
 
-        ' DrawingRecords is a deferred query, so this loop re-runs the filter over the same list.
-        For Each item In DrawingRecords
-            Dim awgad = item(8)
+        ' meisaiRecords is a deferred query, so this loop re-runs the filter over the same list.
+        For Each item In meisaiRecords
+            Dim serviceCode = item(8)
 
-            Dim awd = awgad.Substring(0, 2)
-            Dim awds = item(4)
-            If NewList.ContainsKey(awd) Then
+            Dim serviceShuruiCode = serviceCode.Substring(0, 2)
+            Dim teikyoYm = item(4)
+            If tokuAddRecordByKind.ContainsKey(serviceShuruiCode) Then
             Else
                 Continue For
             End If
-            Dim aws As Boolean = False
+            Dim isShogukaizenAddOnly As Boolean = False
             If clsTSUtil.GetWorkMode(record.ChangeInfoId) = WorkMode.J Then
-                Dim tessss = clsTanisuhyoMaster.GetSeikyuRecordsGroupJ(awgad, awds)
-                If tessss.Count > 0 Then
-                    aws = tessss.All(Function(seikyu) String.Equals(seikyu.shogukaizen_add, "2"))
+                Dim seikyuRows = clsTanisuhyoMaster.GetSeikyuRecordsGroupJ(serviceCode, teikyoYm)
+                If seikyuRows.Count > 0 Then
+                    isShogukaizenAddOnly = seikyuRows.All(Function(seikyu) String.Equals(seikyu.shogukaizen_add, "2"))
                 Else
-                    aws = False
+                    isShogukaizenAddOnly = False
                 End If
 
             Else
-                Dim tessss As List(Of dstTanisuhyoMaster.tani_cnt_hpshisetsu_seikyuRow) = clsTanisuhyoMaster.GetSeikyuRecordsGroupK(awgad, awds)
+                Dim seikyuRows As List(Of dstTanisuhyoMaster.tani_cnt_hpshisetsu_seikyuRow) = clsTanisuhyoMaster.GetSeikyuRecordsGroupK(serviceCode, teikyoYm)
 
-                If tessss.Count > 0 Then
-                    aws = tessss.All(Function(seikyu) String.Equals(seikyu.shogukaizen_add, "2"))
+                If seikyuRows.Count > 0 Then
+                    isShogukaizenAddOnly = seikyuRows.All(Function(seikyu) String.Equals(seikyu.shogukaizen_add, "2"))
                 Else
-                    aws = False
+                    isShogukaizenAddOnly = False
                 End If
             End If
-            If aws Then
-                Dim DaseServices As Integer = CInt(item(1))
-                Dim servicesNam = pfnGetRecordName(item)
-                Dim servicesNams = pfnGetColumnName(item, 8)
-                Dim date8 = NewList.Item(awd).Item1
-                Dim listt = NewList.Item(awd).Item2
+            If isShogukaizenAddOnly Then
+                Dim recordNo As Integer = CInt(item(1))
+                Dim recordName = pfnGetRecordName(item)
+                Dim columnName = pfnGetColumnName(item, 8)
+                Dim tokuServiceCode = tokuAddRecordByKind.Item(serviceShuruiCode).Item1
+                Dim tokuRecordNo = tokuAddRecordByKind.Item(serviceShuruiCode).Item2
                 ' Argument order: the flagged record's values first, then the stored special
                 ' add-on record's.
-                Dim ssssssds = String.Format(Me.ErrorConfigList.EF14.ErrorInfo, DaseServices, 9, servicesNam, servicesNams, awgad, listt, 9, servicesNam, servicesNams, date8)
-                Call psbAddErrorInfo(Me.ErrorConfigList.EF14, item, ssssssds, New String() {awgad, date8}, Nothing)
+                Dim errorInfo = String.Format(Me.ErrorConfigList.EF14.ErrorInfo, recordNo, 9, recordName, columnName, serviceCode, tokuRecordNo, 9, recordName, columnName, tokuServiceCode)
+                Call psbAddErrorInfo(Me.ErrorConfigList.EF14, item, errorInfo, New String() {serviceCode, tokuServiceCode}, Nothing)
                 ' Does not stop at the first error, so every conflicting record is reported.
                 Result = False
             End If

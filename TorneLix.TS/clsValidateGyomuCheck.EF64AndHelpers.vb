@@ -28,13 +28,13 @@ Partial Public Class clsValidateGyomuCheck
         Const serviceShuruiCode As String = "03"
 
         'チェック対象の識別番号
-        Dim kaRares As String() = {ShikibetsuBango.J121.ToString, ShikibetsuBango.J131.ToString,
+        Dim targetShikibetsuBangoList As String() = {ShikibetsuBango.J121.ToString, ShikibetsuBango.J131.ToString,
                                   ShikibetsuBango.J141.ToString, ShikibetsuBango.J221.ToString,
                                   ShikibetsuBango.K121.ToString, ShikibetsuBango.K122.ToString,
                                   ShikibetsuBango.K221.ToString}
 
         '対象レコードでない場合、チェックを行わない。
-        If pfnIsExecuteValidate(record, errorCodeName, targetShikibetsuBangoList:=kaRares) = False Then
+        If pfnIsExecuteValidate(record, errorCodeName, targetShikibetsuBangoList:=targetShikibetsuBangoList) = False Then
             pfnCheckEF64 = True
             Return pfnCheckEF64
         End If
@@ -43,7 +43,7 @@ Partial Public Class clsValidateGyomuCheck
         pfnCheckEF64 = True
 
         '同じ種類支給限度基準額管理対象サービスのサービスの1明細単位のレコード取得
-        Dim RefindhRecords = From fields In record.ReferenceRecordDataList
+        Dim meisaiRecords = From fields In record.ReferenceRecordDataList
                             Where (String.Equals(fields(3), serviceShuruiCode)
                                    )
                         Select fields
@@ -51,16 +51,16 @@ Partial Public Class clsValidateGyomuCheck
         '商品種類ごとの単位数を格納する
         Dim shohinTaniDict As New Dictionary(Of String, Integer)
 
-        For Each gridh In RefindhRecords
+        For Each fields In meisaiRecords
             '類型コードを保持
-            Dim ruikeiCd As String = gridh(8)
+            Dim ruikeiCd As String = fields(8)
             ' Substring(0, 2) throws if the type code is null or shorter than two characters.
             Dim shohinShubetsuCd As String = ruikeiCd.Substring(0, 2)
 
             '商品種類ごとの単位数を求める
-            Dim shisetsuKbn As String = gridh(4)
+            Dim shisetsuKbn As String = fields(4)
             ' Non-numeric units count as 0 and add nothing to the total.
-            Dim shohinTani As Integer = pfnCtoInt(gridh(11))
+            Dim shohinTani As Integer = pfnCtoInt(fields(11))
             Dim seikyuGaito As Boolean
             ' The work mode decides which master group is read. The second pass must use the same
             ' mode so its totals and caps match.
@@ -87,12 +87,12 @@ Partial Public Class clsValidateGyomuCheck
         ' The second pass re-runs the same deferred query over ReferenceRecordDataList. It must
         ' stay after the totalling loop, because every cap depends on the finished category
         ' totals.
-        For Each gridh In RefindhRecords
+        For Each fields In meisaiRecords
             '類型コードを保持
-            Dim ruikeiCd As String = gridh(8)
+            Dim ruikeiCd As String = fields(8)
             Dim shohinShubetsuCd As String = ruikeiCd.Substring(0, 2)
 
-            Dim refKindCode As String = gridh(4)
+            Dim refKindCode As String = fields(4)
             Dim addKindCode As String = shohinShubetsuCd
             Dim kettei処遇改善加算率 As Decimal = 0
             Dim shohinMaxTani As Integer = 0
@@ -252,8 +252,8 @@ Partial Public Class clsValidateGyomuCheck
             ' Only this record's own units are compared, against a cap built from the whole
             ' category total. If a rate lookup failed, no error is raised for this record, even
             ' when earlier rows produced a cap.
-            If Not hasGettingRateErr AndAlso pfnCtoInt(gridh(11)) > shohinMaxTani Then
-                psbAddErrorInfoSimple(ErrorConfigList.EF64, gridh, 11)
+            If Not hasGettingRateErr AndAlso pfnCtoInt(fields(11)) > shohinMaxTani Then
+                psbAddErrorInfoSimple(ErrorConfigList.EF64, fields, 11)
                 pfnCheckEF64 = False
             End If
 

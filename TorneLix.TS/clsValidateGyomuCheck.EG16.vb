@@ -118,19 +118,19 @@ Partial Public Class clsValidateGyomuCheck
                         ' Days count only if every distinct decision service code of the
                         ' matched rows has an effective decision master row on the service
                         ' date; the first missing one stops the loop.
-                        Dim shukyushudo As Boolean = True
+                        Dim allKetteiFound As Boolean = True
                         For Each Tani_ketteiR As String In servicekind32
                             Dim TanisuhyoMasterJ1 As List(Of dstTanisuhyoMaster.tani_cnt_ketteiRow) =
                                 clsTanisuhyoMaster.GetEffectiveKetteiRecordsJByServiceCode(Tani_ketteiR, sd)
 
-                            shukyushudo = TanisuhyoMasterJ1.Select(Function(a) a).Any()
+                            allKetteiFound = TanisuhyoMasterJ1.Select(Function(a) a).Any()
 
-                            If shukyushudo = False Then
+                            If allKetteiFound = False Then
                                 Exit For
                             End If
                         Next
 
-                        If shukyushudo Then
+                        If allKetteiFound Then
                             If Not heiyouJ221.ContainsKey(sc) Then
                                 heiyouJ221(sc) = 0
                             End If
@@ -155,21 +155,21 @@ Partial Public Class clsValidateGyomuCheck
                                        String.Equals(seikyu.donichi_etc_day_shien_add, "2")
                         End Function) Then
 
-                        Dim shukyushudo As Boolean = True
+                        Dim allKetteiFound As Boolean = True
 
                         For Each Tani_ketteiR As String In servicekind32
 
                             Dim TanisuhyoMasterJ1 As List(Of dstTanisuhyoMaster.tani_cnt_ketteiRow) =
                             clsTanisuhyoMaster.GetEffectiveKetteiRecordsJByServiceCode(Tani_ketteiR, sd)
 
-                            shukyushudo = TanisuhyoMasterJ1.Select(Function(a) a).Any()
+                            allKetteiFound = TanisuhyoMasterJ1.Select(Function(a) a).Any()
 
-                            If shukyushudo = False Then
+                            If allKetteiFound = False Then
                                 Exit For
                             End If
                         Next
 
-                        If shukyushudo Then
+                        If allKetteiFound Then
                             heiyouJ222 += donichi
 
                             hpRecords32.Add(fields)

@@ -10,7 +10,7 @@ Partial Public Class clsValidateGyomuCheck
     ''' <returns></returns>
     ''' <remarks></remarks>
     Private Function pfnCheckEG21(record As ConnectRecordInfo) As Boolean
-        ' Per user key, adds minimum units and field-10 values from "03" rows and warns when the
+        ' Per service kind, adds minimum units and field-10 values from "03" rows and warns when the
         ' sum exceeds the month's days less two; J121 records with a qualifying "04" row
         ' accumulate nothing.
         Dim ShareEG21Service() As String = {
@@ -41,24 +41,24 @@ Partial Public Class clsValidateGyomuCheck
         For Each J11_Unit As String() In J11_List
 
             Dim ServicecdJ61 = J11_Unit(8)
-            ' The first two characters of the service code are the user key; a shorter code throws
+            ' The first two characters of the service code are the service kind code; a shorter code throws
             ' here.
-            Dim UserId As String = ServicecdJ61.Substring(0, 2)
+            Dim serviceShuruiCode As String = ServicecdJ61.Substring(0, 2)
             Dim ServiceYyyyMm = J11_Unit(4)
             Dim IdoKaigoKasanKbn As Integer = pfnCtoInt(J11_Unit(10))
 
-            If Not RiyoshaDic_J12User_AllS1unit.ContainsKey(UserId) Then
+            If Not RiyoshaDic_J12User_AllS1unit.ContainsKey(serviceShuruiCode) Then
                 If record.ChangeInfoId = ShikibetsuBango.J121.ToString Then
-                    ' The value does not depend on UserId, so every user in this record gets the
+                    ' The value does not depend on serviceShuruiCode, so every user in this record gets the
                     ' same result, taken from all "04" rows and only for J121 records.
-                    RiyoshaDic_J12User_AllS1unit(UserId) = J12_List.Any(AddressOf J12_Unit_IsHenkoes1unit)
+                    RiyoshaDic_J12User_AllS1unit(serviceShuruiCode) = J12_List.Any(AddressOf J12_Unit_IsHenkoes1unit)
                 Else
-                    RiyoshaDic_J12User_AllS1unit(UserId) = False
+                    RiyoshaDic_J12User_AllS1unit(serviceShuruiCode) = False
                 End If
             End If
 
             '事業所変更あり対象利用者に存在しない場合
-            If Not RiyoshaDic_J12User_AllS1unit(UserId) Then
+            If Not RiyoshaDic_J12User_AllS1unit(serviceShuruiCode) Then
 
                 Dim Rows As List(Of dstTanisuhyoMaster.tani_cnt_seikyuRow) = clsTanisuhyoMaster.GetEffectiveSeikyuRecordsJByServiceCode(ServicecdJ61, ServiceYyyyMm)
 
@@ -75,14 +75,14 @@ Partial Public Class clsValidateGyomuCheck
                     If Rows.All(Function(seikyu) seikyu.kasan_taisho = "1") AndAlso J_Is_Exist_Row = False Then
 
                         Dim C_list As List(Of Decimal) = (From Taisho1 In Rows Select Taisho1.itchi_kans_houmonkaigo_tanisu).ToList
-                        If Not UnitRecordDic_Jigyosha.ContainsKey(UserId) Then
-                            UnitRecordDic_Jigyosha.Add(UserId, 0) 'Unitの作成
+                        If Not UnitRecordDic_Jigyosha.ContainsKey(serviceShuruiCode) Then
+                            UnitRecordDic_Jigyosha.Add(serviceShuruiCode, 0) 'Unitの作成
                         End If
                         If C_list.Count > 0 Then
                             ' Only the smallest itchi_kans_houmonkaigo_tanisu is added per "03"
                             ' row: rows of 3 and 5 add 3. Min throws on an empty list, hence the
                             ' Count test.
-                            UnitRecordDic_Jigyosha(UserId) += C_list.Min
+                            UnitRecordDic_Jigyosha(serviceShuruiCode) += C_list.Min
                         End If
                     End If
                 End If
@@ -103,14 +103,14 @@ Partial Public Class clsValidateGyomuCheck
                             If IsR41Count = False Then Exit For
                         Next
                         If IsR41Count Then
-                            If Not UnitCountIdoKaigoKasanKbnDic_Riyosha.ContainsKey(UserId) Then
-                                UnitCountIdoKaigoKasanKbnDic_Riyosha.Add(UserId, 0)
+                            If Not UnitCountIdoKaigoKasanKbnDic_Riyosha.ContainsKey(serviceShuruiCode) Then
+                                UnitCountIdoKaigoKasanKbnDic_Riyosha.Add(serviceShuruiCode, 0)
                             End If
 
-                            UnitCountIdoKaigoKasanKbnDic_Riyosha(UserId) += IdoKaigoKasanKbn
+                            UnitCountIdoKaigoKasanKbnDic_Riyosha(serviceShuruiCode) += IdoKaigoKasanKbn
                             ' The warning attaches to the first qualifying "03" row of each user.
-                            If Not J11_Riyosha_ErrorListItemInfoDic.ContainsKey(UserId) Then
-                                J11_Riyosha_ErrorListItemInfoDic.Add(UserId, J11_Unit)
+                            If Not J11_Riyosha_ErrorListItemInfoDic.ContainsKey(serviceShuruiCode) Then
+                                J11_Riyosha_ErrorListItemInfoDic.Add(serviceShuruiCode, J11_Unit)
                             End If
                         End If
                     End If
@@ -168,18 +168,18 @@ Partial Public Class clsValidateGyomuCheck
                                            }
         If Not pfnIsExecuteValidate(record, "EK25", ShareEK25Service, Nothing, Nothing) Then Return True
 
-        Dim JigyoshoName = From fields In record.ReferenceRecordDataList
+        Dim kihonRecords = From fields In record.ReferenceRecordDataList
                            Where fields(3) = "01"
 
-        Dim JigyoshoName1 = (From fields In record.ReferenceRecordDataList
+        Dim meisaiRecords = (From fields In record.ReferenceRecordDataList
                        Where fields(3) = "03")
         ' Six-digit year-month strings compare in date order, so from 201804 onward this check
         ' always passes.
-        If String.Compare(JigyoshoName(0)(4), "201804") >= 0 Then Return True
+        If String.Compare(kihonRecords(0)(4), "201804") >= 0 Then Return True
 
         Dim UnitJoList As IEnumerable(Of String())
         ' The query is deferred and runs again for each of the two loops below.
-        UnitJoList = JigyoshoName1
+        UnitJoList = meisaiRecords
 
         Dim i As Integer = 0
         For Each UnitJo As String() In UnitJoList
@@ -230,36 +230,36 @@ Partial Public Class clsValidateGyomuCheck
             Return True
         End If
 
-        Dim AllJunit = From fields In record.ReferenceRecordDataList
+        Dim meisaiRecords = From fields In record.ReferenceRecordDataList
                    Where fields(3) = "03"
 
-        Dim OneJo As String()
+        Dim meisaiFields As String()
         Dim myReturn As Boolean = True
-        For Each OneJo In AllJunit
+        For Each meisaiFields In meisaiRecords
 
-            Dim Mid2ServiceCode = OneJo(8)
+            Dim serviceCode = meisaiFields(8)
             Dim Service2ShuruiCode As String = ""
-            Service2ShuruiCode = Mid2ServiceCode.Substring(0, 2)
+            Service2ShuruiCode = serviceCode.Substring(0, 2)
             '該当のサービス種類コードのJ61レコードを取得
-            Dim ServiceYyyyMm = OneJo(4)
+            Dim ServiceYyyyMm = meisaiFields(4)
 
             ' An empty array means no matching day-count row, so this "03" row is skipped.
-            Dim Service1row As String() = pfnGetNissuRecordByServiceShuruiCode(record, Service2ShuruiCode)
-            If Service1row.Length = 0 Then
+            Dim nissuRecord As String() = pfnGetNissuRecordByServiceShuruiCode(record, Service2ShuruiCode)
+            If nissuRecord.Length = 0 Then
                 Continue For
             End If
 
             ' Field 9 must be yyyyMMdd; ParseExact throws on any other form.
-            Dim ServiceYyyyMmdd As String = Service1row(9)
+            Dim ServiceYyyyMmdd As String = nissuRecord(9)
             Dim subDate = DateTime.ParseExact(ServiceYyyyMmdd, "yyyyMMdd", Nothing)
             Dim subDateDd As String = ServiceYyyyMmdd.Substring(6, 2)
-            Dim ServiceYyyyMmToSub1 = DateTime.ParseExact(OneJo(4) + "01", "yyyyMMdd", Nothing)
+            Dim ServiceYyyyMmToSub1 = DateTime.ParseExact(meisaiFields(4) + "01", "yyyyMMdd", Nothing)
             ' DateDiff by month counts calendar month boundaries and ignores the day, so a start
             ' of 20080115 against 200901 gives 12 though fewer than twelve full months passed; the
             ' checks below therefore allow one more month when the start day is not 01.
             Dim CheckMonth = DateDiff(DateInterval.Month, subDate, ServiceYyyyMmToSub1)
             Dim J61SeikatsuDaysCount As Integer = 0
-            Dim J61Kyodos As List(Of String) = (From seikyu In clsTanisuhyoMaster.GetSeikyuRecordsGroupJ(Mid2ServiceCode, ServiceYyyyMm) Select seikyu.seikatsu_kunren_riyokikan_kbn).Distinct.ToList
+            Dim J61Kyodos As List(Of String) = (From seikyu In clsTanisuhyoMaster.GetSeikyuRecordsGroupJ(serviceCode, ServiceYyyyMm) Select seikyu.seikatsu_kunren_riyokikan_kbn).Distinct.ToList
 
 
             ' Without this skip an empty master list would leave both counts at zero, and the
@@ -359,10 +359,10 @@ Partial Public Class clsValidateGyomuCheck
                     ' A warning needs every distinct period code to meet its own condition; each
                     ' code adds at most one, so equality means none failed. Before 200904 codes 3
                     ' and 4 never count, so their presence suppresses the warning.
-                    psbAddErrorInfoSimple(ErrorConfigList.PA30_01, Service1row, 9)
+                    psbAddErrorInfoSimple(ErrorConfigList.PA30_01, nissuRecord, 9)
                     myReturn = False
                 Else
-                    psbAddErrorInfoSimple(ErrorConfigList.PA30_02, Service1row, 9)
+                    psbAddErrorInfoSimple(ErrorConfigList.PA30_02, nissuRecord, 9)
                     myReturn = False
                 End If
             End If
@@ -391,11 +391,11 @@ Partial Public Class clsValidateGyomuCheck
             Return True
         End If
 
-        Dim JigyoshoName = From fields In record.ReferenceRecordDataList
+        Dim kihonRecords = From fields In record.ReferenceRecordDataList
                            Where fields(3) = "01"
 
         ' This header month is used for every master lookup below, not each row's own field 4.
-        Dim YYYYMM As String = JigyoshoName(0)(4)
+        Dim YYYYMM As String = kihonRecords(0)(4)
         If String.Compare(YYYYMM, "201804") >= 0 Then Return True
 
         Dim UnitCount As Integer = 0

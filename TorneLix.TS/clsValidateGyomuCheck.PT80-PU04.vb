@@ -95,10 +95,10 @@ Partial Public Class clsValidateGyomuCheck
 
 
         resultBln = True
-        Dim beban As Boolean = False
+        Dim isOverLimit As Boolean = False
         ' Kind codes are tried in array order. The first code that returns a master row decides
         ' the result and ends the loop, so later codes are never checked. If no code returns a
-        ' row, beban stays False and the claim passes.
+        ' row, isOverLimit stays False and the claim passes.
         For Each itemKindCD As String In shubetsu51
             '該当する算定単位マスタからサービスコードを探す
             Dim fnPT80 As Func(Of List(Of dstTanisuhyoMaster.tani_cnt_seikyuRow), List(Of dstTanisuhyoMaster.tani_cnt_seikyuRow)) = Nothing
@@ -126,7 +126,7 @@ Partial Public Class clsValidateGyomuCheck
                     End If
                     ' Only a count strictly above the limit is an error. For example, 5 visits
                     ' against a limit of 4 fails, while 5 against 5 passes.
-                    beban = (visitNurseCount > pfnCtoInt(tanisuhyoResult.First.santei_kaisu_seigen))
+                    isOverLimit = (visitNurseCount > pfnCtoInt(tanisuhyoResult.First.santei_kaisu_seigen))
                     Exit For
                 Case Else
                     Dim fnPT80K As Func(Of List(Of dstTanisuhyoMaster.tani_cnt_hpshisetsu_seikyuRow), List(Of dstTanisuhyoMaster.tani_cnt_hpshisetsu_seikyuRow)) = Nothing
@@ -168,13 +168,13 @@ Partial Public Class clsValidateGyomuCheck
                             clsTanisuhyoMaster.GetEffectiveSeikyuRecordsKByServiceShuruiCode(
                                 itemKindCD, teikyouYearMonth, tanisuhyoKeyName, fnPT80K)
                         If kTaniResult.Count > 0 Then
-                            beban = (visitNurseCount > pfnCtoInt(kTaniResult.First.santei_kaisu_seigen))
+                            isOverLimit = (visitNurseCount > pfnCtoInt(kTaniResult.First.santei_kaisu_seigen))
                             Exit For
                         End If
                     End If
             End Select
         Next
-        If beban Then
+        If isOverLimit Then
             ' Year-months before 201810 report PT80_01 and later ones report PT80_02. Both attach
             ' the error to the "01" record and pass the visit count as the parameter.
             If String.Compare(teikyouYearMonth, "201810") < 0 Then
@@ -247,19 +247,19 @@ Partial Public Class clsValidateGyomuCheck
 
         Dim pu04tanisuhyoResult1 As List(Of dstTanisuhyoMaster.tani_cnt_seikyuRow)
 
-        Dim beban As Boolean = False
+        Dim isOverLimit As Boolean = False
 
         ' 単位数マスタ(Ｊ関連)情報を取得する
         pu04tanisuhyoResult1 =
             clsTanisuhyoMaster.GetEffectiveSeikyuRecordsJByServiceShuruiCode(
                 pu04serviceShurui, teikyoYearMonth, clsTanisuhyoMaster.QUERY_KEY_TANISUHYO_TOTSUGO_TAIKEN_RIYOU_1, clsTanisuhyoMaster.QUERY_TANISUHYO_TOTSUGO_TAIKEN_RIYOU_1)
-        ' When the master has no matching row, beban stays False and no error is recorded.
+        ' When the master has no matching row, isOverLimit stays False and no error is recorded.
         If pu04tanisuhyoResult1.Count > 0 Then
             ' 単位数マスタ存在時、取得した算定回数を超過している場合にtrue。
-            beban = (visitNurseCount > pfnCtoInt(pu04tanisuhyoResult1.First.santei_kaisu_seigen))
+            isOverLimit = (visitNurseCount > pfnCtoInt(pu04tanisuhyoResult1.First.santei_kaisu_seigen))
         End If
 
-        If beban Then
+        If isOverLimit Then
             Dim errorInfoText As String = String.Format(ErrorConfigList.PU04.ErrorInfo, visitNurseCount.ToString())
             psbAddErrorInfo(ErrorConfigList.PU04, jigyoshoKofuRecArray, errorInfoText, New String() {visitNurseCount.ToString()}, Nothing)
             resultBln = False

@@ -120,10 +120,10 @@ Public Class clsValidateGyomuCheckEF81
                     Continue For
                 End If
 
-                For Each kyouhutkebetsu In query2.ToList()
+                For Each seikyu In query2.ToList()
 
                     '単位数テーブル.算定単位区分の検索条件をセット
-                    Dim isKeikasochi As Boolean = String.Equals(kyouhutkebetsu.keikasochi_gaito_srv, "2") AndAlso {"22", "32"}.Contains(itemServiceShuruiCode)
+                    Dim isKeikasochi As Boolean = String.Equals(seikyu.keikasochi_gaito_srv, "2") AndAlso {"22", "32"}.Contains(itemServiceShuruiCode)
                     ' Transitional rows (keikasochi_gaito_srv "2") of service kinds 22 and 32
                     ' use calculation unit class 91. All other rows use 81.
                     Dim serviceKubun As String = ""

@@ -56,7 +56,7 @@ Public Class clsValidateGyomuCheckEJ16
                    Where (fields(3) = "01")   '整理番号:01が介保受給者台帳(受給なし)
 
         '変更情報ID
-        Dim gene_juky_k_upper_k_gaibu_mae As String = record.ChangeInfoId.ToString
+        Dim changeInfoId As String = record.ChangeInfoId.ToString
 
         ''''紐付く項目の取得
 
@@ -82,12 +82,12 @@ Public Class clsValidateGyomuCheckEJ16
         Dim gene_juky_b_hs_ktk As String = juky(0)(26)
 
         'J121 、J131、J221
-        If gene_juky_k_upper_k_gaibu_mae.Equals("J121") OrElse
-           gene_juky_k_upper_k_gaibu_mae.Equals("J131") OrElse
-           gene_juky_k_upper_k_gaibu_mae.Equals("J221") Then
+        If changeInfoId.Equals("J121") OrElse
+           changeInfoId.Equals("J131") OrElse
+           changeInfoId.Equals("J221") Then
 
             'J121以外の場合
-            If Not (gene_juky_k_upper_k_gaibu_mae.Equals("J121")) Then
+            If Not (changeInfoId.Equals("J121")) Then
 
                 ' Only J121 keeps fields 24 and 25. J131 and J221 clear them before any comparison
                 ' below, so their results rest on fields 23 and 26.
@@ -267,9 +267,9 @@ Public Class clsValidateGyomuCheckEJ16
             End If
 
             'K121、K122、K221
-        ElseIf gene_juky_k_upper_k_gaibu_mae.Equals("K121") OrElse
-                gene_juky_k_upper_k_gaibu_mae.Equals("K122") OrElse
-                gene_juky_k_upper_k_gaibu_mae.Equals("K221") Then
+        ElseIf changeInfoId.Equals("K121") OrElse
+                changeInfoId.Equals("K122") OrElse
+                changeInfoId.Equals("K221") Then
 
             '生活保護の受給状況_新しい値=認定済フラグの場合
             If gene_juky_b_ju_joutai.Equals(gene_juky_nin_ky_flg) Then

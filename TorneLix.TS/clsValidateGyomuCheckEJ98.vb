@@ -37,7 +37,7 @@ Public Class clsValidateGyomuCheckEJ98
         ' read below.
         Dim referenceRecords = record.ReferenceRecordDataList.Where(Function(fields) String.Equals(fields(3), "01"))
 
-        Dim sbt As String = record.ChangeInfoId.ToString
+        Dim changeInfoId As String = record.ChangeInfoId.ToString
         Dim kaigoHokenMeigai As String = referenceRecords(0)(6)
         Dim shikakuKbn As String = referenceRecords(0)(13)
         Dim nyusyoJutakuKaigoMeigai As String = referenceRecords(0)(16)
@@ -45,7 +45,7 @@ Public Class clsValidateGyomuCheckEJ98
         Dim nyusyoJutakuKaishiYmd As String = referenceRecords(0)(18)
 
         ' The J and K branches apply the same test. Any other change type leaves result True.
-        If sbt.Equals("J121") OrElse sbt.Equals("J131") OrElse sbt.Equals("J221") Then
+        If changeInfoId.Equals("J121") OrElse changeInfoId.Equals("J131") OrElse changeInfoId.Equals("J221") Then
             ' Fails when the insurer fields 16 and 6 match, field 17 is "1", and the start date in
             ' field 18 is before field 13. Both dates go through gfnCtoInt, so yyyyMMdd values
             ' compare as numbers, e.g. 20250331 < 20250401 fails.
@@ -63,7 +63,7 @@ Public Class clsValidateGyomuCheckEJ98
                 aclsValidateGyomuCheck.gsbAddErrorInfo(errConfigList.EJ98, referenceRecords(0), errorMessage, {nyusyoJutakuKaishiYmd, shikakuKbn}, Nothing)
                 result = False
             End If
-        ElseIf sbt.Equals("K122") OrElse sbt.Equals("K221") Then
+        ElseIf changeInfoId.Equals("K122") OrElse changeInfoId.Equals("K221") Then
             If nyusyoJutakuKaigoMeigai.Equals(kaigoHokenMeigai) AndAlso shikakuKbnNyusyoMoto.Equals("1") _
                 AndAlso aclsValidateGyomuCheck.gfnCtoInt(nyusyoJutakuKaishiYmd) < aclsValidateGyomuCheck.gfnCtoInt(shikakuKbn) Then
                 Dim rirekiNo As Integer = aclsValidateGyomuCheck.gfnCtoInt(referenceRecords(0)(1))

@@ -30,13 +30,13 @@ Public Class clsValidateGyomuCheckTS066
     Private Shared Function CheckMain(ByRef record As ConnectRecordInfo, ByRef aclsValidateGyomuCheck As clsValidateGyomuCheck) As Boolean
 
         Dim Contracts As IEnumerable(Of String())
-        Dim Daisansedai As IEnumerable(Of String())
+        Dim meisaiRecords As IEnumerable(Of String())
         If (clsTSUtil.GetJohoShubetsuByShikibetsuBango(record.ChangeInfoId) = JohoShubetsu.Tanisu) Then
             Contracts = record.ReferenceRecordDataList.Where(Function(fields) String.Equals(fields(3), "02"))
-            Daisansedai = record.ReferenceRecordDataList.Where(Function(fields) String.Equals(fields(3), "03"))
+            meisaiRecords = record.ReferenceRecordDataList.Where(Function(fields) String.Equals(fields(3), "03"))
         Else
             Contracts = record.ReferenceRecordDataList.Where(Function(fields) String.Equals(fields(3), "02"))
-            Daisansedai = record.ReferenceRecordDataList.Where(Function(fields) String.Equals(fields(3), "03"))
+            meisaiRecords = record.ReferenceRecordDataList.Where(Function(fields) String.Equals(fields(3), "03"))
         End If
 
         Dim IsNormal = True
@@ -110,31 +110,31 @@ Public Class clsValidateGyomuCheckTS066
 
                 ' This holds the row the error is attached to. It is the first "03" row whose
                 ' field 8 starts with the service type, or the contract itself if there is none.
-                Dim HokenjoCompatibleData As String() = Nothing
+                Dim errorTargetRecord As String() = Nothing
                 If (clsTSUtil.GetJohoShubetsuByShikibetsuBango(record.ChangeInfoId) = JohoShubetsu.Tanisu) Then
                     'サービス種類とサービス項目コードが該当するデータを検索
                     '一致していなかった場合はエラー
-                    IsEqual = Daisansedai.Where(Function(field) ListServiceShuruiCreateTeishutsuCode.Contains(field(8))).Any()
+                    IsEqual = meisaiRecords.Where(Function(field) ListServiceShuruiCreateTeishutsuCode.Contains(field(8))).Any()
 
                     '一致しない場合はサービス種類が前方一致するデータをエラー対象とする
                     If Not IsEqual Then
-                        HokenjoCompatibleData = Daisansedai.Where(Function(field) field(8).StartsWith(ServiceShurui)).FirstOrDefault()
-                        If HokenjoCompatibleData Is Nothing Then
-                            HokenjoCompatibleData = Contract
+                        errorTargetRecord = meisaiRecords.Where(Function(field) field(8).StartsWith(ServiceShurui)).FirstOrDefault()
+                        If errorTargetRecord Is Nothing Then
+                            errorTargetRecord = Contract
                         End If
                     End If
                 Else
                     'サービス種類とサービス項目コードが該当するデータを検索
                     '一致していなかった場合はエラー
-                    IsEqual = Daisansedai.Where(Function(field) field(7) = Contract(8) AndAlso ListServiceShuruiCreateTeishutsuCode.Contains(field(8))).Any()
+                    IsEqual = meisaiRecords.Where(Function(field) field(7) = Contract(8) AndAlso ListServiceShuruiCreateTeishutsuCode.Contains(field(8))).Any()
 
                     '一致しない場合はサービス種類が前方一致するデータをエラー対象とする
                     If Not IsEqual Then
                         ' Outside Tanisu, the "03" row must also have field 7 equal to the
                         ' contract's field 8.
-                        HokenjoCompatibleData = Daisansedai.Where(Function(field) field(7) = Contract(8) AndAlso field(8).StartsWith(ServiceShurui)).FirstOrDefault()
-                        If HokenjoCompatibleData Is Nothing Then
-                            HokenjoCompatibleData = Contract
+                        errorTargetRecord = meisaiRecords.Where(Function(field) field(7) = Contract(8) AndAlso field(8).StartsWith(ServiceShurui)).FirstOrDefault()
+                        If errorTargetRecord Is Nothing Then
+                            errorTargetRecord = Contract
                         End If
                     End If
                 End If
@@ -147,7 +147,7 @@ Public Class clsValidateGyomuCheckTS066
                     ' The service type fills placeholder {0} of the configured message.
                     Dim replaceValue As String = String.Format(errConf.TS066.ErrorInfo, ServiceShurui)
 
-                    aclsValidateGyomuCheck.gsbAddErrorInfo(errConf.TS066, HokenjoCompatibleData, replaceValue, New String() {ServiceShurui}, Nothing)
+                    aclsValidateGyomuCheck.gsbAddErrorInfo(errConf.TS066, errorTargetRecord, replaceValue, New String() {ServiceShurui}, Nothing)
 
                     ' The loop goes on, so every failing contract gets its own error.
                     IsNormal = False
