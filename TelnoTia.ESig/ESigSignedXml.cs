@@ -109,7 +109,9 @@ namespace TelnoTia.ESig
 			AsymmetricAlgorithm key = null;
 
 			// Returns at the first RSAKeyValue or DSAKeyValue clause found; a certificate key is
-			// used only when no such clause comes before it.
+			// used only when no such clause comes before it. The walk over KeyInfo goes on from
+			// where the previous call stopped and starts over once it returns null, so the base
+			// class's CheckSignature() tries each key once and then stops.
 			if (m_keyInfoEnum == null)
 			{
 				m_keyInfoEnum = this.KeyInfo.GetEnumerator();
