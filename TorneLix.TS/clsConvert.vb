@@ -34,6 +34,7 @@ Public Class clsConvert
                                             , ex _
                                                 , "特定できないエラーです。" _
                                                     , "")
+            Return
         End Try
 
         ' Runs only when C001 has no OK row. An earlier NG row does not block a retry, so each
