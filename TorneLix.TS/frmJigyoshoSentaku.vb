@@ -113,6 +113,7 @@ Public Class frmJigyoshoSentaku
         '「単票一覧画面」を起動（dialog)
         Dim dlg As New frmStandAloneForm
         dlg.ShowDialog()
+        dlg.Dispose()
 
         Call psbInit()
 
@@ -142,6 +143,7 @@ Public Class frmJigyoshoSentaku
         '「事業所情報登録」を起動（dialog)
         Dim dlg As New frmJigyoshoToroku
         dlg.ShowDialog()
+        dlg.Dispose()
 
         Call psbInit()
 
@@ -161,6 +163,7 @@ Public Class frmJigyoshoSentaku
         '「代理人登録」を起動(dialog)
         Dim dlg As New frmDairininToroku
         dlg.ShowDialog()
+        dlg.Dispose()
 
         Call psbInit()
 
