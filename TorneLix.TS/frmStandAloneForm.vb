@@ -412,6 +412,7 @@ Partial Public Class frmStandAloneForm
             ' Lets the content be scrolled when the dialog is shorter than it.
             openForm.pnlHome.AutoScroll = True
             openForm.ShowDialog()
+            openForm.Dispose()
 
         End If
 
@@ -559,6 +560,7 @@ Partial Public Class frmStandAloneForm
         openForm.pnlHome.Controls.Add(oshiraseForm)
         openForm.pnlHome.AutoScroll = True
         openForm.ShowDialog()
+        openForm.Dispose()
 
     End Sub
 
@@ -592,10 +594,11 @@ Partial Public Class frmStandAloneForm
         If TypeOf beforeFormControl Is impExistsChangeData Then
             If DirectCast(beforeFormControl, impExistsChangeData).ExistsChangeData Then
                 ' Cancelling keeps the window open and returns focus to the edited control. The
-                ' session clear below still runs.
+                ' session clear below is then skipped.
                 If clsMessageBox.gfnShowQuestionMessage(Common.QuestionMessage.S1CLM0002Q) <> DialogResult.OK Then
                     DirectCast(beforeFormControl, impExistsChangeData).SetFocusOfDialogCancel()
                     e.Cancel = True
+                    Exit Sub
                 End If
             End If
         End If

@@ -23,14 +23,14 @@ Public Class ImportTests
     Private ReadOnly _screen As clsFormTorikomiSoshin
     Private _server As Process
 
-    ''' <summary>開いたメッセージボックスには OK で答え、子画面は中の部品を onChild に渡してから閉じる。</summary>
+    ''' <summary>開いたメッセージボックスには answer（既定は OK）で答え、子画面は中の部品を onChild に渡してから閉じる。</summary>
     Private NotInheritable Class Driver
         Implements IDisposable
         Public ReadOnly Seen As New List(Of Object)
         Private ReadOnly _done As New List(Of Form)
         Private ReadOnly _timer As New Timer With {.Interval = 50}
 
-        Public Sub New(Optional onChild As Action(Of Control) = Nothing)
+        Public Sub New(Optional onChild As Action(Of Control) = Nothing, Optional answer As DialogResult = DialogResult.OK)
             AddHandler _timer.Tick,
                 Sub()
                     For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
@@ -38,7 +38,7 @@ Public Class ImportTests
                         If f.GetType().Name = "MessageBoxForm" Then
                             _done.Add(f)
                             Seen.Add(CStr(f.GetType().GetField("msgbox_text", Flags).GetValue(f)))
-                            f.DialogResult = DialogResult.OK
+                            f.DialogResult = answer
                         ElseIf TypeOf f Is frmChildFormBase Then
                             _done.Add(f)
                             Dim panel As Control = DirectCast(f, frmChildFormBase).pnlHome.Controls(0)
@@ -261,6 +261,21 @@ Public Class ImportTests
             Part(Of Button)(menu, "cmdSystemLogout").PerformClick()
         End Using
         Assert.False(_main.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub DecliningToDropUnsavedSettingsKeepsTheWindowAndTheSession()
+        Using New Driver()
+            Part(Of Button)(Part(Of Object)(_main, "clsFormLeftMenu"), "cmdFolderSettei").PerformClick()
+        End Using
+        Part(Of clsSelectPath)(Part(Of Object)(Part(Of Object)(_main, "pFormSettei"), "ClsSelectWorkPath"), "ClsSelectPath1").ExistsChangeData = True
+        TorneLix.CM.clsSessionManager.CreateSession(UserId, "pass1234")
+        Using d As New Driver(answer:=DialogResult.Cancel)
+            _main.Close()
+            Assert.IsType(Of String)(Assert.Single(d.Seen))
+        End Using
+        Assert.True(_main.Visible)
+        Assert.Equal("pass1234", TorneLix.CM.clsSessionManager.GetSessionPassword(UserId))
     End Sub
 
     <Fact>
