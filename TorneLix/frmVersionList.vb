@@ -59,6 +59,7 @@ Public Class frmVersionList
             '調整率を設定
             psbAdjustFontSize(Me, 96 / WinDC.DpiX)
         End If
+        WinDC.Dispose()
 
         Dim lstrShogaiHukushiVersion As String = pfnGetRegistryValue(GCstrShogaiHukushiVersionPath, GCstrVersion)
         Dim lstrTiikiSeikatsuVersion As String = pfnGetRegistryValue(GCstrTiikiSeikatsuVersionPath, GCstrVersion)
