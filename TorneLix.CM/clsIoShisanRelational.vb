@@ -26,6 +26,7 @@ Public Class clsIoShisanRelational
                                    Optional ByVal shisanFileData() As Byte = Nothing)
 
         Dim renamed As Boolean = False
+        Dim restoreFailed As Boolean = False
         ' ファイル名
         Dim shisanFileName As String
         Dim shisanPath As String
@@ -39,8 +40,8 @@ Public Class clsIoShisanRelational
         pclsIoShisan.folderPath = folderPath
         pclsIoTmpShisan.folderPath = folderPath
 
-        ' The Finally deletes the temp copy on success and failure alike, so after a successful
-        ' write the old version is gone.
+        ' The Finally deletes the temp copy on success and failure alike, unless restoring it failed,
+        ' so after a successful write the old version is gone.
         Try
 
             ' ファイル名の変更
@@ -70,13 +71,16 @@ Public Class clsIoShisanRelational
                     pclsIoShisan.Rename(tmpShisanPath, shisanPath)
                 End If
             Catch ex2 As Exception
+                restoreFailed = True
             End Try
             ' 例外そのままスロー
             Throw
 
         Finally
             ' 一時ファイルの削除
-            DeleteTmpFile(tmpShisanPath)
+            If Not restoreFailed Then
+                DeleteTmpFile(tmpShisanPath)
+            End If
         End Try
     End Sub
 
