@@ -222,7 +222,9 @@ Public Class frmCommunicate
         cancelFrm = New frmQuestionDialog(cntxt, Windows.Forms.MessageBoxDefaultButton.Button2, False)
         ' cancelFrm stays set while the question is open, so the completion handler and
         ' psbCommunicateCancel can answer it.
-        If cancelFrm.ShowDialog = DialogResult.OK Then
+        Dim answer As DialogResult = cancelFrm.ShowDialog
+        cancelFrm.Dispose()
+        If answer = DialogResult.OK Then
             psbCommunicateCancel()
             Return True
         End If
