@@ -34,6 +34,7 @@ Friend Class frmUpdateSetting
         If gr.DpiX <> 96 Then
             psbAdjustFontSize(Me, 96 / gr.DpiX)
         End If
+        gr.Dispose()
     End Sub
 
     ''' <summary>
@@ -106,6 +107,7 @@ Friend Class frmUpdateSetting
         Dim FORM As New frmUpdateSetting
 
         FORM.ShowDialog()
+        FORM.Dispose()
 
         ' Returns True however the dialog was closed, so callers cannot tell whether a choice was
         ' saved.
