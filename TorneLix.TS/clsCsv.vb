@@ -114,6 +114,7 @@ Public NotInheritable Class clsCsv
                                 ' If an opening quote has no closing quote by the end of the line,
                                 ' the joined text is added with its leading quote.
                                 llstRow.Add(lstrJoin)
+                                lstrJoin = String.Empty
                                 '末尾の文字がダブルクォートでない＝改行項目、文字列の再連結
                             Else
                                 lstrJoin &= ","

@@ -80,6 +80,19 @@ Public Class ValidateTests
     End Sub
 
     <Fact>
+    Public Sub UnclosedQuoteStaysInItsOwnLine()
+        Dim path As String = IO.Path.GetTempFileName()
+        Try
+            File.WriteAllText(path, "a,""b" & vbCrLf & "c,d" & vbCrLf, Encoding.GetEncoding("Shift_JIS"))
+            Dim rows = clsCsv.gfnGetCSVFileData(path)
+            Assert.Equal({"a", """b"}, rows(0))
+            Assert.Equal({"c", "d"}, rows(1))
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub BrokenControlRecordIsRefused()
         Dim errors = Validate("J11", Seikyusho(), control:="1,1,0,5,J11,0," & JigyoshoNo & ",0,1,202405")
         Assert.Contains(Rows(errors), Function(r) r.ErrorCode = "TS011" AndAlso r.ErrorNaiyo.Contains("レコード件数"))
