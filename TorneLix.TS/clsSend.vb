@@ -1180,7 +1180,7 @@ Public Class clsSend
             SeikyuXml.AppendLine("</添付書類名称" & (i + 1).ToString & ">")
 
             SeikyuXml.Append("<添付書類参照情報" & (i + 1).ToString & ">")
-            SeikyuXml.Append(clsXml.gfnConvertEscapeString(clsXml.gfnConvertEscapeString(CS.FilePathTemp)))
+            SeikyuXml.Append(clsXml.gfnConvertEscapeString(CS.FilePathTemp))
             SeikyuXml.AppendLine("</添付書類参照情報" & (i + 1).ToString & ">")
 
             IntCnt = i + 1
