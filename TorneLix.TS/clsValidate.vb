@@ -212,6 +212,8 @@ Public Class clsValidate
 
                     If UBound(sWk) = 2 Then
 
+                        If sWk(0) = "" OrElse sWk(1) = "" OrElse sWk(2) = "" Then Exit Function
+
                         ' This value is used only for the length test; for example "2024/1/5"
                         ' becomes "20240105". With "0000" padding, a slash date always has at
                         ' least 8 characters.
