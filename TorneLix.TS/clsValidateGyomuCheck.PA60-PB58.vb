@@ -364,9 +364,9 @@ Partial Public Class clsValidateGyomuCheck
         Dim resPA83True As Boolean = True
 
         Dim recordSum As Integer = 0
-        ' The limit is the number of days in the claimed month, not a fixed count. In a 30-day
-        ' month, matching daily records whose counts sum to 31 give one warning.
-        Dim maxCount As Integer = pfnGetDaysInMonth(record.TeikyoDate)
+        ' The limit is a fixed count of 20 per month. Matching daily records whose counts sum
+        ' to 21 or more give one warning.
+        Dim maxCount As Integer = 20
         Dim errorList As New List(Of String())
 
         For Each nichijiRecord In nichijiList
