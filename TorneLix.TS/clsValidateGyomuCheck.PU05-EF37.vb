@@ -412,8 +412,8 @@ Partial Public Class clsValidateGyomuCheck
         '②ID-JIL3-2 かつ
         '項目[38]=「1」のレコードがある	
         Dim jil3Data = record.ReferenceRecordDataList.Where(Function(fields) String.Equals(fields(3), "02"))
-        ' This only decides whether the check runs. The loop below does not filter on index
-        ' 37.
+        ' This decides whether the check runs. The loop below visits only rows with "1" at
+        ' index 37.
         If jil3Data.Where(Function(meisai) String.Equals(meisai(37), "1")).Count = 0 Then
             Return True
         End If
@@ -422,9 +422,9 @@ Partial Public Class clsValidateGyomuCheck
         '「片肺ロボット支援手術の実施有無」= Onである
         Dim retB As Boolean = True
 
-        ' Every record-type "02" row is visited, not only those with "1" at index 37. Each row
+        ' Only record-type "02" rows with "1" at index 37 are visited. Each such row
         ' gets its own error when the lookup is empty.
-        For Each fields In jil3Data
+        For Each fields In jil3Data.Where(Function(meisai) String.Equals(meisai(37), "1"))
 
             Dim shinryoYM As String = fields(4)
 
@@ -479,7 +479,7 @@ Partial Public Class clsValidateGyomuCheck
         '「片肺ロボット支援手術の実施有無」= Onである
         Dim retB As Boolean = True
 
-        For Each fields In jil3Data
+        For Each fields In jil3Data.Where(Function(meisai) String.Equals(meisai(37), "4"))
 
             Dim shinryoYM As String = fields(4)
 
@@ -501,8 +501,8 @@ Partial Public Class clsValidateGyomuCheck
 
             ' 対応するレコードが存在していなかった場合、エラーとしてマーク
             If currentTaniData.Count = 0 Then
-                ' As in EF36, every record-type "02" row in a month with no master match
-                ' records its own error.
+                ' As in EF36, every row with "4" at index 37 in a month with no master
+                ' match records its own error.
                 psbAddErrorInfoSimple(Me.ErrorConfigList.EF37, fields, 37)
                 retB = False
             End If

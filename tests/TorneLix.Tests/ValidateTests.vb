@@ -117,6 +117,16 @@ Public Class ValidateTests
         Assert.Contains(Rows(errors), Function(r) r.ErrorCode = "EE26" AndAlso r.ErrorJouhoShosai.Contains("「11」"))
     End Sub
 
+    <Fact>
+    Public Sub TrialUseCheckFlagsOnlyTheTrialUseLine()
+        ' 体験利用（38項目目が 1）の明細だけが、単位数表に体験利用のサービスがない月の EF36 になる
+        Dim records = {Rec(80, "J611", "01", "202404", "1234567890"),
+                       Rec(80, "J611", "02", "202404", "1234567890", New Dictionary(Of Integer, String) From {{37, "1"}}),
+                       Rec(80, "J611", "02", "202404", "1234567890")}
+        Dim errors = Validate("J61", records)
+        Assert.True(Rows(errors).Count(Function(r) r.ErrorCode = "EF36") = 1, Codes(errors))
+    End Sub
+
     ''' <summary>基本情報（01）の項目数：請求書20、明細書40、計画20、上限額30、実績80</summary>
     Private Shared Function BasicColumns(id As String) As Integer
         Select Case id.Substring(1, 2)
