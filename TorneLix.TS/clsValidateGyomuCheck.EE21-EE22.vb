@@ -67,6 +67,8 @@ Partial Public Class clsValidateGyomuCheck
             indexKangoCode = INDEX_IPPAN_KANGO_CODE
         End If
 
+        If String.Compare(maxTargetYm, "201803") <= 0 Then Return True
+
         Dim rtnVal As Boolean = True
         For Each fields As String() In records
             Dim kangoCode As String = fields(indexKangoCode)
@@ -103,7 +105,7 @@ Partial Public Class clsValidateGyomuCheck
         '2018年3月以前の場合、エラーを返さない
         If String.Compare(maxTargetYm, "201803") <= 0 Then
             ' Every month before 201804 also meets this condition, so the "02" branch always
-            ' returns True. Only the result is reset; errors already added in the loop remain.
+            ' returns True. Those months return before the loop, so no errors are added for them.
             rtnVal = True
         End If
 
