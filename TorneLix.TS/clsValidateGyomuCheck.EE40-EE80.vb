@@ -133,7 +133,8 @@ Partial Public Class clsValidateGyomuCheck
 
                     ' For a non-empty list this condition and the EE40_01 condition above
                     ' cannot both hold, so a record gets at most one of the two errors.
-                    If lstSeikyuTmp.All(Function(x) Not {"2", "3"}.Contains(x.taiken_riyo_syubetsu)) Then
+                    If nSyuruiError > 0 AndAlso _
+                        lstSeikyuTmp.All(Function(x) Not {"2", "3"}.Contains(x.taiken_riyo_syubetsu)) Then
                         ' The column is shown 1-based, so index 10 appears as 11 in the
                         ' message.
                         Dim messageFormat As String = String.Format(ErrorConfigList.EE40_02.ErrorInfo, targetGroupCount + 1, nSyuruiError)
