@@ -201,11 +201,12 @@ Partial Public Class clsValidateGyomuCheck
 
                     End If
 
-                    ' teikyoDate starts as the two-character key. Once replaced here, it stays
-                    ' replaced for the later rows of this group.
+                    ' teikyoDate is the two-character key unless this row has a positive
+                    ' service kind code, in which case that code is used for this row.
                     If pfnCtoInt(Seikyu.shutaru_jgs_srv_kindcd) > 0 Then
                         teikyoDate = Seikyu.shutaru_jgs_srv_kindcd
-
+                    Else
+                        teikyoDate = key
                     End If
                     ' Sorting by srv_komoku_cd, then rireki_no descending, makes First pick the
                     ' lowest item code and, within it, the highest history number.
