@@ -133,9 +133,11 @@ Partial Public Class clsValidateGyomuCheck
                     '短期滞在系のサービス種類コードがある場合
 
                     If pfnCtoInt(seikyu.shutaru_jgs_srv_kindcd) > 0 Then
-                        ' This variable is declared outside the inner loop, so once it is replaced
-                        ' here the new code is also used for the remaining rows of this line.
+                        ' This variable is declared outside the inner loop, so it is set again
+                        ' for each row of this line.
                         serviceShuruiCodeForKettei = seikyu.shutaru_jgs_srv_kindcd      '短期滞在時 自立生活支援加算対象外（売り上げ）（グループ集計のみ）
+                    Else
+                        serviceShuruiCodeForKettei = serviceShuruiCdForGroup
                     End If
 
                     '単位数限度設定（K007）の決定を行う
