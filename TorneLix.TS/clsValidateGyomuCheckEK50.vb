@@ -98,10 +98,10 @@ Public Class clsValidateGyomuCheckEK50
 
                 Select Case _ServiceShurui
                     Case "21"
-                        ' All is true on an empty set, so a service code with no master rows
-                        ' counts toward the add-on units. Any on the same empty set leaves the
-                        ' operating side at zero.
-                        _warimashi = seikyuTaniRecords.All(Function(x) (String.Equals(x.fks_senmon_shokuin_haichi_add, "3") OrElse
+                        ' A service code with no master rows does not count toward the add-on
+                        ' units, just as Any on the same empty set leaves the operating side at
+                        ' zero.
+                        _warimashi = seikyuTaniRecords.Any() AndAlso seikyuTaniRecords.All(Function(x) (String.Equals(x.fks_senmon_shokuin_haichi_add, "3") OrElse
                                                                         String.Equals(x.fks_senmon_shokuin_haichi_add, "4") OrElse
                                                                         String.Equals(x.fks_senmon_shokuin_haichi_add, "5")) AndAlso
                                                                         Not String.Equals(x.keikasochi_gaito_srv, "2"))
@@ -250,7 +250,7 @@ Public Class clsValidateGyomuCheckEK50
                     If String.Compare(hash717(limitKey)(4), "202404") >= 0 Then
                         'エラーメッセージ分岐修正 20240403
                         '同一のサービス分類内でのエラーメッセージの表示を追加
-                        If (hash717(limitKey)(8).Substring(0, 2).Equals("22")) Then
+                        If (hash717(limitKey)(8).Substring(0, 2).Equals("22")) AndAlso limitKey.Length > 2 Then
                             If limitKey.Length > 2 AndAlso limitKey.Substring(2, 1).Equals("1") Then
                                 err = errors.EK50_04
                                 replaceErrorInfo = String.Format(errors.EK50_04.ErrorInfo, opeLimitValue.ToString(), limitValue.ToString())
