@@ -85,9 +85,8 @@ Public Class clsValidateRowColumn
                 targetValue, targetName, required, attribute, maxLength, minLength _
                 , maxValue, minValue, ignoreZero, codeNumber, errorCode, columnInfo, validateErrorInfoList, recordIndex, _
                  columnCnt, recordInfoName, dataRecord)
-            ' Only entries that also add a message fail the record. The TS025 entries from the
-            ' RequiredColumns loop below and the InvalidCastException branch in gfnValidateValue
-            ' add error entries without a message.
+            ' Only entries that also add a message fail the record here. The TS025 entries from the
+            ' RequiredColumns loop below set returnFlg directly.
             If errorMessageList.Count <> 0 Then
                 '該当レコードに対するユースケース実施結果、エラーであれば「エラー情報テーブル」への行編集
                 returnFlg = False
@@ -139,6 +138,7 @@ Public Class clsValidateRowColumn
                             Dim rowValueList As New Dictionary(Of String, String)
                             rowValueList.Add(recordInfo.GetColumnInfoRows()(idx).Name, recordValue(idx))
                             Me.validateCommon.gsbAddValidateErrorInfo(validateErrorInfoList, Me.errorConfigList.TS025, value1, rowValueList, dataRecord)
+                            returnFlg = False
                         End If
                     Next
                 End If
@@ -546,8 +546,10 @@ Public Class clsValidateRowColumn
                                              errorInfo, replacementList, recordValue)
                                 End If
                             Catch ex As InvalidCastException
-                                ' This branch adds only an error entry and no message, so by
-                                ' itself it does not make gfnValidateRecord return False.
+                                ' This branch adds a message and an error entry, so it makes
+                                ' gfnValidateRecord return False.
+                                Dim errorCharacter() As String = {targetName}
+                                errorMessageList.Add(clsMessage.gfnGetErrorMessage(ErrorMessage.E5409, errorCharacter))
                                 Dim errorInfo As String = String.Format(Me.errorConfigList.TS026.ErrorInfo, recordIndex, colIndex, recordInfoName, targetName, tmpOriginalValue)
                                 errorInfo += vbCrLf + String.Format("【設定可能な最小値】{0}", strMinValue)
                                 errorInfo += vbCrLf + String.Format("【設定可能な最大値】{0}", strMaxValue)
