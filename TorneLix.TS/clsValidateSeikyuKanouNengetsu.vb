@@ -240,7 +240,9 @@ Public Class clsValidateSeikyuKanouNengetsu
         serviceShuruiCodeList.Add(ServiceShuruiJ.ChiikiTeichakuShien)
 
         psbValidateServiceShuruiCode(dataRecord, validateErrorInfoList, ngConditionJoken, okConditionJoken,
-                                       serviceShuruiCodeList, New ShikibetsuBango(0) {})
+                                       serviceShuruiCodeList,
+                                       {ShikibetsuBango.J111, ShikibetsuBango.J121,
+                                        ShikibetsuBango.J211, ShikibetsuBango.J221})
     End Sub
 
     ''' <summary>
