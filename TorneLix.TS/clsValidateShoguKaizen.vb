@@ -450,6 +450,7 @@ Public Class clsValidateShoguKaizen
 
             Next
         End If
+        Return Not String.IsNullOrEmpty(mustNotExistInfoList.ToString) OrElse seachedDictionary.Count > 0
     End Function
 
     ''' <summary>
