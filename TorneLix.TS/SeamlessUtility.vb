@@ -619,6 +619,7 @@ Public Class SeamlessUtility
 
       ' ShowDialog blocks until the window closes. True is returned whatever was done in it.
       frmChild.ShowDialog()
+      frmChild.Dispose()
 
       Return True
     Catch ex As Exception
