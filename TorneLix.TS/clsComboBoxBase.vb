@@ -176,7 +176,10 @@ Partial Public Class clsComboBoxBase
         ' Flag stops DropDownClosed from raising the confirmed event a second time for the same
         ' choice.
         IsRisedKakuteigo = True
-        RaiseEvent SelectionChangeKakuteigo(sender, e)
+        ' With the list closed, SelectedIndexChanged raises the confirmed event itself.
+        If DroppedDown Then
+            RaiseEvent SelectionChangeKakuteigo(sender, e)
+        End If
     End Sub
     Private Sub ComboBoxEx_DropDownClosed(sender As Object, e As EventArgs) Handles MyBase.DropDownClosed
         ' Sokuji is raised again here even though SelectedIndexChanged already raised it while the
