@@ -732,7 +732,9 @@ Public Class clsDenshiSeikyuRenkei
             insertRow.Version = row.Version
 
             Dim verNum As Integer = 1 'デフォルト値1設定
-            Integer.TryParse(insertRow.Version, verNum)
+            If Not Integer.TryParse(insertRow.Version, verNum) Then
+                verNum = 1
+            End If
             ' The version is appended as two digits, so version 3 adds "03" to the eight date
             ' digits, giving ten digits before any check digit.
             Dim masterKoshinNengappiWithDigit As String = insertRow.MasterKoushinNengappi + verNum.ToString("00")
@@ -2230,6 +2232,8 @@ Public Class clsDenshiSeikyuRenkei
                     End If
                 Next
             End Using
+
+            File.Delete(zipFilePath)
 
             '解凍したxmlを読み込み、保持用DataTableにAdd
             Dim tenkenJohoDataTable As New DataTable
