@@ -1268,7 +1268,7 @@ Public Class clsFormOshirase
             If Not String.IsNullOrEmpty(Me.LoginUserId) Then
                 ' The collected IDs are sent in frmChildFormBase_FormClosing; each ID is added
                 ' only once.
-                If Not Me.doOshiraseSearchUserIdList.Contains(Me.LoginUserId) Then
+                If Not Me.doOshiraseSearchUserIdList.Contains(Me.SearchUserIdByAutoSet) Then
                     Me.doOshiraseSearchUserIdList.Add(Me.SearchUserIdByAutoSet)
                 End If
 
