@@ -273,6 +273,7 @@ Public Class clsFormShoguKaizenBasic
         frmDetail.Owner = Me.ParentForm
 
         frmDetail.ShowDialog()
+        frmDetail.Dispose()
     End Sub
 
     Private Sub cmdBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBack.Click
