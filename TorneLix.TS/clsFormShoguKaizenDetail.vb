@@ -736,9 +736,9 @@ Public Class clsFormShoguKaizenDetail
                 ' combo is locked.
                 Me.cmbSyoKaiJyoCarKbn.SelectedIndex = 1
             End If
-        End If
 
-        Me.cmbSyoKaiJyoCarKbn.EndUpdate()
+            Me.cmbSyoKaiJyoCarKbn.EndUpdate()
+        End If
     End Sub
 
     ''' <summary>
