@@ -361,11 +361,14 @@ Public Class clsFormSoshinKakunin
         If SaveFileDialog.ShowDialog() = DialogResult.OK Then
             strFileName = SaveFileDialog.FileName
             oTorikomiDetailInfoList = New rptTorikomiDetailInfo()
-            psbTorikomiDetailInfoListEdit(oTorikomiDetailInfoList)
-            oTorikomiDetailInfoList.ExportToDisk(CrystalDecisions.[Shared].ExportFormatType.PortableDocFormat, strFileName)
-            oTorikomiDetailInfoList.Close()
-            oTorikomiDetailInfoList.Dispose()
-            oTorikomiDetailInfoList = Nothing
+            Try
+                psbTorikomiDetailInfoListEdit(oTorikomiDetailInfoList)
+                oTorikomiDetailInfoList.ExportToDisk(CrystalDecisions.[Shared].ExportFormatType.PortableDocFormat, strFileName)
+            Finally
+                oTorikomiDetailInfoList.Close()
+                oTorikomiDetailInfoList.Dispose()
+                oTorikomiDetailInfoList = Nothing
+            End Try
         End If
     End Sub
 
@@ -718,9 +721,9 @@ Public Class clsFormSoshinKakunin
                     intSectionCount = DetailCount.Section6 - intOffsetIndex
             End Select
 
-            ' An allowance of exactly zero means the page is full. The group's first row is then
+            ' An allowance of zero or less means the page is full. The group's first row is then
             ' flagged to start a new page, and counting restarts from Section1 with no offset.
-            If intSectionCount = 0 Then
+            If intSectionCount <= 0 Then
                 oTorikomiDetailInfo.RowFilter = String.Format("ShikibetsuBango = '{0}'", pair.Key)
                 ' This order must match the report sort in psbTorikomiDetailInfoListEdit minus
                 ' ShikibetsuBango. Otherwise the flag lands on a row that is not the group's first
