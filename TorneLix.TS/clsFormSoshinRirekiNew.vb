@@ -987,6 +987,7 @@ Public Class clsFormSoshinRirekiNew
             childForm.Width = 816
         End If
         childForm.ShowDialog()
+        childForm.Dispose()
 
     End Sub
 #End Region
