@@ -128,10 +128,13 @@ Partial Public Class clsFormTorikomiError
 
             psbTorikomiErroListEdit(rptTorikomiError)
 
-            rptTorikomiError.ExportToDisk(CrystalDecisions.[Shared].ExportFormatType.PortableDocFormat, strSaveFilePath)
-            rptTorikomiError.Close()
-            rptTorikomiError.Dispose()
-            rptTorikomiError = Nothing
+            Try
+                rptTorikomiError.ExportToDisk(CrystalDecisions.[Shared].ExportFormatType.PortableDocFormat, strSaveFilePath)
+            Finally
+                rptTorikomiError.Close()
+                rptTorikomiError.Dispose()
+                rptTorikomiError = Nothing
+            End Try
 
         End If
 
@@ -178,6 +181,7 @@ Partial Public Class clsFormTorikomiError
 
         frmChild.Owner = Me.ParentForm
         frmChild.ShowDialog()
+        frmChild.Dispose()
     End Sub
 
     ''' <summary>
@@ -269,6 +273,7 @@ Partial Public Class clsFormTorikomiError
 
             '送信確認画面の内容を保持する。
             SoshinInfo = frmSubMenuPanel.SoshinInfo
+            frmChild.Dispose()
 
         End If
 
