@@ -88,11 +88,13 @@ Public Class clsSelectPath
             Case SelectPathMode.File
                 ' Only RestoreDirectory, DefaultExt and Filter carry over from the previous
                 ' dialog; every other setting starts fresh each time.
+                Dim previousDialog As System.Windows.Forms.OpenFileDialog = Me.OpenFileDialog
                 Me.OpenFileDialog = New System.Windows.Forms.OpenFileDialog With {
                     .RestoreDirectory = Me.OpenFileDialog.RestoreDirectory,
                     .DefaultExt = Me.OpenFileDialog.DefaultExt,
                     .Filter = Me.OpenFileDialog.Filter
                 }
+                previousDialog.Dispose()
                 Dim folder As String = String.Empty
                 ' An existing folder is used as is, and an existing file gives its parent folder.
                 ' Anything else falls back to the desktop.
