@@ -431,7 +431,12 @@ Namespace dstTransactionTableAdapters
                 Dim deletedTable As System.Data.DataTable
                 deletedTable = dataTable.GetChanges(System.Data.DataRowState.Deleted)
                 If Not deletedTable Is Nothing Then
-                    clsFile.gsbDeleteFile(clsConstPath.GCstrTanisuFile, "情報")
+                    If dataTable.Select().Length = 0 Then
+                        clsFile.gsbDeleteFile(clsConstPath.GCstrTanisuFile, "情報")
+                    Else
+                        '単位数表マスタ情報Xmlに書き込む
+                        clsXml.gsbWriteXml(clsConstPath.GCstrTanisuFile, dataTable)
+                    End If
                 End If
             Finally
                 Me.RestoreNameForProgram(dataTable)
