@@ -49,6 +49,7 @@ Public Class frmChildFormBase
         If g.DpiX <> 96.0F Then
             clsControl.gsbAdjustFontSize(Me, 96.0F / g.DpiX)
         End If
+        g.Dispose()
 
         If 0 < pnlHome.Controls.Count Then
             ' Horizontal slack is the panel width minus its first control's width, less the
@@ -112,6 +113,7 @@ Public Class frmChildFormBase
         If TypeOf sender Is impCaptionText Then
             Dim objCaptionText As impCaptionText = sender
             If Not String.IsNullOrEmpty(objCaptionText.CaptionText) Then
+                If Me.lblStatusIcon.Image IsNot Nothing Then Me.lblStatusIcon.Image.Dispose()
                 Me.lblStatusIcon.Image = Me.pobjIconInformation.ToBitmap()
                 ' A Simple-style combo box is typed into, while the other styles are chosen from a
                 ' list.
@@ -209,6 +211,7 @@ Public Class frmChildFormBase
                 ' Only CrLf pairs are removed, so a multi-line message fits the single status
                 ' line.
                 Me.lblStatusText.Text = objValidatable.ErrorMessage.Replace(ControlChars.CrLf, String.Empty)
+                If Me.lblStatusIcon.Image IsNot Nothing Then Me.lblStatusIcon.Image.Dispose()
                 Me.lblStatusIcon.Image = Me.pobjIconError.ToBitmap()
             End If
         End If
