@@ -123,6 +123,7 @@ Public Class frmTorikomiProgress
         If (grfx.DpiX <> 96) Then
             clsControl.gsbAdjustFontSize(Me, (96 / grfx.DpiX))
         End If
+        grfx.Dispose()
 
         Dim intDiffWidth As Integer = (Me.lblTorikomiProgressMessage.Size.Width - beforeSize.Width)
 
@@ -249,6 +250,8 @@ Public Class frmTorikomiProgress
 
 
         Catch ex As Exception
+
+            blnSendable = False
 
             ' The exception is handed to the UI thread and stored instead of propagating, because
             ' an unhandled exception on a plain Thread ends the process.
