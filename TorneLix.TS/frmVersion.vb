@@ -30,13 +30,14 @@ Public Class frmVersion
 
     Private Sub frmVersion_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        Dim myGraphics As Drawing.Graphics = Drawing.Graphics.FromHwnd(Me.Handle)
+        Using myGraphics As Drawing.Graphics = Drawing.Graphics.FromHwnd(Me.Handle)
 
-        '100%表示でない場合はフォントサイズを調整する
-        If myGraphics.DpiX <> 96 Then
-            ' Fonts are scaled by 96 / DpiX, so at 120 DPI the factor is 0.8.
-            Call TorneLix.TS.clsControl.gsbAdjustFontSize(Me, 96 / myGraphics.DpiX)
-        End If
+            '100%表示でない場合はフォントサイズを調整する
+            If myGraphics.DpiX <> 96 Then
+                ' Fonts are scaled by 96 / DpiX, so at 120 DPI the factor is 0.8.
+                Call TorneLix.TS.clsControl.gsbAdjustFontSize(Me, 96 / myGraphics.DpiX)
+            End If
+        End Using
     End Sub
 
     Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOK.Click
