@@ -155,10 +155,12 @@ Partial Public Class clsValidateGyomuCheck
                         kasanShubetsuCd = "31"
                     End If
 
-                    ' addKindCode is not reset for each row. Once a row overrides it, later rows
-                    ' without their own code keep the overridden value.
+                    ' addKindCode is the product kind code unless this row has a positive
+                    ' service kind code, in which case that code is used for this row.
                     If pfnCtoInt(seikyuInfo.shutaru_jgs_srv_kindcd) > 0 Then
                         addKindCode = seikyuInfo.shutaru_jgs_srv_kindcd
+                    Else
+                        addKindCode = shohinShubetsuCd
                     End If
 
                     'サービス項目を取得(J)
