@@ -40,7 +40,7 @@ Public Class clsValidateGyomuCheckEF66
     ''' <returns>検出した件数(Boolean)</returns>
     Private Shared Function CheckMain(ByRef record As ConnectRecordInfo, ByRef aclsValidateGyomuCheck As clsValidateGyomuCheck) As Boolean
         ' teikyoMonth is field 4 of the first record whose field 3 is "01". It selects the
-        ' master version for every lookup and gates the K branch.
+        ' master version for every lookup and gates both branches.
         Dim lists As IEnumerable(Of String())
         Dim creanoIdx As Integer
         Dim unitsIdx As Integer
@@ -54,6 +54,9 @@ Public Class clsValidateGyomuCheckEF66
             teikyoMonth = record.ReferenceRecordDataList _
               .Where(Function(fields) String.Equals(fields(3), "01")) _
               .ElementAtOrDefault(0)(4)
+            If String.Compare(teikyoMonth, "201804") < 0 Then
+                Return True
+            End If
 
             'Copy♯1-2：操作「Copy♯1」で退避した「請求年＋請求月」Equals「給付費単位数等サービス(明細)(J)の請求年月」かつ「レコード識別情報」Contains「03」を全て退避
             '給付費単位数等サービス明細(J)
@@ -69,7 +72,7 @@ Public Class clsValidateGyomuCheckEF66
             teikyoMonth = record.ReferenceRecordDataList _
               .Where(Function(fields) String.Equals(fields(3), "01")) _
               .ElementAtOrDefault(0)(4)
-            ' Only the K side has a cutoff, and K months before 201804 pass. Equal-length
+            ' As on the J side, K months before 201804 pass. Equal-length
             ' yyyyMM strings compare in date order.
             If String.Compare(teikyoMonth, "201804") < 0 Then
                 Return True
