@@ -106,12 +106,12 @@ Public Class clsValidateGyomuCheckEK50
                                                                         String.Equals(x.fks_senmon_shokuin_haichi_add, "5")) AndAlso
                                                                         Not String.Equals(x.keikasochi_gaito_srv, "2"))
                     Case "22", "34", "35", "41", "42", "43", "44", "45", "46", "48"
-                        _warimashi = seikyuTaniRecords.All(Function(x) (String.Equals(x.fks_senmon_shokuin_haichi_add, "3") OrElse
+                        _warimashi = seikyuTaniRecords.Any() AndAlso seikyuTaniRecords.All(Function(x) (String.Equals(x.fks_senmon_shokuin_haichi_add, "3") OrElse
                                                                         String.Equals(x.fks_senmon_shokuin_haichi_add, "4") OrElse
                                                                         String.Equals(x.fks_senmon_shokuin_haichi_add, "5")) AndAlso
                                                                         Not String.Equals(x.keikasochi_gaito_srv, "2"))
                     Case "33"
-                        _warimashi = seikyuTaniRecords.All(Function(x) (String.Equals(x.fks_senmon_shokuin_haichi_add, "3") OrElse
+                        _warimashi = seikyuTaniRecords.Any() AndAlso seikyuTaniRecords.All(Function(x) (String.Equals(x.fks_senmon_shokuin_haichi_add, "3") OrElse
                                                                         String.Equals(x.fks_senmon_shokuin_haichi_add, "4") OrElse
                                                                         String.Equals(x.fks_senmon_shokuin_haichi_add, "5")))
                 End Select
@@ -196,7 +196,7 @@ Public Class clsValidateGyomuCheckEK50
 
                 If (_ServiceShurui = "61" OrElse _ServiceShurui = "62" OrElse _ServiceShurui = "63" OrElse _ServiceShurui = "71" OrElse _ServiceShurui = "72") Then
 
-                    _warimashi = seikyuTaniRecords.All(Function(x) (String.Equals(x.fks_senmon_shokuin_haichi_add, "3") OrElse
+                    _warimashi = seikyuTaniRecords.Any() AndAlso seikyuTaniRecords.All(Function(x) (String.Equals(x.fks_senmon_shokuin_haichi_add, "3") OrElse
                                                                       String.Equals(x.fks_senmon_shokuin_haichi_add, "4") OrElse
                                                                       String.Equals(x.fks_senmon_shokuin_haichi_add, "5")))
 
