@@ -142,6 +142,7 @@ Public Class frmFormBase
             If String.IsNullOrEmpty(strCaption) Then
                 Exit Sub
             End If
+            If Me.lblStatusIcon.Image IsNot Nothing Then Me.lblStatusIcon.Image.Dispose()
             Me.lblStatusIcon.Image = Me.pobjIconInformation.ToBitmap()
             If TypeOf sender Is clsComboBoxBase AndAlso CType(sender, clsComboBoxBase).DropDownStyle <> ComboBoxStyle.Simple Then
                 Me.lblStatusText.Text = strCaption & "を選択します"
@@ -176,6 +177,7 @@ Public Class frmFormBase
             Dim objValidatable As impValidatable = CType(sender, impValidatable)
             If Not String.IsNullOrEmpty(objValidatable.ErrorMessage) Then
                 Me.lblStatusText.Text = objValidatable.ErrorMessage.Replace(ControlChars.CrLf, String.Empty)
+                If Me.lblStatusIcon.Image IsNot Nothing Then Me.lblStatusIcon.Image.Dispose()
                 Me.lblStatusIcon.Image = Me.pobjIconError.ToBitmap()
             End If
         End If
