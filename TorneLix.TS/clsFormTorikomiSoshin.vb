@@ -104,6 +104,7 @@ Public Class clsFormTorikomiSoshin
         frmChild.Height = intHeight
         frmChild.Owner = Me.ParentForm
         frmChild.ShowDialog()
+        frmChild.Dispose()
     End Sub
 
     ''' <summary>
