@@ -223,7 +223,9 @@ Partial Public Class frmDownload
         ' Button2 is the default, so pressing Enter does not cancel the download.
         cancelFrm = New frmQuestionDialog(strQuestionMessage, Windows.Forms.MessageBoxDefaultButton.Button2, False)
         ' A dialog closed from code with Cancel counts as No.
-        If cancelFrm.ShowDialog() = DialogResult.OK Then
+        Dim answer As DialogResult = cancelFrm.ShowDialog()
+        cancelFrm.Dispose()
+        If answer = DialogResult.OK Then
             gsbDownloadCancel()
             Return True
         End If
