@@ -67,6 +67,9 @@ Partial Public Class clsValidateGyomuCheck
             indexKangoCode = INDEX_IPPAN_KANGO_CODE
         End If
 
+        '2018年3月以前の場合、エラーを返さない
+        ' Every month before 201804 also meets this condition, so the "02" branch always
+        ' returns True before the loop, and no errors are added for it.
         If String.Compare(maxTargetYm, "201803") <= 0 Then Return True
 
         Dim rtnVal As Boolean = True
@@ -101,13 +104,6 @@ Partial Public Class clsValidateGyomuCheck
 
             End Select
         Next
-
-        '2018年3月以前の場合、エラーを返さない
-        If String.Compare(maxTargetYm, "201803") <= 0 Then
-            ' Every month before 201804 also meets this condition, so the "02" branch always
-            ' returns True. Those months return before the loop, so no errors are added for them.
-            rtnVal = True
-        End If
 
         Return rtnVal
 
