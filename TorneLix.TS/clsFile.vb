@@ -151,7 +151,7 @@ Public NotInheritable Class clsFile
       strReturn = System.IO.File.ReadAllText(astrFilePath)
       blnAuthCheck = True
     Catch ex As System.UnauthorizedAccessException
-      If blnAuthCheck Then
+      If Not blnAuthCheck Then
         Throw New clsDataAccessException(clsMessage.gfnGetErrorMessage(ErrorMessage.E5208, astrFileName, gfnGetTSDataPath(astrFilePath)), ex)
       End If
     Catch ex As Exception
@@ -192,7 +192,7 @@ Public NotInheritable Class clsFile
         End Using
       End Using
     Catch ex As System.UnauthorizedAccessException
-      If blnAuthCheck Then
+      If Not blnAuthCheck Then
         Throw New clsDataAccessException(clsMessage.gfnGetErrorMessage(ErrorMessage.E5208, astrFileName, gfnGetTSDataPath(astrFilePath)), ex)
       End If
     Catch ex As Exception

@@ -66,6 +66,15 @@ Public Class DataTests
     End Sub
 
     <Fact>
+    Public Sub ReadingAFileThatAccessIsDeniedToFailsInsteadOfReadingNothing()
+        ' Mono denies access to a folder opened as a file, as Windows does to a file the user may not read.
+        Dim denied As String = Path.Combine(clsConstPath.GCstrDataFolder, "denied")
+        Directory.CreateDirectory(denied)
+        Assert.Throws(Of clsDataAccessException)(Function() clsFile.gfnReadFile(denied))
+        Assert.Throws(Of clsDataAccessException)(Function() clsFile.gfnReadBinaryFileEnc(denied))
+    End Sub
+
+    <Fact>
     Public Sub DeletingAUsersTransactionDataRemovesOnlyThatUser()
         Dim tr As New dstTransaction
         For Each id As String In {"HJ1310000001", "HJ1310000002"}
