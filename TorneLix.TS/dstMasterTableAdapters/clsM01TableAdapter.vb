@@ -183,9 +183,13 @@ Namespace dstMasterTableAdapters
                         If enc Then
                             jigyoshoFile = String.Format(clsConstPath.GCstrJigyoshoFileEnc, editRow(keyColumn))
                         Else
-                            jigyoshoFile = String.Format(clsConstPath.GCstrJigyoshoFileEnc, editRow(keyColumn))
+                            jigyoshoFile = String.Format(clsConstPath.GCstrJigyoshoFile, editRow(keyColumn))
                         End If
-                        clsXml.gsbWriteXmlEnc(jigyoshoFile, oneDataSet.Tables(0))
+                        If enc Then
+                            clsXml.gsbWriteXmlEnc(jigyoshoFile, oneDataSet.Tables(0))
+                        Else
+                            clsXml.gsbWriteXml(jigyoshoFile, oneDataSet.Tables(0))
+                        End If
 
                         returnValue = returnValue + 1
                     Next
@@ -199,7 +203,7 @@ Namespace dstMasterTableAdapters
                         If enc Then
                             clsFile.gsbDeleteFile(String.Format(clsConstPath.GCstrJigyoshoFileEnc, ohkey), dataTable.TableName)
                         Else
-                            clsFile.gsbDeleteFile(String.Format(clsConstPath.GCstrJigyoshoFileEnc, ohkey), dataTable.TableName)
+                            clsFile.gsbDeleteFile(String.Format(clsConstPath.GCstrJigyoshoFile, ohkey), dataTable.TableName)
                         End If
                         returnValue = returnValue + 1
                     Next

@@ -50,6 +50,16 @@ Public Class DataTests
         Assert.Equal(0, New clsM01TableAdapter().FillByKey(back.M01, "1310000001"))
         Assert.Equal(0, New clsM03TableAdapter().FillBySearchKey(back.M03, "1310000001"))
         Assert.Equal(0, New clsT01TableAdapter().FillBySearchKey(tr.T01, "1310000001"))
+
+        ' The plain form (enc False), which the version 1.0 conversion reads, is written and deleted as plain files.
+        Dim plain = back.M01.NewM01Row()
+        plain("JigyoshoNo") = "1310000001" : plain("Password") = "pass01"
+        back.M01.AddM01Row(plain)
+        Call New clsM01TableAdapter().Update(back.M01, False)
+        Assert.Equal(1, New clsM01TableAdapter().FillByKey(back.M01, "1310000001", False))
+        back.M01(0).Delete()
+        Call New clsM01TableAdapter().Update(back.M01, False)
+        Assert.Equal(0, New clsM01TableAdapter().FillByKey(back.M01, "1310000001", False))
     End Sub
 
     <Fact>
