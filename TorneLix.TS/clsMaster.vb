@@ -830,8 +830,10 @@ Public Class clsMaster
         End If
         If IsReadJigyoshoOnLoadEvent Then
             ' The key must return exactly one row. Zero or several rows send control back through
-            ' gsbInit, which clears error marks and reloads.
+            ' gsbInit, which clears error marks and reloads as a new office, since the key no longer
+            ' reads one.
             If (M01TableAdapter.FillByKey(Me.dstMaster.M01, ReadJigyoshoNoOnLoadEvent, True) <> 1) Then
+                IsReadJigyoshoOnLoadEvent = False
                 gsbInit()
                 Return
             End If

@@ -241,6 +241,15 @@ Public Class StartTests
             End Using
             Assert.Null(FindOffice(No))
             Assert.Equal(0, New dstMasterTableAdapters.clsM03TableAdapter().FillBySearchKey(ms.M03, No))
+
+            ' The logged-in office is gone now, so the screen opens on a new office.
+            Using frm As New Form()
+                Dim jigyosho As New clsFormJigyosho With {.ButtonPosition = ButtonPosition.Right}
+                frm.Controls.Add(jigyosho)
+                frm.Show()
+                jigyosho.gsbInit()
+                Assert.False(Part(Of TextBox)(Part(Of Object)(jigyosho, "clsMaster"), "txtJigyoshoNo").ReadOnly)
+            End Using
         Finally
             clsTSLoginData.LoginJigyoshoNo = String.Empty
             DeleteOffice(No)
