@@ -172,9 +172,10 @@ Public NotInheritable Class clsFile
                                             Optional ByVal alngFreeSpaceBorder As Long = 0)
 
         '# 引数チェック
-        If astrSrcFilePath = astrDstFilePath Then
-            ' Thrown before the Try, so it reaches the caller unwrapped. Two different
-            ' spellings of the same file, such as relative and absolute, pass this test.
+        If String.Equals(Path.GetFullPath(astrSrcFilePath), Path.GetFullPath(astrDstFilePath), StringComparison.OrdinalIgnoreCase) Then
+            ' Thrown before the Try, so it reaches the caller unwrapped. Paths are compared in
+            ' full and ignoring case, as Windows names files, so the same file spelled relative
+            ' and absolute is refused too.
             Throw New System.ArgumentException
         End If
 

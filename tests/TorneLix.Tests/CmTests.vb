@@ -202,4 +202,14 @@ Public Class CmTests
         Assert.Equal({"shisanDownload", "131016"}, {CmTestSupport.Requests.Last()("shoriMei"), CmTestSupport.Requests.Last()("shichosonBangou")})
     End Sub
 
+    <Fact>
+    Public Sub MovingAnAssetOntoItselfSpelledAnotherWayIsRefusedAndKeepsIt()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "cmmv" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Dim asset As String = Path.Combine(folder, "a.bin")
+        File.WriteAllText(asset, "asset")
+        Assert.Throws(Of ArgumentException)(Sub() clsFile.gsbMoveFile(asset, Path.Combine(folder, ".", "A.BIN")))
+        Assert.Equal("asset", File.ReadAllText(asset))
+    End Sub
+
 End Class
