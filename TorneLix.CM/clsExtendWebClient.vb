@@ -117,11 +117,11 @@ Public Class clsExtendWebClient
         Me.ptimerTimeout.Stop()
 
         'call abort
-        If pclsExtendWebClient.IsBusy Then
+        If Me.IsBusy Then
             ' Set before Abort so the completion that follows can be told apart from a user
             ' cancel.
-            pclsExtendWebClient.pblnIsTimeout = True
-            pclsExtendWebClient.pHttpWebRequest.Abort()
+            Me.pblnIsTimeout = True
+            Me.pHttpWebRequest.Abort()
         End If
     End Sub
     ''' <summary>

@@ -203,6 +203,23 @@ Public Class CmTests
     End Sub
 
     <Fact>
+    Public Sub ATimeoutAbortsTheStalledDownloadEvenWhenANewerClientExists()
+        CmTestSupport.Reset(
+            Function(q)
+                Threading.Thread.Sleep(3000)
+                Return CmTestSupport.Xml(CmTestSupport.Kekka("0001"))
+            End Function)
+        Dim done As New Threading.ManualResetEvent(False)
+        Dim stalled As New clsExtendWebClient With {.pintTimeOut = 500}
+        AddHandler stalled.DownloadDataCompleted, Sub(s, e) done.Set()
+        stalled.DownloadDataAsync(New Uri(CmTestSupport.BaseUrl & "slow"))
+        Using newer As New clsExtendWebClient With {.pintTimeOut = 500}
+            Assert.True(done.WaitOne(10000))
+        End Using
+        Assert.True(stalled.pblnIsTimeout)
+    End Sub
+
+    <Fact>
     Public Sub MovingAnAssetOntoItselfSpelledAnotherWayIsRefusedAndKeepsIt()
         Dim folder As String = Path.Combine(Path.GetTempPath(), "cmmv" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)
