@@ -262,7 +262,8 @@ Public Class clsDownloadLogic
             Try
                 pfrm.Invoke(New frmDownload.gsbUpdateCancelDisableDelegate(AddressOf pfrm.gsbUpdateCancelDisable))
             Catch ex As Exception
-                ' ignore
+                ' ignore; the download loop still waits on isBusy, so it is released here.
+                isBusy = False
                 Exit Sub
             End Try
         End If
