@@ -244,7 +244,6 @@ namespace eSiglib
                         fixed (CESigKey** pKey = &m_CESigKey)
                         {
                             Module1.SafeDelete((void**)pClassName);
-                            Module1.SafeDelete((void**)pKey);
 
                             // 秘密鍵の破棄.
                             if (m_deleteFlag == Constant.SIG_KEY_KEEP_WITH_DELETE &&
@@ -252,6 +251,7 @@ namespace eSiglib
                             {
                                 Module1.DeletePrivateKey((void*)m_CESigKey);
                             }
+                            Module1.SafeDelete((void**)pKey);
                         }
                     }
                 }
